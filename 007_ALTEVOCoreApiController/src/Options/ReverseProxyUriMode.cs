@@ -1,0 +1,9 @@
+namespace ALTEVO.Core.ApiController.Options;
+
+public enum ReverseProxyUriMode
+{
+    Unchanged,
+    Passed,
+    Trimmed,
+    Append
+}

@@ -1,0 +1,27 @@
+using ALTEVO.Core.Identity.Authorization;
+using ALTEVO.Core.Localization;
+using System;
+using System.Collections.Generic;
+using System.ComponentModel.DataAnnotations;
+
+namespace ALTEVO.IdentityManager.Contracts
+{
+    /// <summary>
+    /// Create request for a role. IsBuiltIn and BuiltInFeatureCode are absent, so built-in roles
+    /// cannot be created through this model.
+    /// </summary>
+    public class RoleModelCreate
+    {
+        [Required]
+        public string Code { get; set; }
+        public string GroupId { get; set; }
+
+        [Required]
+        public LocalizedValue<string> Name { get; set; }
+
+        public LocalizedValue<string> Description { get; set; }
+        public DateTime? ValidFrom { get; set; }
+        public DateTime? ValidTo { get; set; }
+        public IList<string> Parents { get; set; }
+    }
+}

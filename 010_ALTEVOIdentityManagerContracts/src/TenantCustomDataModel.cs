@@ -1,0 +1,7 @@
+namespace ALTEVO.IdentityManager.Contracts
+{
+    public class TenantCustomDataModel
+    {
+        public string ErpLicense { get; set; }
+    }
+}

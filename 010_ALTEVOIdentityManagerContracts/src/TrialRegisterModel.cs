@@ -1,0 +1,7 @@
+namespace ALTEVO.IdentityManager.Contracts
+{
+    public class TrialRegisterModel
+    {
+        public string Code { get; set; }
+    }
+}

@@ -1,0 +1,4 @@
+Partial Public Class mdiMain
+    Inherits Syvafen.Fenix.SpolecneKlient.mdiPredek
+
+End Class

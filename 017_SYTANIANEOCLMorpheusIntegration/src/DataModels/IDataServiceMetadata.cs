@@ -1,0 +1,12 @@
+using System.Reflection;
+
+namespace SYTANIA.NEO.CL.Morpheus.Integration.DataModels
+{
+    public interface IDataServiceMetadata
+    {
+        /// <summary>
+        /// Each entry pairs an assembly with a string naming a transformation within it.
+        /// </summary>
+        IList<(Assembly Assembly, string)> GetDataTransformations();
+    }
+}

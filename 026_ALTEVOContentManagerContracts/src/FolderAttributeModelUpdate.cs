@@ -1,0 +1,9 @@
+namespace ALTEVO.ContentManager.Contracts
+{
+    /// <summary>
+    /// Only Code and Value can be changed. The owning folder stays fixed.
+    /// </summary>
+    public class FolderAttributeModelUpdate : FileSystemAttributeModelBase
+    {
+    }
+}

@@ -1,0 +1,9 @@
+namespace ALTEVO.ContentManager.Contracts
+{
+    /// <summary>
+    /// Full folder view.
+    /// </summary>
+    public class FolderModel : FolderModelBase
+    {
+    }
+}

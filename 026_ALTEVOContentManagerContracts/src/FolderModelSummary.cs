@@ -1,0 +1,9 @@
+namespace ALTEVO.ContentManager.Contracts
+{
+    /// <summary>
+    /// Summary view of a folder.
+    /// </summary>
+    public class FolderModelSummary : FolderModelBase
+    {
+    }
+}

@@ -1,0 +1,9 @@
+namespace ALTEVO.ContentManager.Contracts
+{
+    /// <summary>
+    /// Summary view of a temporary link.
+    /// </summary>
+    public class TempLinkModelSummary : TempLinkModelBase
+    {
+    }
+}

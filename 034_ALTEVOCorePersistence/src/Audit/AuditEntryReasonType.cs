@@ -1,0 +1,11 @@
+namespace ALTEVO.Core.Persistence.Audit;
+
+public enum AuditEntryReasonType
+{
+    /// <summary>
+    /// Values are powers of two, though no Flags attribute is declared.
+    /// </summary>
+    Created = 1,
+    Changed = 2,
+    Deleted = 4
+}

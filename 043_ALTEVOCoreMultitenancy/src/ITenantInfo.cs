@@ -1,0 +1,7 @@
+namespace ALTEVO.Core.Multitenancy;
+
+public interface ITenantInfo
+{
+    string Id { get; }
+    string Identifier { get; }
+}

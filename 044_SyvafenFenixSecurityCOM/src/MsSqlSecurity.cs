@@ -1,0 +1,9 @@
+namespace Syvafen.Fenix.Security.COM
+{
+    /// <summary>
+    /// Empty class with no members.
+    /// </summary>
+    class MsSqlSecurity
+    {
+    }
+}

@@ -1,0 +1,10 @@
+namespace ALTEVO.Core.Processing {
+    /// <summary>
+    /// Ok is the zero value and the default for new results.
+    /// </summary>
+    public enum QueryStatus {
+        Ok,
+        NoData,
+        Error
+    }
+}

@@ -1,0 +1,12 @@
+using ALTEVO.Core.ApiConnector;
+using ALTEVO.Core.ApiConnector.Options;
+
+namespace ALTEVO.FenixAvaConnector.Client.Options
+{
+    /// <summary>
+    /// FenixAva konektor nastaveni
+    /// </summary>
+    public class FenixAvaConnectorClientOptions : ApiClientOptions<IFenixAvaConnectorClient>
+    {
+    }
+}
