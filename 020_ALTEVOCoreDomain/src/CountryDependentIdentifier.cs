@@ -73,12 +73,11 @@ namespace ALTEVO.Core.Domain
             get { return _code; }
             set
             {
-                // An invalid code re-parses the current code, so the parts keep their old values
-                // while _code still takes the invalid value.
+                // An invalid code is ignored, so the code and its parts keep their old values.
                 if (IsCountryDependendIdentifier(value))
                     ParseCode(value, out _identifierValue, out _countryCode);
                 else
-                    ParseCode(this.Code, out _identifierValue, out _countryCode);
+                    return;
                 this._code = value;
             }
         }

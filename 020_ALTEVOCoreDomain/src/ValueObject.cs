@@ -26,10 +26,10 @@ namespace ALTEVO.Core.Domain
         public override int GetHashCode()
         {
             // XOR of component hashes; null components count as 0. Aggregate without a seed throws
-            // when GetAtomicValues yields nothing.
+            // when GetAtomicValues yields nothing, so it is seeded with 0.
             return GetAtomicValues()
                 .Select(x => x != null ? x.GetHashCode() : 0)
-                .Aggregate((x, y) => x ^ y);
+                .Aggregate(0, (x, y) => x ^ y);
         }
 
         /// <summary>

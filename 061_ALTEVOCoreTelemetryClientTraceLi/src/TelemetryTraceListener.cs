@@ -18,7 +18,8 @@ namespace ALTEVO.Core.Telemetry.Client.TraceListener
             // The listener sends through TelemetryConfiguration.Active, so channel and key must be
             // copied onto it first, or traces would be sent without them.
             ApplicationInsightsTraceListener telemetryTraceListener = new ApplicationInsightsTraceListener();
-            // Each call adds another listener, duplicating every trace message.
+            // Only one listener is added, however often this is called.
+            if (!System.Diagnostics.Trace.Listeners.OfType<ApplicationInsightsTraceListener>().Any())
             System.Diagnostics.Trace.Listeners.Add(telemetryTraceListener);
         }
     }

@@ -23,9 +23,8 @@ public static class HashHelper
 
         using (var hashAlgorithm = SHA256.Create())
         {
-            // Disposing the BufferedStream also disposes the caller's stream, so it is closed once
-            // this returns.
-            using (var bufferedStream = new BufferedStream(stream, 1024 * 1024))
+            // The BufferedStream is not disposed: that would close the caller's stream.
+            var bufferedStream = new BufferedStream(stream, 1024 * 1024);
             {
                 return ComputeHash(hashAlgorithm, bufferedStream);
             }
