@@ -13,7 +13,7 @@ Imports System
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.33440"),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
  System.Serializable(),  _
- Microsoft.VisualBasic.ComClassAttribute(ClassID:="C21F1F94-E9CC-45CC-B098-65C6497A32DA", InterfaceID:="B0D424F0-2DB4-4100-AAEA-F9D16B63376A", EventID:="CE5B8EB0-79B0-4C3F-BBE4-A96E3EB91729")>  _
+ Microsoft.VisualBasic.ComClassAttribute("C21F1F94-E9CC-45CC-B098-65C6497A32DA", "B0D424F0-2DB4-4100-AAEA-F9D16B63376A", "CE5B8EB0-79B0-4C3F-BBE4-A96E3EB91729")>  _
 Public Class RegulatoryAuthority2
     
     ''' <summary>
@@ -61,7 +61,7 @@ End Class
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.33440"),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
  System.Serializable(),  _
- Microsoft.VisualBasic.ComClassAttribute(ClassID:="A96B0464-7506-4DA3-AED9-DE185A90AF72", InterfaceID:="BC9025AC-10D1-4B3B-A80F-38A6D3A29A82", EventID:="A1A6E2E8-6E2E-4935-A2FC-2FF0F2E5CC63")>  _
+ Microsoft.VisualBasic.ComClassAttribute("A96B0464-7506-4DA3-AED9-DE185A90AF72", "BC9025AC-10D1-4B3B-A80F-38A6D3A29A82", "A1A6E2E8-6E2E-4935-A2FC-2FF0F2E5CC63")>  _
 Public Class RegulatoryReporting3
     
     Public Const ClassId As String = "A96B0464-7506-4DA3-AED9-DE185A90AF72"
@@ -129,7 +129,7 @@ End Class
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.33440"),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
  System.Serializable(),  _
- Microsoft.VisualBasic.ComClassAttribute(ClassID:="383C1C4D-767B-46B0-987F-6C166778EA18", InterfaceID:="30FC327C-91F6-4B70-94E5-A41E5FF1E0C8", EventID:="27B563E9-CDAA-44F3-AAB1-64BECDCF875F")>  _
+ Microsoft.VisualBasic.ComClassAttribute("383C1C4D-767B-46B0-987F-6C166778EA18", "30FC327C-91F6-4B70-94E5-A41E5FF1E0C8", "27B563E9-CDAA-44F3-AAB1-64BECDCF875F")>  _
 Public Class Purpose2Choice_CNB
     
     Public Const ClassId As String = "383C1C4D-767B-46B0-987F-6C166778EA18"
@@ -162,7 +162,7 @@ End Class
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.33440"),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
  System.Serializable(),  _
- Microsoft.VisualBasic.ComClassAttribute(ClassID:="64D8DF1D-7FDF-4AC0-AC5B-2829AEE2D06E", InterfaceID:="EE45BFE5-CB8C-43D3-A109-86D4753F05B7", EventID:="749A2D11-551A-4B83-B7EE-03957F19D506")>  _
+ Microsoft.VisualBasic.ComClassAttribute("64D8DF1D-7FDF-4AC0-AC5B-2829AEE2D06E", "EE45BFE5-CB8C-43D3-A109-86D4753F05B7", "749A2D11-551A-4B83-B7EE-03957F19D506")>  _
 Public Class InstructionForCreditorAgent1
     
     Public Const ClassId As String = "64D8DF1D-7FDF-4AC0-AC5B-2829AEE2D06E"
@@ -221,7 +221,7 @@ End Class
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.33440"),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
  System.Serializable(),  _
- Microsoft.VisualBasic.ComClassAttribute(ClassID:="7761189A-0449-4A21-948D-84462C083D62", InterfaceID:="A6D9641A-02B2-4C99-BE5B-4341EF23C92D", EventID:="C720A571-6095-46E9-AD49-EF69AD14B9E5")>  _
+ Microsoft.VisualBasic.ComClassAttribute("7761189A-0449-4A21-948D-84462C083D62", "A6D9641A-02B2-4C99-BE5B-4341EF23C92D", "C720A571-6095-46E9-AD49-EF69AD14B9E5")>  _
 Public Class PartyIdentification32_CNB_Cdtr
     
     Public Const ClassId As String = "7761189A-0449-4A21-948D-84462C083D62"
@@ -300,7 +300,7 @@ End Class
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.33440"),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
  System.Serializable(),  _
- Microsoft.VisualBasic.ComClassAttribute(ClassID:="7F04BCE6-1AC8-4AA3-BBDB-9C7C21B83F59", InterfaceID:="51911BB8-5166-4588-9D0B-BB9568873C84", EventID:="1A366ED4-E527-4E0C-9038-85C8FFD3007D")>  _
+ Microsoft.VisualBasic.ComClassAttribute("7F04BCE6-1AC8-4AA3-BBDB-9C7C21B83F59", "51911BB8-5166-4588-9D0B-BB9568873C84", "1A366ED4-E527-4E0C-9038-85C8FFD3007D")>  _
 Public Class Party6Choice
     
     Public Const ClassId As String = "7F04BCE6-1AC8-4AA3-BBDB-9C7C21B83F59"
@@ -405,7 +405,7 @@ End Class
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.33440"),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
  System.Serializable(),  _
- Microsoft.VisualBasic.ComClassAttribute(ClassID:="79E9C9E7-962B-43EB-9CCD-ED2675A36A66", InterfaceID:="B9A3BE42-CAAE-49A4-B28B-EE81962567E3", EventID:="62DD19A7-3E7D-4041-8AB8-36458294C7BE")>  _
+ Microsoft.VisualBasic.ComClassAttribute("79E9C9E7-962B-43EB-9CCD-ED2675A36A66", "B9A3BE42-CAAE-49A4-B28B-EE81962567E3", "62DD19A7-3E7D-4041-8AB8-36458294C7BE")>  _
 Public Class OrganisationIdentification4
     
     Public Const ClassId As String = "79E9C9E7-962B-43EB-9CCD-ED2675A36A66"
@@ -446,7 +446,7 @@ End Class
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.33440"),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
  System.Serializable(),  _
- Microsoft.VisualBasic.ComClassAttribute(ClassID:="36BF62B4-C085-4F0F-BDD5-5EF42E47E519", InterfaceID:="A1227FF2-BF7B-4172-A510-B3D817E040D7", EventID:="B043C13F-2FFB-4ED4-B85A-6B72C37AC1DA")>  _
+ Microsoft.VisualBasic.ComClassAttribute("36BF62B4-C085-4F0F-BDD5-5EF42E47E519", "A1227FF2-BF7B-4172-A510-B3D817E040D7", "B043C13F-2FFB-4ED4-B85A-6B72C37AC1DA")>  _
 Public Class GenericOrganisationIdentification1
     
     Public Const ClassId As String = "36BF62B4-C085-4F0F-BDD5-5EF42E47E519"
@@ -497,7 +497,7 @@ End Class
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.33440"),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
  System.Serializable(),  _
- Microsoft.VisualBasic.ComClassAttribute(ClassID:="325220FC-C31B-432C-8C21-35FCF47E981B", InterfaceID:="A7C81F11-C7CF-4567-996E-C00EFF43490D", EventID:="2BFBF7C5-B94D-4F52-8F5B-EAEF895A1A48")>  _
+ Microsoft.VisualBasic.ComClassAttribute("325220FC-C31B-432C-8C21-35FCF47E981B", "A7C81F11-C7CF-4567-996E-C00EFF43490D", "2BFBF7C5-B94D-4F52-8F5B-EAEF895A1A48")>  _
 Public Class OrganisationIdentificationSchemeName1Choice
     
     Public Const ClassId As String = "325220FC-C31B-432C-8C21-35FCF47E981B"
@@ -547,7 +547,7 @@ End Class
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.0.30319.33440"),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
  System.Serializable(),  _
- Microsoft.VisualBasic.ComClassAttribute(ClassID:="518D3A2D-9920-45D6-A221-DB6C7974A881", InterfaceID:="37CE9261-2D99-4B93-9432-488BE9FD85B9", EventID:="6202A6C0-9640-4A2A-9DBE-3C690A07EB6F")>  _
+ Microsoft.VisualBasic.ComClassAttribute("518D3A2D-9920-45D6-A221-DB6C7974A881", "37CE9261-2D99-4B93-9432-488BE9FD85B9", "6202A6C0-9640-4A2A-9DBE-3C690A07EB6F")>  _
 Public Class PersonIdentification5
     
     Public Const ClassId As String = "518D3A2D-9920-45D6-A221-DB6C7974A881"
