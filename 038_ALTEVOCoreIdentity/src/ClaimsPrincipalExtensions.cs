@@ -66,7 +66,7 @@ public static class ClaimsPrincipalExtensions
     [Obsolete("Usage KnownClaimTypes.ClientId", true)]
     public static readonly string ClaimTypeClientId = KnownClaimTypes.ClientId;
 
-    public static bool IsAuthenticated(ClaimsPrincipal user, ILogger? logger = null)
+    public static bool IsAuthenticated(this ClaimsPrincipal user, ILogger? logger = null)
     {
         // Null-safe: a null principal or identity counts as not authenticated.
         return user?.Identity?.IsAuthenticated == true;

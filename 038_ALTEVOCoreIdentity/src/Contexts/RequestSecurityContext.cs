@@ -22,7 +22,7 @@ namespace ALTEVO.Core.Identity.Contexts
 		/// Constructor used for token-authenticated requests; AccessToken stays null with the other
 		/// constructor.
 		/// </summary>
-		public RequestSecurityContext(ClaimsPrincipal user, string accessToken, IReadOnlyDictionary<string, object>? endpointData)
+		public RequestSecurityContext(ClaimsPrincipal user, string accessToken, IReadOnlyDictionary<string, object>? endpointData = null)
 		{
 			User = user;
 			AccessToken = accessToken;
