@@ -80,9 +80,8 @@ namespace ALTEVO.Core.MetadataExchange
                 // with Retry 3 only logs the error.
                 if (metadataAccept.Retry < MaxRetryCount)
                 {
-                    // This delay ignores the cancellation token, so shutdown still waits out the
-                    // full ten seconds.
-                    await Task.Delay(RetryDelay);
+                    // The delay ends early when the consumer is cancelled.
+                    await Task.Delay(RetryDelay, ct);
 
                     var metadataRequest = new MetadataRequest
                     {
