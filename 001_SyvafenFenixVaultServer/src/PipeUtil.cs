@@ -7,10 +7,15 @@ namespace Syvafen.Fenix.VaultServer
 {
     internal static class PipeUtil
     {
+        // Linux/Mono: no SID, no message-mode pipes, no cross-process named mutex
+        internal static readonly bool Unix = System.Environment.OSVersion.Platform == System.PlatformID.Unix;
+
         // user-scope names, isti su za VB6 klijent i za server
         internal static string GetUserSid()
         {
             using var id = WindowsIdentity.GetCurrent();
+            // Unix: the uid in its "Unix User" SID form (S-1-22-1-uid); Mono's Token is the uid.
+            if (Unix) return "S-1-22-1-" + id.Token;
             // Falls back to "NOSID", giving one shared name when no SID is available.
             return id?.User?.Value ?? "NOSID";
         }
@@ -32,11 +37,14 @@ namespace Syvafen.Fenix.VaultServer
                     int read = pipe.Read(buf, 0, buf.Length);
                     if (read <= 0) break;
                     ms.Write(buf, 0, read);
+                    // Unix pipes carry bytes only: there the request ends at the line feed the client adds.
+                    if (Unix && buf[read - 1] == '\n') break;
                 }
-                while (!pipe.IsMessageComplete);
+                while (Unix || !pipe.IsMessageComplete);
 
                 // The client must send UTF-8; other encodings decode wrongly.
-                return Encoding.UTF8.GetString(ms.ToArray());
+                var text = Encoding.UTF8.GetString(ms.ToArray());
+                return Unix ? text.TrimEnd('\n') : text;
             }
         }
 

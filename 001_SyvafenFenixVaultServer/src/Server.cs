@@ -29,6 +29,9 @@ namespace Syvafen.Fenix.VaultServer
 
             pipeName = PipeUtil.PipeNameForCurrentUser();
 
+            // Unix: an idle instance keeps the socket listening between passes, else a client that
+            // connects just as a pass ends is dropped with that pass's listener.
+            using (var listener = PipeUtil.Unix ? new NamedPipeServerStream(pipeName, PipeDirection.InOut, 10) : null)
             using (var store = new VaultStore())
             {
                 // One client is served at a time; each pass makes a fresh pipe instance, serves
@@ -41,7 +44,7 @@ namespace Syvafen.Fenix.VaultServer
                             pipeName,
                             PipeDirection.InOut,
                             10,
-                            PipeTransmissionMode.Message,
+                            PipeUtil.Unix ? PipeTransmissionMode.Byte : PipeTransmissionMode.Message,
                             PipeOptions.None,
                             64 * 1024,
                             64 * 1024))

@@ -1,3 +1,4 @@
+using System.IO;
 using System.Security.Principal;
 using System.Threading;
 
@@ -6,6 +7,7 @@ namespace Syvafen.Fenix.VaultServer
     internal static class SingleInstance
     {
         private static Mutex _mutex;
+        private static FileStream _lock;
 
         /// <summary>
         /// The mutex name carries the user SID, so each user gets one instance within the Local
@@ -15,6 +17,14 @@ namespace Syvafen.Fenix.VaultServer
         {
             // keep only ONE instance per-user, VB6 i manuelno
             mutexName = @"Local\Syvafen.Fenix.VaultServer." + PipeUtil.GetUserSid();
+
+            // Mono's named mutexes reach no other process: on Unix a lock on a per-user file in the
+            // temp folder (fcntl, freed when the process ends) keeps the one instance.
+            if (PipeUtil.Unix)
+            {
+                try { _lock = new FileStream(Path.Combine(Path.GetTempPath(), mutexName.Replace('\\', '_')), FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite); _lock.Lock(0, 1); return true; }
+                catch { _lock?.Dispose(); _lock = null; return false; }
+            }
 
             bool createdNew;
             // Requests initial ownership; createdNew is false when another process already holds
@@ -38,6 +48,8 @@ namespace Syvafen.Fenix.VaultServer
             try { _mutex?.ReleaseMutex(); } catch { }
             try { _mutex?.Dispose(); } catch { }
             _mutex = null;
+            try { _lock?.Dispose(); } catch { }
+            _lock = null;
         }
     }
 }

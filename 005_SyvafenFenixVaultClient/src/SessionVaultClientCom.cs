@@ -16,12 +16,16 @@ namespace Syvafen.Fenix.VaultClient
     /// </summary>
     internal static class Wire
     {
+        // Linux/Mono: no SID and byte-only pipes (see the vault server's PipeUtil)
+        internal static readonly bool Unix = Environment.OSVersion.Platform == PlatformID.Unix;
+
         public static string PipeNameForCurrentUser()
         {
             using (var id = WindowsIdentity.GetCurrent())
             {
                 // The pipe name is tied to the current user's SID, so each user reaches their own
                 // server. Without a SID, all such processes share the "NOSID" name.
+                if (Unix) return "Syvafen.Fenix.SessionVault.S-1-22-1-" + id.Token;
                 var sid = (id != null && id.User != null) ? id.User.Value : "NOSID";
                 return "Syvafen.Fenix.SessionVault." + sid;
             }
@@ -40,7 +44,7 @@ namespace Syvafen.Fenix.VaultClient
             using (var pipe = new NamedPipeClientStream(".", pipeName, PipeDirection.InOut, PipeOptions.None))
             {
                 pipe.Connect(timeoutMs);
-                var bytesOut = Encoding.UTF8.GetBytes(request ?? "");
+                var bytesOut = Encoding.UTF8.GetBytes((request ?? "") + (Unix ? "\n" : ""));
                 pipe.Write(bytesOut, 0, bytesOut.Length);
                 pipe.Flush();
                 using (var ms = new MemoryStream())
