@@ -1,0 +1,56 @@
+using System.Drawing;
+using System.IO;
+using Syvafen.Fenix.Charts;
+using Xunit;
+
+public class ChartClassTests
+{
+    private static ChartClass NewChart(string name)
+    {
+        return new ChartClass { Width = 400, Height = 300, OutputFile = Path.Combine(Path.GetTempPath(), name) };
+    }
+
+    [Fact]
+    public void CircleChart_writes_pie_in_palette_colour()
+    {
+        var chart = NewChart("charts-test-pie.jpg");
+        string[] x = { "Praha" };
+        int[] y = { 10 };
+        int[] palette = { 0x0000FF };   // COLORREF red
+        chart.SetColorPalette(ref palette);
+
+        Assert.Equal("", chart.CircleChart(ref x, ref y, circleChart: false));
+
+        using (var image = new Bitmap(chart.OutputFile))
+        {
+            Assert.Equal(new Size(400, 300), image.Size);
+            Color middle = image.GetPixel(200, 160);
+            Assert.True(middle.R > 200 && middle.G < 60 && middle.B < 60, middle.ToString());
+        }
+    }
+
+    [Fact]
+    public void ColumnChart_writes_two_series()
+    {
+        var chart = NewChart("charts-test-column.jpg");
+        string[] x = { "2023", "2024", "2025" };
+        int[] y = { 5, 12, 8 };
+        int[] y2 = { 7, 3, 10 };
+        string[] series = { "Příjmy", "Výdaje" };
+        chart.AddNextYDataToColumnChart(ref y2);
+
+        Assert.Equal("", chart.ColumnChart(ref x, ref y, ref series, chartTitle: "Rozpočet", axisYLabel: "Kč", legendPosBottom: true));
+        Assert.True(new FileInfo(chart.OutputFile).Length > 1000);
+    }
+
+    [Fact]
+    public void ColumnChart_reports_series_without_data_as_message()
+    {
+        var chart = NewChart("charts-test-missing.jpg");
+        string[] x = { "2025" };
+        int[] y = { 5 };
+        string[] series = { "Příjmy", "Výdaje" };
+
+        Assert.NotEqual("", chart.ColumnChart(ref x, ref y, ref series));
+    }
+}
