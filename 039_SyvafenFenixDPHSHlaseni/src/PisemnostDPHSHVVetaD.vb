@@ -6,8 +6,6 @@ Option Explicit On
 ''' the class name.
 ''' </summary>
 <Serializable(), _
- System.Runtime.InteropServices.Guid("B3B132A0-C506-4bea-BC0F-7AFDC5234949"), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
  System.ComponentModel.DesignerCategory("code"), _
  System.Xml.Serialization.XmlType(AnonymousType:=True), _
  Microsoft.VisualBasic.ComClass(PisemnostDPHSHVVetaD.ClassId, PisemnostDPHSHVVetaD.InterfaceId, PisemnostDPHSHVVetaD.EventsId), _

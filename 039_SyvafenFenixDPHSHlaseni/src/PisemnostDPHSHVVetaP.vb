@@ -5,8 +5,6 @@ Option Explicit On
 ''' Osobni udaje podavatele
 '''</summary>
 <Serializable(), _
- System.Runtime.InteropServices.Guid("EB97A0B0-97D0-4bca-A2D7-88BCDE22CA99"), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
  System.ComponentModel.DesignerCategory("code"), _
  System.Xml.Serialization.XmlType(AnonymousType:=True), _
  Microsoft.VisualBasic.ComClass(PisemnostDPHSHVVetaP.ClassId, PisemnostDPHSHVVetaP.InterfaceId, PisemnostDPHSHVVetaP.EventsId), _

@@ -11,9 +11,7 @@ Imports System.ComponentModel
 <System.Diagnostics.DebuggerStepThroughAttribute()>  _
 <System.ComponentModel.DesignerCategoryAttribute("code")>  _
 <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=true)>  _
-<System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None), _
- System.Runtime.InteropServices.GuidAttribute("F8DFC341-A42D-402d-B678-DC8BA8EE6FB0"), _
- Microsoft.VisualBasic.ComClassAttribute(PisemnostDPHSHVVetaR.ClassId, PisemnostDPHSHVVetaR.InterfaceId, PisemnostDPHSHVVetaR.EventsId)> _
+<Microsoft.VisualBasic.ComClassAttribute(PisemnostDPHSHVVetaR.ClassId, PisemnostDPHSHVVetaR.InterfaceId, PisemnostDPHSHVVetaR.EventsId)> _
 Public Class PisemnostDPHSHVVetaR
 
 #Region "COM GUIDs"

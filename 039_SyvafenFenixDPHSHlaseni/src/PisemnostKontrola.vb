@@ -10,9 +10,7 @@ Imports System.ComponentModel
 <System.Diagnostics.DebuggerStepThroughAttribute()>  _
 <System.ComponentModel.DesignerCategoryAttribute("code")>  _
 <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=true)>  _
-<System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None), _
- System.Runtime.InteropServices.GuidAttribute("6EE96CCE-C0DA-4455-87C5-19A13FDAD466"), _
- Microsoft.VisualBasic.ComClassAttribute(PisemnostKontrola.ClassId, PisemnostKontrola.InterfaceId, PisemnostKontrola.EventsId)> _
+<Microsoft.VisualBasic.ComClassAttribute(PisemnostKontrola.ClassId, PisemnostKontrola.InterfaceId, PisemnostKontrola.EventsId)> _
 Public Class PisemnostKontrola
 
 #Region "COM GUIDs"
