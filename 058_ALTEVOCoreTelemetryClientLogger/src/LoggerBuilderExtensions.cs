@@ -50,7 +50,8 @@ namespace ALTEVO.Core.Telemetry.Client.Logger
                 {
                     foreach (var logLevel in logLevelSection.GetChildren())
                     {
-                        if (!Enum.TryParse<LogEventLevel>(logLevel.Value, out var serilogLevel))
+                        // Microsoft.Extensions.Logging names are taken by their Serilog equal.
+                        if (!Enum.TryParse<LogEventLevel>(logLevel.Value switch { "Trace" => "Verbose", "Critical" => "Fatal", _ => logLevel.Value }, out var serilogLevel))
                             continue;
 
                         // Any key other than Default becomes a per-source override, e.g.
