@@ -35,7 +35,7 @@ public class CommandProcessor : ICommandProcessor
 		ValidationResult validationResult;
 		try
 		{
-			Logger.LogTrace($"Validate query {commandType.FullName} in command handler {handlerType.FullName}.");
+			Logger.LogTrace($"Validate command {commandType.FullName} in command handler {handlerType.FullName}.");
 			validationResult = await handler.ValidateAsync(command, cancellationToken);
 		}
 		catch (OperationCanceledException)
@@ -72,7 +72,7 @@ public class CommandProcessor : ICommandProcessor
 			Logger.LogWarning($"Processing of command {commandType.Name} was canceled during handling phase.");
 			throw;
 		}
-		catch (Exception ex)
+		catch (Exception ex) when (ex is not CommandProcessorException)
 		{
 			// Wrapping here also covers exceptions thrown by the handler itself, with the command
 			// and handler instances attached.
@@ -92,7 +92,7 @@ public class CommandProcessor : ICommandProcessor
 		ValidationResult validationResult;
 		try
 		{
-			Logger.LogTrace($"Validate query {commandType.FullName} in command handler {handlerType.FullName}.");
+			Logger.LogTrace($"Validate command {commandType.FullName} in command handler {handlerType.FullName}.");
 			validationResult = await handler.ValidateAsync(command, cancellationToken);
 		}
 		catch (OperationCanceledException)
@@ -125,7 +125,7 @@ public class CommandProcessor : ICommandProcessor
 			Logger.LogWarning($"Processing of command {commandType.Name} was canceled during handling phase.");
 			throw;
 		}
-		catch (Exception ex)
+		catch (Exception ex) when (ex is not CommandProcessorException)
 		{
 			throw CommandProcessorException.ProcessingFailed(command, handler, ex);
 		}

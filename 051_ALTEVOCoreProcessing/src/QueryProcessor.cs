@@ -55,7 +55,7 @@ public class QueryProcessor : IQueryProcessor
             // The dynamic cast makes overload resolution pick the handler method for the query's
             // runtime type at call time, not for the static IQuery<TResult>.
             validationResult =
-                await handler.ValidateAsync((dynamic)query,
+                await ((dynamic)handler).ValidateAsync((dynamic)query,
                     cancellationToken);
         }
         catch (OperationCanceledException)
@@ -86,7 +86,7 @@ public class QueryProcessor : IQueryProcessor
             Logger.LogTrace($"Handle query {queryType.FullName} in query handler {handlerType.FullName}.");
             // A null result from the handler is turned into an exception, so callers never get a
             // null QueryResult.
-            return await handler.HandleAsync((dynamic)query, cancellationToken) ??
+            return await ((dynamic)handler).HandleAsync((dynamic)query, cancellationToken) ??
                    throw QueryProcessorException.CreateQueryResultCannotBeNull();
         }
         catch (OperationCanceledException)
@@ -95,7 +95,7 @@ public class QueryProcessor : IQueryProcessor
                 $"Processing of query {queryType.Name} was canceled during handling phase.");
             throw;
         }
-        catch (Exception ex)
+        catch (Exception ex) when (ex is not QueryProcessorException)
         {
             throw QueryProcessorException.CreateProcessingFailed(queryType, handlerType, ex);
         }

@@ -5,6 +5,8 @@ namespace ALTEVO.Core.Processing {
     public enum ExecutionStatus {
         Success,
         Skipped,
-        Error
+        Error,
+        // The names the callers (060, 075) use for the same states.
+        Done = Success, Successful = Success, OnError = Error
     }
 }

@@ -5,6 +5,8 @@ namespace ALTEVO.Core.Processing {
     public enum QueryStatus {
         Ok,
         NoData,
-        Error
+        Error,
+        // The names the callers (060) use for the same states.
+        Successful = Ok, OnError = Error
     }
 }
