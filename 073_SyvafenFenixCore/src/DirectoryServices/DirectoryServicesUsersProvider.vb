@@ -104,6 +104,7 @@ Namespace DirectoryServices
 
             Dim result As ArrayList = New ArrayList()
             Using searcher As System.DirectoryServices.DirectorySearcher = New System.DirectoryServices.DirectorySearcher()
+                If My.MySettings.Default.DirectoryRoot <> "" Then searcher.SearchRoot = New System.DirectoryServices.DirectoryEntry(My.MySettings.Default.DirectoryRoot)
                 searcher.Filter = directoryFilter
                 Dim searchResults As System.DirectoryServices.SearchResultCollection = searcher.FindAll()
 

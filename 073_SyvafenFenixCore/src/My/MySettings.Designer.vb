@@ -43,5 +43,18 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        ''' <summary>
+        ''' The directory root of the lookups; by default the directory of stubs/Ldap/start.sh on this
+        ''' machine. Empty: the searcher's default root (the current Windows domain), which Mono lacks.
+        ''' </summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("LDAP://127.0.0.1:3890/dc=fenix,dc=example")>  _
+        Public ReadOnly Property DirectoryRoot() As String
+            Get
+                Return CType(Me("DirectoryRoot"),String)
+            End Get
+        End Property
     End Class
 End Namespace
