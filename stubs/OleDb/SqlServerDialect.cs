@@ -5,9 +5,12 @@ using System.Text.RegularExpressions;
 
 internal static class SqlServerDialect {
     private const RegexOptions Options = RegexOptions.IgnoreCase | RegexOptions.CultureInvariant;
-    private const string Operand = @"(?:\u0001\d+\u0001|\?|[A-Za-z_][\w.]*)";
+    private const string Call = @"[A-Za-z_][\w.]*\s*\((?>[^()]+|\((?<d>)|\)(?<-d>))*(?(d)(?!))\)";
+    private const string Operand = @"(?:" + Call + @"|\u0001\d+\u0001|\?|(?>[A-Za-z_][\w.]*)(?!\s*\())";
     private static readonly Regex Literal = new Regex(@"N?'(?:[^']|'')*'", Options);
     private static readonly Regex Concatenation = new Regex(Operand + @"(?:\s*\+\s*" + Operand + ")+", Options);
+    private static readonly Regex TopLevelPlus = new Regex(@"\s*\+\s*(?=(?:[^()]|\((?>[^()]+|\((?<d>)|\)(?<-d>))*(?(d)(?!))\))*$)", Options);
+    private static readonly Regex TopLevelComma = new Regex(@"\s*,\s*(?=(?:[^()]|\((?>[^()]+|\((?<d>)|\)(?<-d>))*(?(d)(?!))\))*$)", Options);
     private static readonly Regex Top = new Regex(@"^(\s*SELECT\s+(?:DISTINCT\s+)?)TOP\s*\(?\s*(\d+)\s*\)?\s+", Options);
 
     internal static string ToMariaDb(string sql) {
@@ -22,7 +25,15 @@ internal static class SqlServerDialect {
         text = Regex.Replace(text, @"\b(\w+)\.dbo\.", "$1.", Options);
         text = Regex.Replace(text, @"\bdbo\.", "", Options);
         text = Regex.Replace(text, @"(\bCAST\s*\([^()]*?\bAS\s+)n?varchar\b(\s*\(\s*\d+\s*\))?", "$1CHAR", Options);
-        text = Concatenation.Replace(text, m => m.Value.IndexOf('\u0001') < 0 ? m.Value : "CONCAT(" + Regex.Replace(m.Value, @"\s*\+\s*", ", ") + ")");
+        text = Regex.Replace(text, @"\b(NON)?CLUSTERED\s+", "", Options);
+        text = Regex.Replace(text, @"\bIDENTITY\s*\(\s*\d+\s*,\s*\d+\s*\)", "AUTO_INCREMENT UNIQUE", Options);
+        text = Regex.Replace(text, @"^(\s*ALTER\s+TABLE\s+\S+\s+)ALTER\s+COLUMN\b", "$1MODIFY", Options);
+        if (Regex.IsMatch(text, @"^\s*ALTER\s+TABLE\s+\S+\s+ADD\s+[^(\s]", Options))
+            text = TopLevelComma.Replace(text, ", ADD ");
+        for (string before = null; before != text;) {
+            before = text;
+            text = Concatenation.Replace(text, m => m.Value.IndexOf('\u0001') < 0 ? m.Value : "CONCAT(" + TopLevelPlus.Replace(m.Value, ", ") + ")");
+        }
         Match top = Top.Match(text);
         if (top.Success)
             text = top.Groups[1].Value + text.Substring(top.Length).TrimEnd().TrimEnd(';') + " LIMIT " + top.Groups[2].Value;
