@@ -7,5 +7,7 @@ public enum AuditEntryReasonType
     /// </summary>
     Created = 1,
     Changed = 2,
-    Deleted = 4
+    Deleted = 4,
+    // The names the MongoDb audit (036) uses for the same reasons.
+    Insert = Created, Update = Changed, Delete = Deleted
 }

@@ -7,5 +7,7 @@ public enum AuditableEntityType
     /// </summary>
     None = 0,
     Allowed,
-    ConditionallyAllowed
+    ConditionallyAllowed,
+    // The names the MongoDb audit (036) uses for the same states.
+    Disabled = None, Enabled = Allowed, AttributeSettingsNotDetected = ConditionallyAllowed
 }
