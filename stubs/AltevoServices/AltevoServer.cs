@@ -1,0 +1,272 @@
+// Stand-in for the ALTEVO REST services that the connectors call (Identity Manager, Identity Provider
+// with its sign-in token endpoint, Subject Manager, Content Manager, DataService Edge, the Fenix-Ava
+// connector). One ASP.NET Core minimal API on 127.0.0.1 keeps what the clients send in memory, per
+// resource (the first path segment after api/vN, or a sub-collection "resource/{id}/things"), and
+// gives it back on the routes they call:
+//   POST/PUT/PATCH  store the JSON body (a new item gets an id; path values become its keys) or merge it
+//                   into the item the path names; a multipart upload keeps the file's bytes.
+//   GET             the item whose id, code, name, number or path key the path names; a list
+//                   {items,totalCount} of the items that refer to the path values or fit the query
+//                   (Offset/Limit page it); "Is…/Check…/Authorize…" routes answer whether such items exist.
+//   DELETE          removes the items the path or query names (404 when there is none).
+// The token endpoint (…/connect/token) is a plain stand-in: it hands out a random bearer token; every
+// other route wants an Authorization header.
+using System.Net;
+using System.Text.Json;
+using System.Text.Json.Nodes;
+using System.Text.RegularExpressions;
+using Microsoft.AspNetCore.Builder;
+using Microsoft.AspNetCore.Hosting;
+using Microsoft.AspNetCore.Http;
+using Microsoft.Extensions.Logging;
+
+namespace AltevoServices;
+
+public sealed class AltevoServer : IAsyncDisposable
+{
+    private sealed class Item
+    {
+        public JsonObject Data = new();
+        public readonly HashSet<string> Keys = new(StringComparer.OrdinalIgnoreCase);
+        public readonly HashSet<string> Refs = new(StringComparer.OrdinalIgnoreCase);
+        public byte[] Content;
+        public string ContentType;
+    }
+
+    private static readonly HashSet<string> IdentityNames = new(StringComparer.OrdinalIgnoreCase)
+        { "id", "code", "number", "name", "userName", "clientId", "path", "externalId", "identifier", "token" };
+    private static readonly Regex Word = new("^[A-Za-z][A-Za-z_-]*$");
+    private static readonly Regex Version = new("^v[0-9]+$", RegexOptions.IgnoreCase);
+
+    private readonly Dictionary<string, List<Item>> store = new(StringComparer.OrdinalIgnoreCase);
+    private readonly WebApplication app;
+
+    public string BaseUrl { get; }
+
+    /// <summary>Tokens the token endpoint handed out.</summary>
+    public HashSet<string> IssuedTokens { get; } = new();
+
+    private AltevoServer(WebApplication app, string baseUrl) { this.app = app; BaseUrl = baseUrl; }
+
+    /// <summary>Starts listening on http://127.0.0.1:port/ (port 0: a free one).</summary>
+    public static async Task<AltevoServer> StartAsync(int port = 0)
+    {
+        var builder = WebApplication.CreateSlimBuilder();
+        builder.Logging.ClearProviders();
+        builder.WebHost.UseUrls($"http://127.0.0.1:{port}");
+        var app = builder.Build();
+        AltevoServer server = null;
+        app.Run(ctx => server.HandleAsync(ctx));
+        await app.StartAsync();
+        string url = app.Urls.First().TrimEnd('/') + "/";
+        server = new AltevoServer(app, url);
+        return server;
+    }
+
+    public async ValueTask DisposeAsync() => await app.DisposeAsync();
+
+    private async Task HandleAsync(HttpContext ctx)
+    {
+        var req = ctx.Request;
+        var segs = req.Path.Value.Trim('/').Split('/', StringSplitOptions.RemoveEmptyEntries).Select(Uri.UnescapeDataString).ToList();
+        if (segs.Count >= 2 && segs[^2].Equals("connect", StringComparison.OrdinalIgnoreCase) && segs[^1].Equals("token", StringComparison.OrdinalIgnoreCase))
+        {
+            string token = Guid.NewGuid().ToString("N");
+            lock (store) IssuedTokens.Add(token);
+            await Json(ctx, 200, new JsonObject { ["access_token"] = token, ["token_type"] = "Bearer", ["expires_in"] = 3600 });
+            return;
+        }
+        if (segs.Count > 0 && segs[0].StartsWith("health", StringComparison.OrdinalIgnoreCase))
+        {
+            await ctx.Response.WriteAsync("Healthy");
+            return;
+        }
+        if (!req.Headers.ContainsKey("Authorization"))
+        {
+            ctx.Response.StatusCode = 401;
+            return;
+        }
+        if (segs.Count > 0 && segs[0].Equals("api", StringComparison.OrdinalIgnoreCase)) segs.RemoveAt(0);
+        if (segs.Count > 0 && Version.IsMatch(segs[0])) segs.RemoveAt(0);
+        if (segs.Count == 0) { ctx.Response.StatusCode = 404; return; }
+
+        var query = req.Query.Where(q => !q.Key.Equals("Offset", StringComparison.OrdinalIgnoreCase) && !q.Key.Equals("Limit", StringComparison.OrdinalIgnoreCase))
+            .ToDictionary(q => q.Key, q => q.Value.ToString(), StringComparer.OrdinalIgnoreCase);
+        JsonNode body = null;
+        byte[] content = null;
+        string contentType = null;
+        if (req.HasFormContentType)
+        {
+            var form = await req.ReadFormAsync();
+            var o = new JsonObject();
+            foreach (var f in form) o[f.Key] = f.Value.ToString();
+            foreach (var upload in form.Files)
+            {
+                using var ms = new MemoryStream();
+                await upload.CopyToAsync(ms);
+                content = ms.ToArray();
+                contentType = upload.ContentType;
+                o["fileName"] = upload.FileName;
+                o["size"] = content.Length;
+            }
+            body = o;
+        }
+        else if (req.ContentLength > 0 || req.Headers.TransferEncoding.Count > 0)
+        {
+            string text = await new StreamReader(req.Body).ReadToEndAsync();
+            if (text.Length > 0)
+            {
+                try { body = JsonNode.Parse(text); } catch (JsonException) { body = JsonValue.Create(text); }
+            }
+        }
+
+        int status = 200;
+        JsonNode reply = null;
+        Item file = null;
+        lock (store)
+        {
+            // resource, sub-collections "resource/{value}/things", the values and the words of the path
+            string coll = segs[0];
+            var values = new List<string>();
+            var words = new List<string>();
+            string lastValue = null;
+            foreach (var s in segs.Skip(1))
+            {
+                bool known = Items(coll).Any(i => Refers(i, s));
+                if (Word.IsMatch(s) && !known)
+                {
+                    if (lastValue != null && s.Length > 3 && s.EndsWith("s", StringComparison.OrdinalIgnoreCase))
+                    {
+                        coll = $"{coll}/{lastValue}/{s}";
+                        values.Remove(lastValue);
+                        lastValue = null;
+                    }
+                    else words.Add(s);
+                }
+                else { values.Add(s); lastValue = s; }
+            }
+            var items = Items(coll);
+            string method = req.Method;
+            string verb = words.LastOrDefault() ?? "";
+
+            if (HttpMethods.IsGet(method) && Regex.IsMatch(verb, "^(Is|Check|Authorize)", RegexOptions.IgnoreCase))
+            {
+                bool any = items.Any(i => values.All(v => Refers(i, v)) && query.All(q => Refers(i, q.Value)));
+                status = 200; reply = JsonValue.Create(any);
+                goto Send;
+            }
+            var named = values.Count == 0 ? new List<Item>() : items.Where(i => values.All(v => Names(i, v))).ToList();
+            if (HttpMethods.IsGet(method))
+            {
+                if (named.Count > 0)
+                {
+                    var it = named[0];
+                    if (it.Content != null && !AcceptsJson(req))
+                    {
+                        file = it;
+                        goto Send;
+                    }
+                    status = 200; reply = it.Data.DeepClone();
+                    goto Send;
+                }
+                var list = items.Where(i => values.All(v => Refers(i, v)) && query.All(q => Refers(i, q.Value))).ToList();
+                if (values.Count > 0 && list.Count == 0 && !verb.StartsWith("Get", StringComparison.OrdinalIgnoreCase))
+                {
+                    status = 404;
+                    goto Send;
+                }
+                int offset = int.TryParse(req.Query["Offset"], out var o) ? o : 0;
+                int limit = int.TryParse(req.Query["Limit"], out var l) ? l : int.MaxValue;
+                var page = new JsonArray(list.Skip(offset).Take(limit).Select(i => i.Data.DeepClone()).ToArray());
+                status = 200; reply = new JsonObject { ["items"] = page, ["totalCount"] = list.Count };
+                goto Send;
+            }
+            if (HttpMethods.IsDelete(method))
+            {
+                var gone = values.Count > 0 ? named : items.Where(i => query.Count > 0 && query.All(q => Refers(i, q.Value))).ToList();
+                if (values.Count > 0 && gone.Count == 0)
+                    gone = items.Where(i => values.All(v => Refers(i, v))).ToList();
+                if (gone.Count == 0) { status = 404; goto Send; }
+                items.RemoveAll(gone.Contains);
+                status = 200; reply = JsonValue.Create(true);
+                goto Send;
+            }
+            // POST, PUT, PATCH
+            Item target = named.FirstOrDefault();
+            if (target == null && body is JsonObject bo && Id(bo) is string bid)
+                target = items.FirstOrDefault(i => Names(i, bid));
+            if (target == null)
+            {
+                target = new Item();
+                items.Add(target);
+                foreach (var v in values) target.Keys.Add(v);
+                foreach (var q in query) target.Refs.Add(q.Value);
+            }
+            if (body is JsonObject obj)
+            {
+                foreach (var p in obj.ToList())
+                    target.Data[p.Key] = p.Value?.DeepClone();
+            }
+            else if (body != null)
+                target.Data["value"] = body.DeepClone();
+            if (Id(target.Data) == null)
+                target.Data["id"] = Guid.NewGuid().ToString();
+            if (content != null) { target.Content = content; target.ContentType = contentType; }
+            reply = target.Data.DeepClone();
+        }
+    Send:
+        ctx.Response.StatusCode = status;
+        if (file != null)
+        {
+            ctx.Response.ContentType = file.ContentType ?? "application/octet-stream";
+            ctx.Response.Headers.ETag = $"\"{file.Data["id"]}\"";
+            await ctx.Response.Body.WriteAsync(file.Content);
+        }
+        else if (status != 404)
+        {
+            ctx.Response.ContentType = "application/json";
+            await ctx.Response.WriteAsync(reply?.ToJsonString() ?? "null");
+        }
+    }
+
+    private List<Item> Items(string coll)
+    {
+        if (!store.TryGetValue(coll, out var list)) store[coll] = list = new List<Item>();
+        return list;
+    }
+
+    private static string Id(JsonObject o)
+    {
+        var p = o.FirstOrDefault(x => x.Key.Equals("id", StringComparison.OrdinalIgnoreCase));
+        string s = p.Value is JsonValue v ? v.ToString() : null;
+        return string.IsNullOrEmpty(s) || s == Guid.Empty.ToString() || s == "0" ? null : s;
+    }
+
+    /// <summary>The item is the one this value names: its id, code, name, number … or a path key it was stored under.</summary>
+    private static bool Names(Item i, string v) =>
+        i.Keys.Contains(v) || i.Data.Any(p => IdentityNames.Contains(p.Key) && Same(p.Value, v));
+
+    /// <summary>The item names or refers to this value anywhere in its top-level fields or nested objects.</summary>
+    private static bool Refers(Item i, string v) =>
+        i.Keys.Contains(v) || i.Refs.Contains(v) || Contains(i.Data, v);
+
+    private static bool Contains(JsonNode n, string v) => n switch
+    {
+        JsonObject o => o.Any(p => Contains(p.Value, v)),
+        JsonArray a => a.Any(x => Contains(x, v)),
+        JsonValue _ => Same(n, v),
+        _ => false
+    };
+
+    private static bool Same(JsonNode n, string v) =>
+        n is JsonValue && string.Equals(n.ToString(), v, StringComparison.OrdinalIgnoreCase);
+
+    private static bool AcceptsJson(HttpRequest r) => r.Headers.Accept.ToString().Contains("json");
+
+    private static Task Json(HttpContext ctx, int status, JsonNode node)
+    {
+        ctx.Response.StatusCode = status;
+        ctx.Response.ContentType = "application/json";
+        return ctx.Response.WriteAsync(node.ToJsonString());
+    }
+}
