@@ -324,9 +324,8 @@ namespace ALTEVO.Core.Persistence.MongoDb
         {
             var searchPrefix = BuildCollectionName(string.Empty, string.Empty, string.Empty);
             // Matches "<app>.<prefix>.<rest>", where the app part contains no dot. The trailing
-            // delimiter is cut from the search prefix. This needs a non-empty
-            // CollectionNamePrefix, because with an empty one Substring gets -1 and throws.
-            var searchRegexStr = @"^[^" + DbContext.CollectionNamePartDelimiter + @"]+\." + searchPrefix.Substring(0, searchPrefix.Length - 1) + @"\..+$";
+            // delimiter is cut from the search prefix; an empty CollectionNamePrefix gives "<app>.<rest>".
+            var searchRegexStr = @"^[^" + DbContext.CollectionNamePartDelimiter + @"]+\." + (searchPrefix.Length == 0 ? "" : searchPrefix.Substring(0, searchPrefix.Length - 1) + @"\.") + @".+$";
             var searchRegex = new Regex(searchRegexStr, RegexOptions.IgnoreCase | RegexOptions.Multiline);
             return GetCollectionNamesByRegex(searchRegex, collectionName =>
             {
@@ -534,11 +533,11 @@ namespace ALTEVO.Core.Persistence.MongoDb
         private IEnumerable<string> YieldCollectionNamePrefixesOfApplications()
         {
             var searchPrefix = BuildCollectionName(string.Empty, string.Empty, string.Empty);
-            var searchRegexStr = @"^[^" + DbContext.CollectionNamePartDelimiter + @"]+\." + searchPrefix.Substring(0, searchPrefix.Length - 1) + @"\..+$";
+            var searchRegexStr = @"^[^" + DbContext.CollectionNamePartDelimiter + @"]+\." + (searchPrefix.Length == 0 ? "" : searchPrefix.Substring(0, searchPrefix.Length - 1) + @"\.") + @".+$";
             var searchRegex = new Regex(searchRegexStr, RegexOptions.IgnoreCase | RegexOptions.Multiline);
             return GetCollectionNamesByRegex(searchRegex, collectionName =>
             {
-                var matchingPartFoundIndex = collectionName.IndexOf(searchPrefix, StringComparison.OrdinalIgnoreCase);
+                var matchingPartFoundIndex = searchPrefix.Length == 0 ? collectionName.IndexOf(DbContext.CollectionNamePartDelimiter) + 1 : collectionName.IndexOf(searchPrefix, StringComparison.OrdinalIgnoreCase);
                 // Returns the text before the dot that comes before the search prefix, so
                 // "App1.Core.Order" gives "App1".
                 return collectionName.Substring(0, matchingPartFoundIndex - 1);

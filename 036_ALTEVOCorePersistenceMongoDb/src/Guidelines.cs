@@ -1,4 +1,3 @@
-using ALTEVO.Core.Domain.Entity;
 using ALTEVO.Core.Paging;
 using MongoDB.Bson;
 using MongoDB.Driver;

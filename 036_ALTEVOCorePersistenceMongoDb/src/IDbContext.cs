@@ -2,7 +2,6 @@ using System.Linq;
 using System.Threading;
 using System.Threading.Tasks;
 using MongoDB.Driver;
-using ALTEVO.Core.Persistence.MongoDb.GeneratedId;
 using ALTEVO.Core.Persistence.MongoDb.Audit;
 using ALTEVO.Core.Paging;
 using ALTEVO.Core.Persistence.MongoDb.Extensions;
@@ -11,7 +10,6 @@ using ALTEVO.Core.Persistence.MongoDb.Options;
 using System;
 using System.Collections.Generic;
 using System.Reflection.Metadata.Ecma335;
-using ALTEVO.Core.Persistence.MongoDb.Metadata;
 
 namespace ALTEVO.Core.Persistence.MongoDb
 {

@@ -65,7 +65,7 @@ public class MongoPagedRepository<T> : MongoRepository<T>, IPagedRepository<T> w
 		{
 			// Assigns a new identifier to each item before the batch insert, so any identifiers
 			// the items already held are replaced.
-			l.SequenceId = l.SequenceId = ObjectId.GenerateNewId();
+			l.SequenceId = ObjectId.GenerateNewId();
 		}
 
 		// The same sequence is enumerated again here, so it has to yield the same item objects

@@ -67,7 +67,7 @@ public class MongoPolymorphicRepository<T> : MongoPagedRepository<T> where T : c
 
 		foreach (var l in items)
 		{
-			l.SequenceId = l.SequenceId = ObjectId.GenerateNewId();
+			l.SequenceId = ObjectId.GenerateNewId();
 		}
 
 		if (DbContext.IsAuditSupported && DbContext.AuditProvider.IsEntityAuditEnabled<T>())

@@ -1,7 +1,6 @@
 using MongoDB.Bson;
 using MongoDB.Driver;
 using MongoDB.Driver.Linq;
-using ALTEVO.Core.Persistence.Abstractions;
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -11,7 +10,6 @@ using System.Threading.Tasks;
 using MongoDB.Bson.Serialization;
 using MongoDB.Bson.Serialization.Conventions;
 using ALTEVO.Core.Paging.Contracts;
-using ALTEVO.Core.Persistence.MongoDb.Migration.Schema;
 using ALTEVO.Core.Domain;
 
 namespace ALTEVO.Core.Persistence.MongoDb

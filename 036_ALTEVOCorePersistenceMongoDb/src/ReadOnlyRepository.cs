@@ -1,7 +1,6 @@
 using MongoDB.Driver;
 using MongoDB.Driver.Linq;
 using ALTEVO.Core.Paging.Contracts;
-using ALTEVO.Core.Persistence.Abstractions;
 using System;
 using System.Linq;
 using System.Linq.Expressions;

@@ -8,7 +8,7 @@ namespace ALTEVO.Core.Persistence.MongoDb.Audit;
 /// Kept as a warning rather than an error so existing callers still compile.
 /// </summary>
 [Obsolete($"{nameof(AuditProvider)} is obsolete and should not be used. " +
-    $"Use class {nameof(AuditProvider2)} instead.", error: false)]
+    $"Use class AuditProvider2 instead.", error: false)]
 public class AuditProvider : AuditProviderBase
 {
     public AuditProvider(IDbContext dbContext, IServiceProvider serviceProvider)

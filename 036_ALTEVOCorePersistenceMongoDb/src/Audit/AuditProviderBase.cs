@@ -1,8 +1,6 @@
 using ALTEVO.Core.Domain;
-using ALTEVO.Core.Persistence.Abstractions.Audit;
 using ALTEVO.Core.Persistence.Audit;
 using ALTEVO.Core.Persistence.Audit.Exceptions;
-using ALTEVO.Core.Persistence.MongoDB.Audit;
 using MongoDB.Bson;
 using MongoDB.Bson.Serialization;
 using MongoDB.Driver;
@@ -215,7 +213,7 @@ public abstract class AuditProviderBase : IAuditProvider
         return await DbContext.WithTransactionAsync(async(xSession, cancellationToken) =>
         {
             // the inaudit scope return will be used only here
-            var result = await inAuditScope(xSession, ct);
+            var result = await inAuditScope(xSession, cancellationToken);
 
             // and for all replaced items we add the a new entry in the audit history
             var collection = DbContext.GetCollection<TEntity>();
@@ -255,7 +253,7 @@ public abstract class AuditProviderBase : IAuditProvider
         return await DbContext.WithTransactionAsync(async (xSession, cancellationToken) =>
         {
             // the inaudit scope return will be used only here
-            var result = await inAuditScope(xSession, ct);
+            var result = await inAuditScope(xSession, cancellationToken);
 
             // and for all replaced items we add the a new entry in the audit history
             var collection = DbContext.GetCollection<TEntity>();

@@ -1,5 +1,4 @@
 using ALTEVO.Core.Persistence.MongoDb.Audit;
-using ALTEVO.Core.Persistence.MongoDb.GeneratedId;
 using ALTEVO.Core.Persistence.MongoDb.Migrations;
 using ALTEVO.Core.Persistence.MongoDb.Options;
 using Microsoft.Extensions.DependencyInjection;

@@ -7,6 +7,6 @@ namespace ALTEVO.Core.Persistence.MongoDb.Telemetry
         /// <summary>
         /// A single listener named "MongoDB", created on first use and shared by every subscriber.
         /// </summary>
-        internal static readonly SharpCompress.Lazy<System.Diagnostics.DiagnosticListener> Default = new SharpCompress.Lazy<System.Diagnostics.DiagnosticListener>(() => new System.Diagnostics.DiagnosticListener(DefaultListenerName));
+        internal static readonly System.Lazy<System.Diagnostics.DiagnosticListener> Default = new System.Lazy<System.Diagnostics.DiagnosticListener>(() => new System.Diagnostics.DiagnosticListener(DefaultListenerName));
     }
 }
