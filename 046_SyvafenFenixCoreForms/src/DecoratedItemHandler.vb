@@ -79,7 +79,7 @@ Friend Class DecoratedItemHandler(Of T)
         Return _itemHandler.BuildSubitemColumnText(subItemColumnIndex)
     End Function
 
-    Public ReadOnly Property Commands() As ListItemCommandCollection
+    Public ReadOnly Property Commands() As ListItemCommandCollection Implements IDifferenceViewItemHandler(Of T).Commands
         Get
             Return _itemHandler.Commands
         End Get
@@ -114,7 +114,7 @@ Friend Class DecoratedItemHandler(Of T)
         Me.New(itemHandler, DifferenceStatusForeColor.EmptySpace)
     End Sub
 
-    Public ReadOnly Property Item() As T
+    Public ReadOnly Property Item() As T Implements IDifferenceViewItemHandler(Of T).Item
         Get
             Return _itemHandler.Item
         End Get

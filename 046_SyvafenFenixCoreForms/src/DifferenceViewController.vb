@@ -237,7 +237,7 @@ Public Class DifferenceViewController(Of T)
                 buildSpanAddDestination(span)
             Case DifferenceSpanStatus.DeleteDestination
                 buildSpanDeleteDestination(span)
-            Case DifferenceSpanStatus.BothSides
+            Case DifferenceSpanStatus.NoChange
                 buildSpanBothSides(span)
             Case Else
                 Throw New UnexpectedValueException(span.Status, "span.Status")
@@ -483,10 +483,10 @@ Public Class DifferenceViewController(Of T)
         ' Two separate handlers are created because each side of the row keeps its own handler
         ' in Tag.
         Dim newSourceHandler As DecoratedItemHandler(Of T) = createHandler(currentSourceHandler.Item,
-                                                                    DifferenceSpanStatus.BothSides)
+                                                                    DifferenceSpanStatus.NoChange)
 
         Dim newHandler As DecoratedItemHandler(Of T) = _
-            createHandler(currentSourceHandler.Item, DifferenceSpanStatus.BothSides)
+            createHandler(currentSourceHandler.Item, DifferenceSpanStatus.NoChange)
 
         ' The collection changes before the rows are redecorated, so a failure while
         ' decorating leaves it already changed.

@@ -55,7 +55,7 @@ Public Class DomainGroupSelectionControl
         RaiseEvent ApplyFilterRequested(Me, New EventArgs)
     End Sub
 
-    Private Sub UxSelectedGroupNameList_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles UxSelectedGroupNameList.TextChanged
+    Private Sub UxSelectedGroupNameList_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles UxSelectedGroupNameList.TextChanged, UxSelectedGroupNameList.SelectedIndexChanged
         ' This is raised on every text change of the combo, including when a refill clears the
         ' selection.
         RaiseEvent SelectedGroupNameChanged(Me, New SelectedDomainGroupNameChangedEventArgs(UxSelectedGroupNameList.Text))

@@ -29,7 +29,7 @@ Public Class DomainGroupSelectionController
         Else
             Throw New ArgumentNullException("view")
         End If
-        _defaultGroupNameFilter = DefaultGroupNameFilter
+        _defaultGroupNameFilter = groupNameFilter
     End Sub
 
     Public ReadOnly Property SelectedDomainGroupName() As String

@@ -13,7 +13,7 @@ Public Class EmptyDifferenceViewItemHandler(Of T)
         Return String.Empty
     End Function
 
-    Public ReadOnly Property Commands() As ListItemCommandCollection
+    Public ReadOnly Property Commands() As ListItemCommandCollection Implements IDifferenceViewItemHandler(Of T).Commands
         Get
             ' A new empty collection is returned on each read, so anything added to it is
             ' lost.
@@ -21,7 +21,7 @@ Public Class EmptyDifferenceViewItemHandler(Of T)
         End Get
     End Property
 
-    Public ReadOnly Property Item() As T
+    Public ReadOnly Property Item() As T Implements IDifferenceViewItemHandler(Of T).Item
         Get
             ' This gives the default of T: Nothing for reference types and the zero value for
             ' value types.

@@ -90,13 +90,13 @@ Friend Class ListItemCommand(Of T)
             End If
 
             ' Any result other than Succeed leaves both lists and collections unchanged.
-            If result.Result = CommandResult.ExecutionResult.Succeed Then
+            If result.Result = CommandResult.ExecutionResult.Success Then
                 _listItemCommand.Execute(listIndex)
             End If
         Else
             ' A declined confirmation skips the custom command entirely and reports
             ' CancelByUser.
-            result = New CommandResult(CommandResult.ExecutionResult.CancelByUser)
+            result = New CommandResult(CommandResult.ExecutionResult.Canceled)
         End If
 
         Return result

@@ -14,7 +14,7 @@ Public Class ListItemContextMenuCommandExecutor
         Dim result As CommandResult = _command.Execute(_listItem.Index)
 
         ' Only a Failed result shows a message; every other result ends silently.
-        If result.Result = CommandResult.ExecutionResult.Failed Then
+        If result.Result = CommandResult.ExecutionResult.Failure Then
 
             Dim message As String = My.Resources.Resources.CommandFailureMessage
             ' In the format string, placeholder 0 takes the command name and placeholder 1

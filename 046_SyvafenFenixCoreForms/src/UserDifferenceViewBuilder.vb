@@ -48,9 +48,9 @@ Public Class UserDifferenceViewBuilder
         ' Only Added and Deleted handlers receive the controller. NoChange items get a handler
         ' that carries no command.
         Select Case status
-            Case DifferenceSpanStatus.Added
+            Case DifferenceSpanStatus.AddDestination
                 result = New AddUserDiffViewHandler(item, _userPersistor, controller)
-            Case DifferenceSpanStatus.Deleted
+            Case DifferenceSpanStatus.DeleteDestination
                 result = New DeleteUserDiffViewHandler(item, _userPersistor, controller)
             Case DifferenceSpanStatus.NoChange
                 result = New NoChangeUserDiffViewHandler(item, _userPersistor)
