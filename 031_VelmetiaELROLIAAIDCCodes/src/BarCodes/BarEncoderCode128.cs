@@ -421,7 +421,7 @@ namespace Velmetia.ELROLIA.AIDCCodes.BarCodes
             this.StoreItemToBuffer(currSet, END, null);
 
             // Pokud se kreslí lidsky čitelný text kódu, přidá se do popisku:
-            if (DrawLabel) this.AddTextToLabel(content, xOffsetLeft: 30, yOffsetTop: 6, yOffsetBottom: 6, xOffsetRight: 6);
+            if (DrawLabel) this.AddTextToLabel(content, 30, 6, 6, 6);
             // The bottom margin is 6 when a label is drawn and 4 when it is not.
             int expandLabelBottom = (DrawLabel ? 6 : 4);
 

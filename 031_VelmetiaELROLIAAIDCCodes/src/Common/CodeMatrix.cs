@@ -883,7 +883,7 @@ namespace Velmetia.ELROLIA.AIDCCodes.Common
         /// <returns></returns>
         public Bitmap ToBitmap(Size size, float resolutionDPI, Color grayColor, Color whiteColor, Color blackColor, Color labelColor, bool labelVisible, CodeOrientation orientation)
         {
-            var properties = new Common.CodeProperties() { ImageWidth = size.Width, ImageHeight = size.Height, GrayColor = grayColor, WhiteColor = whiteColor, BlackColor = blackColor, LabelColor = labelColor, LabelVisible = labelVisible, Orientation = orientation };
+            var properties = new CodeProperties() { ImageWidth = size.Width, ImageHeight = size.Height, GrayColor = grayColor, WhiteColor = whiteColor, BlackColor = blackColor, LabelColor = labelColor, LabelVisible = labelVisible, Orientation = orientation };
             return this._ToBitmap(properties);
         }
         /// <summary>

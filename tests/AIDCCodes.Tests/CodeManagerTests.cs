@@ -1,0 +1,79 @@
+using System;
+using System.Drawing;
+using System.IO;
+using Velmetia.ELROLIA.AIDCCodes;
+using Velmetia.ELROLIA.AIDCCodes.CodeSettings;
+using Velmetia.ELROLIA.AIDCCodes.QrCode;
+using Xunit;
+using ZXing;
+
+public class CodeManagerTests
+{
+    static Result Read(Bitmap bitmap, BarcodeFormat format)
+    {
+        var reader = new BarcodeReader { Options = { PossibleFormats = new[] { format }, TryHarder = true } };
+        return reader.Decode(bitmap);
+    }
+
+    [Fact]
+    public void QrCodeReadsBack()
+    {
+        string content = "https://example.com/faktura/2024-001";
+        using (var bitmap = CodeManager.EncodeToBitmap(content, 4, "QrCode"))
+            Assert.Equal(content, Read(bitmap, BarcodeFormat.QR_CODE)?.Text);
+    }
+
+    [Fact]
+    public void QrCodeReadsBackAcrossVersionsAndLevels()
+    {
+        // Lengths that need versions from 1 up to beyond 7 (with version information), at every level.
+        foreach (ErrorCorrectionLevel level in Enum.GetValues(typeof(ErrorCorrectionLevel)))
+            foreach (int length in new[] { 5, 40, 120, 300 })
+            {
+                string content = "AB" + new string('7', length) + "xyz";
+                using (var bitmap = CodeManager.EncodeToBitmap(content, 3, (CodeType)CodeType.QrCode, new QrCodeSetting { ErrorLevel = level }))
+                    Assert.Equal(content, Read(bitmap, BarcodeFormat.QR_CODE)?.Text);
+            }
+    }
+
+    [Fact]
+    public void QrCodeCarriesCzechText()
+    {
+        string content = "Příliš žluťoučký kůň";
+        using (var bitmap = CodeManager.EncodeToBitmap(content, 4, "QrCode"))
+            Assert.Equal(content, Read(bitmap, BarcodeFormat.QR_CODE)?.Text);
+    }
+
+    [Fact]
+    public void Code128ReadsBack()
+    {
+        using (var bitmap = CodeManager.EncodeToBitmap("FENIX-2024-001", 3, "Code128"))
+            Assert.Equal("FENIX-2024-001", Read(bitmap, BarcodeFormat.CODE_128)?.Text);
+    }
+
+    [Fact]
+    public void Pdf417ReadsBack()
+    {
+        string content = "Faktura 2024-001, castka 1234.50 CZK";
+        using (var bitmap = CodeManager.EncodeToBitmap(content, 3, "Pdf417"))
+            Assert.Equal(content, Read(bitmap, BarcodeFormat.PDF_417)?.Text);
+    }
+
+    [Fact]
+    public void EncodeToFileWritesTheImageAndReportsAMissingTarget()
+    {
+        string file = Path.Combine(Path.GetTempPath(), "AIDCCodesTests" + Guid.NewGuid().ToString("N") + ".png");
+        Assert.True(string.IsNullOrEmpty(CodeManager.EncodeToFile("8591234567893", "EAN13", 3, file)));
+        using (var bitmap = new Bitmap(file))
+            Assert.Equal("8591234567893", Read(bitmap, BarcodeFormat.EAN_13)?.Text);
+        File.Delete(file);
+        Assert.False(string.IsNullOrEmpty(CodeManager.EncodeToFile("8591234567893", "EAN13", 3, "")));
+    }
+
+    [Fact]
+    public void SpdPaymentEndsWithItsCrc32()
+    {
+        var spd = new QrMessageCzBankSpdCommon { AccountIBAN = "CZ5855000000001265098001", Amount = 480.5m, CurrencyCode = "CZK", UseCrc32 = true };
+        Assert.Equal("SPD*1.0*ACC:CZ5855000000001265098001*AM:480.50*CC:CZK*CRC32:94903D76", spd.QrContent);
+    }
+}
