@@ -24,6 +24,7 @@ if ! mariadb-admin --no-defaults --socket="$sock" -uroot ping >/dev/null 2>&1; t
         mariadb-admin --no-defaults --socket="$sock" -uroot ping >/dev/null 2>&1 && break
         sleep 1
     done
+    mariadb-admin --no-defaults --socket="$sock" -uroot ping >/dev/null 2>&1 || { tail -20 "$data/mariadbd.log"; exit 1; }
 fi
 sql() { mariadb --no-defaults --socket="$sock" -uroot "$@"; }
 sql -e "CREATE DATABASE IF NOT EXISTS fenix;
