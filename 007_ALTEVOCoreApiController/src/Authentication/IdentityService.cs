@@ -53,6 +53,7 @@ public class IdentityService : IIdentityService, IIdentityOrganizationService
         }
 
         Client.DefaultRequestHeaders.Authorization = new AuthenticationHeaderValue("Bearer", originAccessToken);
+        Client.DefaultRequestHeaders.AcceptLanguage.Clear();
         Client.DefaultRequestHeaders.AcceptLanguage.Add(new StringWithQualityHeaderValue(impersonationRequest.OriginRuntimeContext.Localization.LanguageCode));
 
         TokenRequest requestBody = new TokenRequest();
@@ -102,7 +103,7 @@ public class IdentityService : IIdentityService, IIdentityOrganizationService
         Client.DefaultRequestHeaders.Authorization = authHeader;
 
         var content = new StringContent(JsonConvert.SerializeObject(requirements), Encoding.UTF8, "application/json");
-        var responseMessage = await Client.GetAsync("api/v1/userOrganizations");
+        var responseMessage = await Client.GetAsync("api/v1/userOrganizations", ct);
 
         responseMessage.EnsureSuccessStatusCode();
 

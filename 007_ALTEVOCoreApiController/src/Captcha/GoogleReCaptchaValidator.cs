@@ -42,7 +42,7 @@ namespace ALTEVO.Core.ApiController.Captcha
         public async Task<bool> IsCaptchaPassedAsync(string token)
         {
             dynamic response = await GetCaptchaResultDataAsync(token);
-            return response.success == "true";
+            return response.success == true;
         }
 
         public virtual async Task<bool> ValidateUserScoreAsync(string token, string action)
