@@ -149,10 +149,20 @@ public sealed class AltevoServer : IAsyncDisposable
             string method = req.Method;
             string verb = words.LastOrDefault() ?? "";
 
-            if (HttpMethods.IsGet(method) && Regex.IsMatch(verb, "^(Is|Check|Authorize)", RegexOptions.IgnoreCase))
+            if (Regex.IsMatch(verb, "^(Is|Check|Authorize)", RegexOptions.IgnoreCase) && (HttpMethods.IsGet(method) || HttpMethods.IsPost(method)))
             {
-                bool any = items.Any(i => values.All(v => Refers(i, v)) && query.All(q => Refers(i, q.Value)));
-                status = 200; reply = JsonValue.Create(any);
+                // a check: do stored items refer to everything the request names? The authorization
+                // routes look through every resource (role assignments, role authorizations …) and
+                // answer with an authorization result, 403 for a refused Authorize…; the others with true/false.
+                var asked = values.Concat(query.Values).ToList();
+                if (body is JsonObject bq)
+                    asked.AddRange(bq.Where(p => p.Value is JsonValue).Select(p => p.Value.ToString()));
+                bool authorization = segs[0].Equals("Authorization", StringComparison.OrdinalIgnoreCase);
+                var pool = authorization ? store.Where(s => !s.Key.Equals(segs[0], StringComparison.OrdinalIgnoreCase)).SelectMany(s => s.Value) : items;
+                bool any = pool.Any(i => asked.All(v => Refers(i, v)));
+                if (!authorization) { reply = JsonValue.Create(any); goto Send; }
+                status = any || !verb.StartsWith("Authorize", StringComparison.OrdinalIgnoreCase) ? 200 : 403;
+                reply = new JsonObject { ["accessGranted"] = any, ["reason"] = any ? "granted" : "no stored assignment names " + string.Join(", ", asked) };
                 goto Send;
             }
             var named = values.Count == 0 ? new List<Item>() : items.Where(i => values.All(v => Names(i, v))).ToList();
@@ -222,7 +232,7 @@ public sealed class AltevoServer : IAsyncDisposable
             ctx.Response.Headers.ETag = $"\"{file.Data["id"]}\"";
             await ctx.Response.Body.WriteAsync(file.Content);
         }
-        else if (status != 404)
+        else if (reply != null)
         {
             ctx.Response.ContentType = "application/json";
             await ctx.Response.WriteAsync(reply?.ToJsonString() ?? "null");
