@@ -1,0 +1,127 @@
+using System.ComponentModel.DataAnnotations.Schema;
+using System.Security.Claims;
+using ALTEVO.Core.Domain;
+using ALTEVO.Core.Paging.Contracts.Filters;
+using ALTEVO.Core.Persistence.Annotations;
+using ALTEVO.Core.Persistence.MongoDb;
+using ALTEVO.Core.Persistence.MongoDb.Extensions;
+using ALTEVO.Core.Persistence.MongoDb.Migrations;
+using ALTEVO.Core.Persistence.MongoDb.Options;
+using ALTEVO.Core.Persistence.Pagination;
+using Microsoft.Extensions.DependencyInjection;
+using MongoDB.Driver;
+using Xunit;
+
+[Table("notes")]
+public class Note : IEntity<string>
+{
+    public string Id { get; set; }
+    public string Text { get; set; }
+}
+
+public class Line : IPaginable
+{
+    public string Id { get; set; }
+    public object SequenceId { get; set; }
+    public int No { get; set; }
+}
+
+[AuditableEntity]
+public class Invoice : IEntity<string>
+{
+    public string Id { get; set; }
+    public decimal Amount { get; set; }
+}
+
+public class SeedNotes : IDataSeedMigration<IDbContext>
+{
+    public static int Runs;
+    public string Code => "seed-notes";
+    public DateTime Position => new(2024, 1, 1);
+    public Task ExecuteDataSeedMigrationAsync(IServiceProvider provider, IDbContext dbContext, ClaimsPrincipal user, CancellationToken ct = default)
+    {
+        Runs++;
+        return dbContext.GetCollection<Note>().InsertOneAsync(new Note { Id = "seed", Text = "first" }, cancellationToken: ct);
+    }
+}
+
+public class PersistenceMongoDbTests : IClassFixture<MongoHost>
+{
+    private readonly MongoHost _mongo;
+    public PersistenceMongoDbTests(MongoHost mongo) => _mongo = mongo;
+
+    [Fact]
+    public async Task Repository_stores_finds_by_id_regardless_of_case_and_deletes()
+    {
+        var sp = _mongo.Services("crud", "Core").AddScoped<MongoRepository<Note, string>>().BuildServiceProvider();
+        var repo = sp.GetRequiredService<MongoRepository<Note, string>>();
+        await repo.AddAsync(new Note { Id = "AB.1", Text = "hello" });
+        repo.Add(new Note { Id = "ab.12", Text = "other" });
+
+        Assert.Equal("hello", repo.GetById("ab.1").Text);
+        Assert.Equal(new[] { "ab.12" }, repo.Get(n => n.Text == "other").Select(n => n.Id).ToArray());
+        Assert.True(await repo.UpdateAsync(new Note { Id = "AB.1", Text = "changed" }));
+        Assert.Equal("changed", repo.GetById("AB.1").Text);
+        Assert.True(repo.Delete("ab.1"));
+        Assert.Null(repo.GetById("AB.1"));
+        Assert.Contains("Core.notes", sp.GetRequiredService<IDbContext>().GetCollectionNames(true));
+    }
+
+    [Fact]
+    public async Task Paged_repository_pages_forward_and_back_from_a_cursor()
+    {
+        var sp = _mongo.Services("paging").AddScoped<MongoPagedRepository<Line>>().BuildServiceProvider();
+        var repo = sp.GetRequiredService<MongoPagedRepository<Line>>();
+        repo.AddMany(Enumerable.Range(1, 10).Select(i => new Line { Id = $"l{i}", No = i }).ToList());
+        var all = repo.GetAll().ToList().OrderBy(l => l.No).ToList();
+
+        var next = await repo.FindPagedAsync(null, new SequentialPagingFilter { LastRecordId = all[4].SequenceId.ToString(), PageSize = 2 });
+        Assert.Equal(10, next.TotalCount);
+        Assert.Equal(new[] { 7, 6 }, next.Items.Select(l => l.No));
+        var previous = await repo.FindPagedAsync(l => l.No > 1, new SequentialPagingFilter { LastRecordId = all[4].SequenceId.ToString(), PageSize = 2, Direction = PagingDirection.Previous });
+        Assert.Equal(9, previous.TotalCount);
+        Assert.Equal(new[] { 4, 3 }, previous.Items.Select(l => l.No));
+    }
+
+    [Fact]
+    public async Task Audited_entities_leave_their_history()
+    {
+        var services = _mongo.Services("audit").AddScoped<MongoRepository<Invoice, string>>();
+        services.AddMongoDbAudit();
+        var sp = services.BuildServiceProvider();
+        var repo = sp.GetRequiredService<MongoRepository<Invoice, string>>();
+        repo.Add(new Invoice { Id = "i1", Amount = 10 });
+        repo.Update(new Invoice { Id = "i1", Amount = 12 });
+
+        var history = sp.GetRequiredService<IDbContext>().AuditProvider.GetHistory<Invoice>().ToList();
+        Assert.Equal(2, history.Count);
+        Assert.Contains("Invoice_hist", sp.GetRequiredService<IDbContext>().GetCollectionNames());
+    }
+
+    [Fact]
+    public async Task Migrations_run_once_and_are_recorded()
+    {
+        var services = _mongo.Services("migrations");
+        services.AddMongoDbMigration().AddMasterDataSeedMigration<SeedNotes>();
+        var sp = services.BuildServiceProvider();
+        var options = new MongoDbConnectionOptions(_mongo.ConnectionString, null, null, "migrations");
+        var processor = sp.GetRequiredService<IDbMigrationProcessor>();
+
+        await processor.ExecuteMigrationsAsync(sp, options, new ClaimsPrincipal(), default);
+        await processor.ExecuteMigrationsAsync(sp, options, new ClaimsPrincipal(), default);
+
+        var db = sp.GetRequiredService<IDbContext>();
+        Assert.Equal(1, SeedNotes.Runs);
+        Assert.True((await db.GetCollection<MigrationHistoryItem>().Find(h => h.Code == "seed-notes").SingleAsync()).IsSuccess);
+        Assert.Equal("first", db.GetCollection<Note>().Find(n => n.Id == "seed").Single().Text);
+    }
+
+    [Fact]
+    public async Task Application_collection_prefixes_are_found_without_a_collection_prefix()
+    {
+        var db = _mongo.Services("apps").BuildServiceProvider().GetRequiredService<IDbContext>();
+        db.GetCollection<Note>().InsertOne(new Note { Id = "1" });
+        await db.CreateCollectionByNameAsync("App1.Orders");
+        Assert.Equal(new[] { "App1" }, db.GetCollectionNamePrefixesOfApplications());
+    }
+}
