@@ -11,7 +11,7 @@ namespace Syvafen.Fenix.Security.COM
     [ComVisible(true)]
     [Guid("696EAA85-6511-4A05-BA98-C0E9E4826AAA")]
     [ClassInterface(ClassInterfaceType.None)]
-    internal class EmergencyResetRequest : IEmergencyResetRequest
+    public class EmergencyResetRequest : IEmergencyResetRequest
     {
         private Syvafen.Fenix.Security.EmergencyResetRequest emergencyResetRequest;
 
