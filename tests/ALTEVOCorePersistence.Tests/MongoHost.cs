@@ -19,7 +19,17 @@ public sealed class MongoHost : IDisposable
 
     public IServiceCollection Services(string database, string collectionPrefix = null)
     {
-        var configuration = new ConfigurationBuilder().AddInMemoryCollection(new Dictionary<string, string>
+        var configuration = Configuration(database, collectionPrefix);
+        var services = new ServiceCollection().AddLogging().AddMemoryCache().AddSingleton(configuration);
+        services.Configure<MongoDbConnectionOptions>(configuration.GetSection("MongoDbConnectionOptions"));
+        services.AddMongoDbApplicationInfo();
+        services.AddScoped<IDbContext, DbContext>();
+        return services;
+    }
+
+    public IConfiguration Configuration(string database, string collectionPrefix = null)
+    {
+        return new ConfigurationBuilder().AddInMemoryCollection(new Dictionary<string, string>
         {
             ["MongoDbConnectionOptions:ConnectionString"] = ConnectionString,
             ["MongoDbConnectionOptions:DatabaseName"] = database,
@@ -27,11 +37,6 @@ public sealed class MongoHost : IDisposable
             ["MasterConnectionOptions:ConnectionString"] = ConnectionString,
             ["MasterConnectionOptions:DatabaseName"] = database,
         }).Build();
-        var services = new ServiceCollection().AddLogging().AddMemoryCache().AddSingleton<IConfiguration>(configuration);
-        services.Configure<MongoDbConnectionOptions>(configuration.GetSection("MongoDbConnectionOptions"));
-        services.AddMongoDbApplicationInfo();
-        services.AddScoped<IDbContext, DbContext>();
-        return services;
     }
 
     public void Dispose() => _server.Stop();
