@@ -1,4 +1,5 @@
 Imports Microsoft.Win32
+Imports Syvafen.Fenix.PDFmaker.Registr
 
 Public Class frmKonfigurace
 
