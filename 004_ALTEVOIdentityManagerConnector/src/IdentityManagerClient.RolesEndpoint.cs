@@ -42,7 +42,7 @@ public partial class IdentityManagerClient : IIdentityManagerClientRolesEndpoint
         // Kind is sent as "kind", lower case, while the other arguments keep their casing. A null
         // filter still sends every flag with its default: Kind Any, and both booleans false.
         request = (await AddAuthenticationAndHeaders(Client.GetAsync(resource), ct))
-            .WithArgument("Kind".ToLower(), filter?.Kind ?? RoleMemberFilterKind.Any)
+            .WithArgument("Kind".ToLower(), filter?.Kind ?? RoleMemberFilterKind.All)
             .WithArgument("IncludeIndirectAccounts", filter?.IncludeIndirectAccounts ?? false)
             .WithArgument("OnlySelectedOrganizationMembers", filter?.OnlySelectedOrganizationMembers ?? false)
             .WithOptions(false)
@@ -82,7 +82,7 @@ public partial class IdentityManagerClient : IIdentityManagerClientRolesEndpoint
         resource = $"{ApiVersionPrefix}/Roles/{Uri.EscapeDataString(role.Id)}/Members";
         Logger.LogDebug("Retrieving data from {Url}", CombineUri(resource));
         request = (await AddAuthenticationAndHeaders(Client.GetAsync(resource), ct))
-            .WithArgument("Kind".ToLower(), filter?.Kind ?? RoleMemberFilterKind.Any)
+            .WithArgument("Kind".ToLower(), filter?.Kind ?? RoleMemberFilterKind.All)
             .WithArgument("IncludeIndirectAccounts", filter?.IncludeIndirectAccounts ?? false)
             .WithArgument("OnlySelectedOrganizationMembers", filter?.OnlySelectedOrganizationMembers ?? false)
             .WithOptions(false)

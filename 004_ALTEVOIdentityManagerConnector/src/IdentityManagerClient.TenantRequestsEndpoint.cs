@@ -23,7 +23,7 @@ public partial class IdentityManagerClient : IIdentityManagerClientTenantRequest
         var resource = $"{ApiVersionPrefix}/TenantRequests/{Uri.EscapeDataString(id)}/ExecutionPlan/{Uri.EscapeDataString(planItemCode)}/Update";
         Logger.LogDebug("Update item status to {Url}", CombineUri(resource));
 
-        var request = (await AddAuthenticationAndHeaders(Client.PatchAsync(resource, new TenantRequestExecuteItemModelUpdate { Status = TenantRequestStatus.InProgress, LogMessage = message }), ct))
+        var request = (await AddAuthenticationAndHeaders(Client.PatchAsync(resource, new TenantRequestExecuteItemModelUpdate { Status = TenantRequestStatus.Running, LogMessage = message }), ct))
             .WithCancellationToken(ct);
 
         var response = await request.AsResponse();
@@ -50,7 +50,7 @@ public partial class IdentityManagerClient : IIdentityManagerClientTenantRequest
 
         // A null exception throws NullReferenceException here, after the request has started to be
         // built.
-        var request = (await AddAuthenticationAndHeaders(Client.PatchAsync(resource, new TenantRequestExecuteItemModelUpdate { Status = TenantRequestStatus.InProgress, ExceptionMessage = exception.Message, ExceptionDetailMessage = exception.ToString() }), ct))
+        var request = (await AddAuthenticationAndHeaders(Client.PatchAsync(resource, new TenantRequestExecuteItemModelUpdate { Status = TenantRequestStatus.Running, ExceptionMessage = exception.Message, ExceptionDetailMessage = exception.ToString() }), ct))
             .WithCancellationToken(ct);
 
         var response = await request.AsResponse();
@@ -74,7 +74,7 @@ public partial class IdentityManagerClient : IIdentityManagerClientTenantRequest
         var resource = $"{ApiVersionPrefix}/TenantRequests/{Uri.EscapeDataString(id)}/ExecutionPlan/{Uri.EscapeDataString(planItemCode)}/Update";
         Logger.LogDebug("Update item status to {Url}", CombineUri(resource));
 
-        var request = (await AddAuthenticationAndHeaders(Client.PatchAsync(resource, new TenantRequestExecuteItemModelUpdate { Status = success ? TenantRequestStatus.Succeeded : TenantRequestStatus.Failed}), ct))
+        var request = (await AddAuthenticationAndHeaders(Client.PatchAsync(resource, new TenantRequestExecuteItemModelUpdate { Status = success ? TenantRequestStatus.Completed : TenantRequestStatus.Failed}), ct))
             .WithCancellationToken(ct);
 
         var response = await request.AsResponse();

@@ -11,7 +11,6 @@ using ALTEVO.Core.Paging.Contracts.Filters;
 using ALTEVO.SubjectManager.Connector.Options;
 using ALTEVO.SubjectManager.Contracts.Filters;
 using ALTEVO.SubjectManager.Contracts.Model;
-using ALTEVO.SubjectManager.Contracts.Queries;
 using Microsoft.Extensions.Logging;
 using Pathoschild.Http.Client;
 

@@ -2,7 +2,6 @@ using ALTEVO.Core.ApiConnector;
 using ALTEVO.Core.Multitenancy.Contracts;
 using ALTEVO.Core.Paging.Contracts;
 using ALTEVO.Core.Paging.Contracts.Filters;
-using ALTEVO.SubjectManager.Connector.HealthChecks;
 using ALTEVO.SubjectManager.Connector.Options;
 using ALTEVO.SubjectManager.Contracts.Model;
 using Microsoft.Extensions.Logging;

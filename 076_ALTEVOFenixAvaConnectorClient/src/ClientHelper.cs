@@ -34,22 +34,22 @@ namespace ALTEVO.FenixAvaConnector.Client
         public static IRequest WithBaseEntityFilter(this IRequest request, BaseEntityFilter baseEntityFilter)
         {
             // Each flag is sent only when set; a null filter adds nothing.
-            if (baseEntityFilter is not null && baseEntityFilter.Unreleased is not null)
+            if (baseEntityFilter is not null)
             {
                 request = request.WithArgument(nameof(baseEntityFilter.Unreleased), baseEntityFilter.Unreleased);
             }
 
-            if (baseEntityFilter is not null && baseEntityFilter.Released is not null)
+            if (baseEntityFilter is not null)
             {
                 request = request.WithArgument(nameof(baseEntityFilter.Released), baseEntityFilter.Released);
             }
 
-            if (baseEntityFilter is not null && baseEntityFilter.Undeleted is not null)
+            if (baseEntityFilter is not null)
             {
                 request = request.WithArgument(nameof(baseEntityFilter.Undeleted), baseEntityFilter.Undeleted);
             }
 
-            if (baseEntityFilter is not null && baseEntityFilter.Deleted is not null)
+            if (baseEntityFilter is not null)
             {
                 request = request.WithArgument(nameof(baseEntityFilter.Deleted), baseEntityFilter.Deleted);
             }

@@ -17,7 +17,7 @@ using Pathoschild.Http.Client;
 namespace ALTEVO.FenixAvaConnector.Client
 {
 	/// <inheritdoc cref="IFenixAvaConnectorClient"/>
-	public class FenixAvaConnectorClient : SecuredApiClientBase<FenixAvaConnectorClientOptions, IConnectorTokenProvider>, IFenixAvaConnectorClient
+	public partial class FenixAvaConnectorClient : SecuredApiClientBase<FenixAvaConnectorClientOptions, IConnectorTokenProvider>, IFenixAvaConnectorClient
 	{
 		/// <summary>
 		/// Prefixed to every resource path in this class; changing it moves all endpoints together.

@@ -31,6 +31,7 @@ public sealed class AltevoServer : IAsyncDisposable
         public readonly HashSet<string> Refs = new(StringComparer.OrdinalIgnoreCase);
         public byte[] Content;
         public string ContentType;
+        public bool Uploaded;
     }
 
     private static readonly HashSet<string> IdentityNames = new(StringComparer.OrdinalIgnoreCase)
@@ -166,12 +167,15 @@ public sealed class AltevoServer : IAsyncDisposable
                 goto Send;
             }
             var named = values.Count == 0 ? new List<Item>() : items.Where(i => values.All(v => Names(i, v))).ToList();
+            if (named.Count == 0 && values.Count > 0 && HttpMethods.IsGet(method) && words.Count == 0)
+                named = store.Values.SelectMany(l => l).Where(i => values.All(v => Names(i, v))).ToList();
             if (HttpMethods.IsGet(method))
             {
                 if (named.Count > 0)
                 {
                     var it = named[0];
-                    if (it.Content != null && !AcceptsJson(req))
+                    // a download: a stored file's bytes where the path ends at its id or path
+                    if (it.Content != null && !it.Uploaded && Names(it, segs[^1]))
                     {
                         file = it;
                         goto Send;
@@ -179,7 +183,7 @@ public sealed class AltevoServer : IAsyncDisposable
                     status = 200; reply = it.Data.DeepClone();
                     goto Send;
                 }
-                var list = items.Where(i => values.All(v => Refers(i, v)) && query.All(q => Refers(i, q.Value))).ToList();
+                var list = items.Where(i => values.All(v => Refers(i, v)) && query.All(q => Fits(i, q.Key, q.Value))).ToList();
                 if (values.Count > 0 && list.Count == 0 && !verb.StartsWith("Get", StringComparison.OrdinalIgnoreCase))
                 {
                     status = 404;
@@ -193,7 +197,7 @@ public sealed class AltevoServer : IAsyncDisposable
             }
             if (HttpMethods.IsDelete(method))
             {
-                var gone = values.Count > 0 ? named : items.Where(i => query.Count > 0 && query.All(q => Refers(i, q.Value))).ToList();
+                var gone = values.Count > 0 ? named : items.Where(i => query.Count > 0 && query.Any(q => Refers(i, q.Value)) && query.All(q => Fits(i, q.Key, q.Value))).ToList();
                 if (values.Count > 0 && gone.Count == 0)
                     gone = items.Where(i => values.All(v => Refers(i, v))).ToList();
                 if (gone.Count == 0) { status = 404; goto Send; }
@@ -210,7 +214,7 @@ public sealed class AltevoServer : IAsyncDisposable
                 target = new Item();
                 items.Add(target);
                 foreach (var v in values) target.Keys.Add(v);
-                foreach (var q in query) target.Refs.Add(q.Value);
+                foreach (var q in query) { target.Refs.Add(q.Value); target.Refs.Add(q.Key + "=" + q.Value); }
             }
             if (body is JsonObject obj)
             {
@@ -221,7 +225,13 @@ public sealed class AltevoServer : IAsyncDisposable
                 target.Data["value"] = body.DeepClone();
             if (Id(target.Data) == null)
                 target.Data["id"] = Guid.NewGuid().ToString();
-            if (content != null) { target.Content = content; target.ContentType = contentType; }
+            if (content != null) { target.Content = content; target.ContentType = contentType; target.Uploaded = true; }
+            else if (target.Content == null)
+            {
+                // an item made from an upload (its body names the upload's id) takes the upload's bytes
+                var from = store.Values.SelectMany(l => l).FirstOrDefault(i => i.Content != null && target.Data.Any(p => p.Value is JsonValue && i.Data["id"] != null && Same(p.Value, i.Data["id"].ToString())));
+                if (from != null) { target.Content = from.Content; target.ContentType = from.ContentType; }
+            }
             reply = target.Data.DeepClone();
         }
     Send:
@@ -260,6 +270,15 @@ public sealed class AltevoServer : IAsyncDisposable
     private static bool Refers(Item i, string v) =>
         i.Keys.Contains(v) || i.Refs.Contains(v) || Contains(i.Data, v);
 
+    /// <summary>A query argument narrows a list only where the item has that field or was stored with that argument.</summary>
+    private static bool Fits(Item i, string key, string v)
+    {
+        var p = i.Data.FirstOrDefault(x => x.Key.Equals(key, StringComparison.OrdinalIgnoreCase));
+        if (p.Key != null) return p.Value is JsonValue ? Same(p.Value, v) : Contains(p.Value, v);
+        if (i.Refs.Any(r => r.StartsWith(key + "=", StringComparison.OrdinalIgnoreCase))) return i.Refs.Contains(key + "=" + v);
+        return true;
+    }
+
     private static bool Contains(JsonNode n, string v) => n switch
     {
         JsonObject o => o.Any(p => Contains(p.Value, v)),
@@ -271,7 +290,6 @@ public sealed class AltevoServer : IAsyncDisposable
     private static bool Same(JsonNode n, string v) =>
         n is JsonValue && string.Equals(n.ToString(), v, StringComparison.OrdinalIgnoreCase);
 
-    private static bool AcceptsJson(HttpRequest r) => r.Headers.Accept.ToString().Contains("json");
 
     private static Task Json(HttpContext ctx, int status, JsonNode node)
     {

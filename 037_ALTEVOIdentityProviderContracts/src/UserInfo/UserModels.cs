@@ -22,6 +22,10 @@ namespace ALTEVO.IdentityProvider.Contracts.UserInfo
         public string Locale { get; set; }
     }
 
+}
+
+namespace ALTEVO.IdentityProvider.Contracts
+{
     public class IdentityUserModelSummary
     {
         public string Id { get; set; }

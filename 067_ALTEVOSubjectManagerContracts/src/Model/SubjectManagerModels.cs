@@ -97,7 +97,3 @@ namespace ALTEVO.SubjectManager.Contracts.Filters
 		public string? Email { get; set; }
 	}
 }
-
-namespace ALTEVO.SubjectManager.Contracts.Queries
-{
-}

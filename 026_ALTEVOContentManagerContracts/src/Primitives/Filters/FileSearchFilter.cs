@@ -15,5 +15,11 @@ namespace ALTEVO.ContentManager.Contracts.Primitives.Filters
         public bool ExactPathMatch { get; set; }
 
         public string FileExtensions { get; set; }
+
+        public string Path { get; set; }
+
+        public string FullTextSearchPhrase { get; set; }
+
+        public string Tags { get; set; }
     }
 }
