@@ -29,7 +29,7 @@ public class ClientTokenProvider : IConnectorTokenProvider
 
     public async Task<string> GetAccessTokenAsync(CancellationToken ct = default)
     {
-        var tenantId = TenantContext?.TenantId;
+        var tenantId = TenantContext != null && TenantContext.IsTenantValid ? TenantContext.TenantId : null;
         var key = $"{Options.Authority}|{Options.ClientId}|{tenantId}";
         if (Tokens.TryGetValue(key, out var cached) && cached.ValidUntil > DateTimeOffset.UtcNow)
         {
