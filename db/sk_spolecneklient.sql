@@ -15,3 +15,7 @@ CREATE TABLE IF NOT EXISTS majitel (
     ico DECIMAL(12,0) NOT NULL PRIMARY KEY,
     nazev_org VARCHAR(100) NOT NULL
 );
+-- The licence record (encrypted and signed by the vendor); none is shipped, so every licence check refuses.
+CREATE TABLE IF NOT EXISTS sau_licence (
+    zaznam TEXT NULL
+);
