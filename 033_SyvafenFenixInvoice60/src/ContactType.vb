@@ -7,8 +7,7 @@ Imports System.Xml.Serialization
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
- Microsoft.VisualBasic.ComClass(ContactType.ClassId, ContactType.InterfaceId, ContactType.EventsId), _
- System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)> Partial Public Class ContactType
+ Microsoft.VisualBasic.ComClass(ContactType.ClassId, ContactType.InterfaceId, ContactType.EventsId)> Partial Public Class ContactType
     ''' <summary>
     ''' A contact person with phone and e-mail as unchecked strings. Any of the three may be
     ''' Nothing; each Nothing value is omitted from the XML, while the Contact element itself is

@@ -7,8 +7,7 @@ Imports System.Xml.Serialization
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
- Microsoft.VisualBasic.ComClass(CountryType.ClassId, CountryType.InterfaceId, CountryType.EventsId), _
- System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)> Partial Public Class CountryType
+ Microsoft.VisualBasic.ComClass(CountryType.ClassId, CountryType.InterfaceId, CountryType.EventsId)> Partial Public Class CountryType
 
     ''' <summary>
     ''' A country as a code and a name. Both are plain strings with no check on length or casing.

@@ -5,7 +5,7 @@ Imports System.ComponentModel
 Imports System.Diagnostics
 Imports System.Xml.Serialization
 
-<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), System.Xml.Serialization.XmlTypeAttribute(Namespace:="http://isdoc.cz/namespace/2013"), System.Runtime.InteropServices.Guid("86173415-2C4C-444F-BF65-26B38265F5C7"), System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None), ComClass(LocalReverseChargeType.ClassId, LocalReverseChargeType.InterfaceId, LocalReverseChargeType.EventsId)> _
+<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), System.Xml.Serialization.XmlTypeAttribute(Namespace:="http://isdoc.cz/namespace/2013"), ComClass(LocalReverseChargeType.ClassId, LocalReverseChargeType.InterfaceId, LocalReverseChargeType.EventsId)> _
 Partial Public Class LocalReverseChargeType
 
 #Region "COM GUIDs"
@@ -46,7 +46,7 @@ Partial Public Class LocalReverseChargeType
 
 End Class
 
-<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), System.Runtime.InteropServices.Guid("9102E872-822E-4558-BBAC-6834A17593C4"), System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None), ComClass(NonTaxedDepositType.ClassId, NonTaxedDepositType.InterfaceId, NonTaxedDepositType.EventsId)> _
+<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), ComClass(NonTaxedDepositType.ClassId, NonTaxedDepositType.InterfaceId, NonTaxedDepositType.EventsId)> _
 Partial Public Class NonTaxedDepositType
 
 #Region "COM GUIDs"
@@ -124,7 +124,7 @@ Partial Public Class NonTaxedDepositType
 
 End Class
 
-<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), System.Runtime.InteropServices.Guid("FBA46081-27E0-456E-98F9-89CE81520D88"), System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None), ComClass(StoreBatchType.ClassId, StoreBatchType.InterfaceId, StoreBatchType.EventsId)> _
+<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), ComClass(StoreBatchType.ClassId, StoreBatchType.InterfaceId, StoreBatchType.EventsId)> _
 Partial Public Class StoreBatchType
 
 #Region "COM GUIDs"
@@ -237,7 +237,7 @@ Partial Public Class StoreBatchType
 
 End Class
 
-<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), System.Runtime.InteropServices.Guid("D60F318C-58F6-4A26-82F6-6DE4E62600CC"), System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None), ComClass(QuantityType.ClassId, QuantityType.InterfaceId, QuantityType.EventsId)> _
+<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), ComClass(QuantityType.ClassId, QuantityType.InterfaceId, QuantityType.EventsId)> _
 Partial Public Class QuantityType
 
 #Region "COM GUIDs"
@@ -286,7 +286,7 @@ Partial Public Class QuantityType
 
 End Class
 
-<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), System.Runtime.InteropServices.Guid("EB601D06-5F8B-4EE4-9E25-EB510E066E13"), System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None), ComClass(BuyersItemIdentificationType.ClassId, BuyersItemIdentificationType.InterfaceId, BuyersItemIdentificationType.EventsId)> _
+<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), ComClass(BuyersItemIdentificationType.ClassId, BuyersItemIdentificationType.InterfaceId, BuyersItemIdentificationType.EventsId)> _
 Partial Public Class BuyersItemIdentificationType
 
 #Region "COM GUIDs"
@@ -308,7 +308,7 @@ Partial Public Class BuyersItemIdentificationType
 
 End Class
 
-<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), System.Runtime.InteropServices.Guid("02AD8E7A-4BCA-46C9-AB92-35B0E76A0309"), System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None), ComClass(TertiarySellersItemIdentificationType.ClassId, TertiarySellersItemIdentificationType.InterfaceId, TertiarySellersItemIdentificationType.EventsId)> _
+<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), ComClass(TertiarySellersItemIdentificationType.ClassId, TertiarySellersItemIdentificationType.InterfaceId, TertiarySellersItemIdentificationType.EventsId)> _
 Partial Public Class TertiarySellersItemIdentificationType
 
 #Region "COM GUIDs"
@@ -330,7 +330,7 @@ Partial Public Class TertiarySellersItemIdentificationType
 
 End Class
 
-<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), System.Runtime.InteropServices.Guid("B9F357A7-2F47-4B3D-9F60-24026D29CCE8"), System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None), ComClass(SecondarySellersItemIdentificationType.ClassId, SecondarySellersItemIdentificationType.InterfaceId, SecondarySellersItemIdentificationType.EventsId)> _
+<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), ComClass(SecondarySellersItemIdentificationType.ClassId, SecondarySellersItemIdentificationType.InterfaceId, SecondarySellersItemIdentificationType.EventsId)> _
 Partial Public Class SecondarySellersItemIdentificationType
 
 #Region "COM GUIDs"
@@ -352,7 +352,7 @@ Partial Public Class SecondarySellersItemIdentificationType
 
 End Class
 
-<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), System.Runtime.InteropServices.Guid("A3EAF334-CEFA-44C2-8FE8-A716331374D3"), System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None), ComClass(SellersItemIdentificationType.ClassId, SellersItemIdentificationType.InterfaceId, SellersItemIdentificationType.EventsId)> _
+<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), ComClass(SellersItemIdentificationType.ClassId, SellersItemIdentificationType.InterfaceId, SellersItemIdentificationType.EventsId)> _
 Partial Public Class SellersItemIdentificationType
 
 #Region "COM GUIDs"
@@ -374,7 +374,7 @@ Partial Public Class SellersItemIdentificationType
 
 End Class
 
-<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), System.Runtime.InteropServices.Guid("FCA132AC-19FC-4136-B655-430B3541E288"), System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None), ComClass(CatalogueItemIdentificationType.ClassId, CatalogueItemIdentificationType.InterfaceId, CatalogueItemIdentificationType.EventsId)> _
+<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), ComClass(CatalogueItemIdentificationType.ClassId, CatalogueItemIdentificationType.InterfaceId, CatalogueItemIdentificationType.EventsId)> _
 Partial Public Class CatalogueItemIdentificationType
 
 #Region "COM GUIDs"
@@ -396,7 +396,7 @@ Partial Public Class CatalogueItemIdentificationType
 
 End Class
 
-<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), System.Runtime.InteropServices.Guid("94CFB6C7-CC13-45D9-88D2-A9A39D6419BF"), System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None), ComClass(ItemType.ClassId, ItemType.InterfaceId, ItemType.EventsId)> _
+<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), ComClass(ItemType.ClassId, ItemType.InterfaceId, ItemType.EventsId)> _
 Partial Public Class ItemType
 
 #Region "COM GUIDs"
@@ -559,7 +559,7 @@ Partial Public Class ItemType
 
 End Class
 
-<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.3038"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), System.Xml.Serialization.XmlTypeAttribute(Namespace:="http://isdoc.cz/namespace/2013"), System.Runtime.InteropServices.Guid("0637D754-4E5C-40DB-9755-EBEA959E287B"), System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None), ComClass(ContractLineReferenceType.ClassId, ContractLineReferenceType.InterfaceId, ContractLineReferenceType.EventsId)> _
+<Serializable(), System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.3038"), System.Diagnostics.DebuggerStepThroughAttribute(), System.ComponentModel.DesignerCategoryAttribute("code"), System.Xml.Serialization.XmlTypeAttribute(Namespace:="http://isdoc.cz/namespace/2013"), ComClass(ContractLineReferenceType.ClassId, ContractLineReferenceType.InterfaceId, ContractLineReferenceType.EventsId)> _
 Partial Public Class ContractLineReferenceType
 
 #Region "COM GUIDs"

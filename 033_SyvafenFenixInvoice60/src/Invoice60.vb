@@ -250,9 +250,9 @@ Public Partial Class Invoice
             ' EFaktura converters. Any other detected type is read directly as ISDOC by the
             ' serializer.
             Select Case EFaktura.GetXSDType(aPathAndName)
-                Case InfoOProjektu.EnXsdInvoiceType.InvoiceUBL20,
-                     InfoOProjektu.EnXsdInvoiceType.InvoiceUBL21,
-                     InfoOProjektu.EnXsdInvoiceType.InvoiceIndustryD16B
+                Case InfoOProjektu.EnXsdInvoiceType.InvoiceUBL2_1Type,
+                     InfoOProjektu.EnXsdInvoiceType.CreditNoteUBL2_1Type,
+                     InfoOProjektu.EnXsdInvoiceType.DebitNoteUBL2_1Type
                     invoiceSoub = CType(EFaktura.DeserializaceUBLInvoice(aPathAndName), Invoice)
                 Case InfoOProjektu.EnXsdInvoiceType.InvoiceCrossIndustryD16B
                     invoiceSoub = CType(EFaktura.DeserializaceCrossIndustryInvoice(aPathAndName), Invoice)

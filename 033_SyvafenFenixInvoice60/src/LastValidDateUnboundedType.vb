@@ -7,8 +7,7 @@ Imports System.Xml.Serialization
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
- System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://isdoc.cz/namespace/2013"), Microsoft.VisualBasic.ComClass(LastValidDateUnboundedType.ClassId, LastValidDateUnboundedType.InterfaceId, LastValidDateUnboundedType.EventsId), _
- System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)> Partial Public Class LastValidDateUnboundedType
+ System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://isdoc.cz/namespace/2013"), Microsoft.VisualBasic.ComClass(LastValidDateUnboundedType.ClassId, LastValidDateUnboundedType.InterfaceId, LastValidDateUnboundedType.EventsId)> Partial Public Class LastValidDateUnboundedType
     ''' <summary>
     ''' Has no data members, so it serializes as an empty element. Unlike the other classes here, it
     ''' binds its XML type to the ISDOC namespace given in XmlTypeAttribute.

@@ -7,8 +7,7 @@ Imports System.Xml.Serialization
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
- Microsoft.VisualBasic.ComClass(PartyIdentificationType.ClassId, PartyIdentificationType.InterfaceId, PartyIdentificationType.EventsId), _
- System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)> Partial Public Class PartyIdentificationType
+ Microsoft.VisualBasic.ComClass(PartyIdentificationType.ClassId, PartyIdentificationType.InterfaceId, PartyIdentificationType.EventsId)> Partial Public Class PartyIdentificationType
 
     ''' <summary>
     ''' Party identifiers as three independent strings. This class requires none of them, and any

@@ -7,8 +7,7 @@ Imports System.Xml.Serialization
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
- Microsoft.VisualBasic.ComClass(PartyNameType.ClassId, PartyNameType.InterfaceId, PartyNameType.EventsId), _
- System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)> Partial Public Class PartyNameType
+ Microsoft.VisualBasic.ComClass(PartyNameType.ClassId, PartyNameType.InterfaceId, PartyNameType.EventsId)> Partial Public Class PartyNameType
 
     ''' <summary>
     ''' Holds only the party name. A PartyNameType whose Name is Nothing still writes an empty

@@ -7,8 +7,7 @@ Imports System.Xml.Serialization
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
- Microsoft.VisualBasic.ComClass(PartyTaxSchemeType.ClassId, PartyTaxSchemeType.InterfaceId, PartyTaxSchemeType.EventsId), _
- System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)> Partial Public Class PartyTaxSchemeType
+ Microsoft.VisualBasic.ComClass(PartyTaxSchemeType.ClassId, PartyTaxSchemeType.InterfaceId, PartyTaxSchemeType.EventsId)> Partial Public Class PartyTaxSchemeType
 
     ''' <summary>
     ''' One tax registration, made of a company identifier and a scheme name. PartyType holds any

@@ -7,8 +7,7 @@ Imports System.Xml.Serialization
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
- Microsoft.VisualBasic.ComClass(PartyType.ClassId, PartyType.InterfaceId, PartyType.EventsId), _
- System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)> Partial Public Class PartyType
+ Microsoft.VisualBasic.ComClass(PartyType.ClassId, PartyType.InterfaceId, PartyType.EventsId)> Partial Public Class PartyType
 
     ''' <summary>
     ''' COM clients find this class and its interface by these GUIDs, so changing any of them breaks

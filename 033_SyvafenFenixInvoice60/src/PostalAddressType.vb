@@ -7,8 +7,7 @@ Imports System.Xml.Serialization
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
- Microsoft.VisualBasic.ComClass(PostalAddressType.ClassId, PostalAddressType.InterfaceId, PostalAddressType.EventsId), _
- System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)> Partial Public Class PostalAddressType
+ Microsoft.VisualBasic.ComClass(PostalAddressType.ClassId, PostalAddressType.InterfaceId, PostalAddressType.EventsId)> Partial Public Class PostalAddressType
 
     ''' <summary>
     ''' Address parts are kept as free text. This class enforces no format on the building number or

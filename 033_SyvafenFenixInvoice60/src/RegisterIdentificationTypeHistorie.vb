@@ -7,8 +7,7 @@ Imports System.Xml.Serialization
  System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
- Microsoft.VisualBasic.ComClass(RegisterIdentificationType.ClassId, RegisterIdentificationType.InterfaceId, RegisterIdentificationType.EventsId), _
- System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None)> Partial Public Class RegisterIdentificationType
+ Microsoft.VisualBasic.ComClass(RegisterIdentificationType.ClassId, RegisterIdentificationType.InterfaceId, RegisterIdentificationType.EventsId)> Partial Public Class RegisterIdentificationType
 
     ''' <summary>
     ''' Trade-register details held as a choice list. Items carries the values, and ItemsElementName

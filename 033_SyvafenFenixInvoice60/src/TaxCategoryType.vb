@@ -5,8 +5,6 @@ Imports System.Xml.Serialization
 ''' identity.
 ''' </summary>
 <Serializable(), _
-Global.System.Runtime.InteropServices.Guid(Syvafen.Fenix.Invoice60.TaxCategoryType.ClassId), _
-Global.System.Runtime.InteropServices.ClassInterface(Global.System.Runtime.InteropServices.ClassInterfaceType.None), _
 Global.System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), _
 Global.System.Diagnostics.DebuggerStepThroughAttribute(), _
 Global.System.ComponentModel.DesignerCategoryAttribute("code"), _

@@ -8,8 +8,7 @@ Imports System.Xml.Serialization
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
-  ComClass(DeliveryNoteReferenceType.ClassId, DeliveryNoteReferenceType.InterfaceId, DeliveryNoteReferenceType.EventsId), _
-  System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)>  _
+  ComClass(DeliveryNoteReferenceType.ClassId, DeliveryNoteReferenceType.InterfaceId, DeliveryNoteReferenceType.EventsId)>  _
 Public Class DeliveryNoteReferenceType
 
     Public Const ClassId As String = "B3A8AB5C-8514-4eeb-9998-5201D576606D"

@@ -5,8 +5,6 @@ Imports System.Xml.Serialization
 ''' Reference to a delivery note line
 ''' </summary>
 <System.Serializable(),  _
- System.Runtime.InteropServices.Guid("2AC35E41-13E0-49d9-9FBD-28C12D1D66F4"), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
@@ -63,8 +61,6 @@ End Class
 ''' Identification of a related order
 ''' </summary>
 <System.Serializable(),  _
- System.Runtime.InteropServices.Guid("D4539EEA-64A7-4762-832E-A12B27216492"), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
@@ -128,8 +124,6 @@ End Class
 ''' members that have no matching Specified flag are always written, as 0 when never set.
 ''' </summary>
 <System.Serializable(),  _
- System.Runtime.InteropServices.Guid("31D3AFEC-C349-4a98-83DC-EAC0C482B778"), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
@@ -436,8 +430,6 @@ End Class
 ''' through the helper functions instead of passing an array.
 ''' </summary>
 <System.Serializable(),  _
- System.Runtime.InteropServices.Guid("055A757B-CF14-4477-B804-A707E2C7902E"), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
@@ -531,8 +523,6 @@ End Class
 ''' Delivery details. Only a party is held, and it is omitted from the XML while Nothing.
 ''' </summary>
 <System.Serializable(),  _
-        System.Runtime.InteropServices.Guid("CB819F93-B85E-4255-BB45-881F01AD1C41"), _
-        System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
         System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), _
         System.Diagnostics.DebuggerStepThroughAttribute(), _
         System.ComponentModel.DesignerCategoryAttribute("code"), _
@@ -562,8 +552,6 @@ End Class
 ''' Nothing is omitted from the XML.
 ''' </summary>
 <System.Serializable(),  _
-        System.Runtime.InteropServices.Guid("4A6ED61C-347B-4575-BBD5-994B5832C7E4"), _
-        System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
         System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), _
         System.Diagnostics.DebuggerStepThroughAttribute(), _
         System.ComponentModel.DesignerCategoryAttribute("code"), _
@@ -647,8 +635,6 @@ End Class
 ''' element.
 ''' </summary>
 <System.Serializable(),  _
-        System.Runtime.InteropServices.Guid("28E9B285-88BB-48a4-8964-8D78B85BBB97"), _
-        System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
         System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), _
         System.Diagnostics.DebuggerStepThroughAttribute(), _
         System.ComponentModel.DesignerCategoryAttribute("code"), _

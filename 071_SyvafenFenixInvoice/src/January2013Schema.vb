@@ -8,9 +8,7 @@ Imports System.Xml.Serialization
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
  System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://isdoc.cz/namespace/invoice"), _
-Global.Microsoft.VisualBasic.ComClass(LocalReverseChargeType.ClassId, LocalReverseChargeType.InterfaceId, LocalReverseChargeType.EventsId), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
- System.Runtime.InteropServices.Guid(LocalReverseChargeType.ClassId)> _
+Global.Microsoft.VisualBasic.ComClass(LocalReverseChargeType.ClassId, LocalReverseChargeType.InterfaceId, LocalReverseChargeType.EventsId)> _
 Public Class LocalReverseChargeType
 #Region "ComClass"
     ''' <summary>
@@ -57,9 +55,7 @@ End Class
  System.SerializableAttribute(), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
-Global.Microsoft.VisualBasic.ComClass(NonTaxedDepositType.ClassId, NonTaxedDepositType.InterfaceId, NonTaxedDepositType.EventsId), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
- System.Runtime.InteropServices.Guid(NonTaxedDepositType.ClassId)> _
+Global.Microsoft.VisualBasic.ComClass(NonTaxedDepositType.ClassId, NonTaxedDepositType.InterfaceId, NonTaxedDepositType.EventsId)> _
 Public Class NonTaxedDepositType
 #Region "ComClass"
     ''' <summary>
@@ -153,9 +149,7 @@ End Class
  System.SerializableAttribute(), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
-Global.Microsoft.VisualBasic.ComClass(StoreBatchType.ClassId, StoreBatchType.InterfaceId, StoreBatchType.EventsId), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
- System.Runtime.InteropServices.Guid(StoreBatchType.ClassId)> _
+Global.Microsoft.VisualBasic.ComClass(StoreBatchType.ClassId, StoreBatchType.InterfaceId, StoreBatchType.EventsId)> _
 Public Class StoreBatchType
 #Region "ComClass"
     ''' <summary>
@@ -262,9 +256,7 @@ End Class
  System.SerializableAttribute(), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
-Global.Microsoft.VisualBasic.ComClass(QuantityType.ClassId, QuantityType.InterfaceId, QuantityType.EventsId), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
- System.Runtime.InteropServices.Guid(QuantityType.ClassId)> _
+Global.Microsoft.VisualBasic.ComClass(QuantityType.ClassId, QuantityType.InterfaceId, QuantityType.EventsId)> _
 Public Class QuantityType
 #Region "ComClass"
     ''' <summary>
@@ -315,9 +307,7 @@ End Class
  System.SerializableAttribute(), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
- Global.Microsoft.VisualBasic.ComClass(BuyersItemIdentificationType.ClassId, BuyersItemIdentificationType.InterfaceId, BuyersItemIdentificationType.EventsId), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
- System.Runtime.InteropServices.Guid(BuyersItemIdentificationType.ClassId)> _
+ Global.Microsoft.VisualBasic.ComClass(BuyersItemIdentificationType.ClassId, BuyersItemIdentificationType.InterfaceId, BuyersItemIdentificationType.EventsId)> _
 Public Class BuyersItemIdentificationType
 #Region "ComClass"
     Public Const ClassId As String = "0A616B63-892A-4865-8F2C-E1316BA7E2F8"
@@ -345,9 +335,7 @@ End Class
  System.SerializableAttribute(), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
- Global.Microsoft.VisualBasic.ComClass(TertiarySellersItemIdentificationType.ClassId, TertiarySellersItemIdentificationType.InterfaceId, TertiarySellersItemIdentificationType.EventsId), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
- System.Runtime.InteropServices.Guid(TertiarySellersItemIdentificationType.ClassId)> _
+ Global.Microsoft.VisualBasic.ComClass(TertiarySellersItemIdentificationType.ClassId, TertiarySellersItemIdentificationType.InterfaceId, TertiarySellersItemIdentificationType.EventsId)> _
 Public Class TertiarySellersItemIdentificationType
 #Region "ComClass"
     Public Const ClassId As String = "289B222B-1BBC-4678-A0BB-230CAC5CFFA6"
@@ -374,9 +362,7 @@ End Class
  System.SerializableAttribute(), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
- Global.Microsoft.VisualBasic.ComClass(SecondarySellersItemIdentificationType.ClassId, SecondarySellersItemIdentificationType.InterfaceId, SecondarySellersItemIdentificationType.EventsId), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
- System.Runtime.InteropServices.Guid(SecondarySellersItemIdentificationType.ClassId)> _
+ Global.Microsoft.VisualBasic.ComClass(SecondarySellersItemIdentificationType.ClassId, SecondarySellersItemIdentificationType.InterfaceId, SecondarySellersItemIdentificationType.EventsId)> _
 Public Class SecondarySellersItemIdentificationType
 #Region "ComClass"
     Public Const ClassId As String = "DFA54B4E-D2E1-4a08-9840-593A446FE918"
@@ -404,9 +390,7 @@ End Class
  System.SerializableAttribute(), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
- Global.Microsoft.VisualBasic.ComClass(SellersItemIdentificationType.ClassId, SellersItemIdentificationType.InterfaceId, SellersItemIdentificationType.EventsId), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
- System.Runtime.InteropServices.Guid(SellersItemIdentificationType.ClassId)> _
+ Global.Microsoft.VisualBasic.ComClass(SellersItemIdentificationType.ClassId, SellersItemIdentificationType.InterfaceId, SellersItemIdentificationType.EventsId)> _
 Public Class SellersItemIdentificationType
 #Region "ComClass"
     Public Const ClassId As String = "0D413FB5-052A-4a26-92D0-DF25843F3B57"
@@ -431,9 +415,7 @@ End Class
  System.SerializableAttribute(), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
- Global.Microsoft.VisualBasic.ComClass(CatalogueItemIdentificationType.ClassId, CatalogueItemIdentificationType.InterfaceId, CatalogueItemIdentificationType.EventsId), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
- System.Runtime.InteropServices.Guid(CatalogueItemIdentificationType.ClassId)> _
+ Global.Microsoft.VisualBasic.ComClass(CatalogueItemIdentificationType.ClassId, CatalogueItemIdentificationType.InterfaceId, CatalogueItemIdentificationType.EventsId)> _
 Public Class CatalogueItemIdentificationType
 #Region "ComClass"
     Public Const ClassId As String = "9B55F46B-7B62-4a87-A0BA-815EB3708A5D"
@@ -462,9 +444,7 @@ End Class
  System.SerializableAttribute(), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
-Global.Microsoft.VisualBasic.ComClass(ItemType.ClassId, ItemType.InterfaceId, ItemType.EventsId), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
- System.Runtime.InteropServices.Guid(ItemType.ClassId)> _
+Global.Microsoft.VisualBasic.ComClass(ItemType.ClassId, ItemType.InterfaceId, ItemType.EventsId)> _
 Public Class ItemType
 #Region "ComClass"
     Public Const ClassId As String = "A2E74DDE-505D-4033-9A66-6119D824D245"
@@ -698,9 +678,7 @@ End Class
  System.SerializableAttribute(), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
-Global.Microsoft.VisualBasic.ComClass(OriginalDocumentLineReferenceType.ClassId, OriginalDocumentLineReferenceType.InterfaceId, OriginalDocumentLineReferenceType.EventsId), _
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None), _
- System.Runtime.InteropServices.Guid(OriginalDocumentLineReferenceType.ClassId)> _
+Global.Microsoft.VisualBasic.ComClass(OriginalDocumentLineReferenceType.ClassId, OriginalDocumentLineReferenceType.InterfaceId, OriginalDocumentLineReferenceType.EventsId)> _
 Public Class OriginalDocumentLineReferenceType
 #Region "ComClass"
     Public Const ClassId As String = "8A235EE9-A645-41a4-907F-7B3122734C6F"

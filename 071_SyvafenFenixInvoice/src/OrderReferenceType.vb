@@ -8,8 +8,7 @@ Imports System.Xml.Serialization
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
-  ComClass(OrderReferenceType.ClassId, OrderReferenceType.InterfaceId, OrderReferenceType.EventsId), _
-  System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)>  _
+  ComClass(OrderReferenceType.ClassId, OrderReferenceType.InterfaceId, OrderReferenceType.EventsId)>  _
 Public Class OrderReferenceType
 
     Public Const ClassId As String = "93080BAD-CAB7-4183-95C4-18E2B9D6B26E"

@@ -8,8 +8,7 @@ Imports System.Xml.Serialization
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
-  ComClass(OriginalDocumentReferenceType.ClassId, OriginalDocumentReferenceType.InterfaceId, OriginalDocumentReferenceType.EventsId), _
-  System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)>  _
+  ComClass(OriginalDocumentReferenceType.ClassId, OriginalDocumentReferenceType.InterfaceId, OriginalDocumentReferenceType.EventsId)>  _
 Public Class OriginalDocumentReferenceType
 
     Public Const ClassId As String = "5E0BFAB0-222A-4d0d-9BF9-91778999D2FD"

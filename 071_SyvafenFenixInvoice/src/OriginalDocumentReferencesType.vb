@@ -10,8 +10,7 @@ Imports System.Xml.Serialization
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
  System.Xml.Serialization.XmlTypeAttribute(Namespace:="http://isdoc.cz/namespace/invoice"), _
-  ComClass(OriginalDocumentReferencesType.ClassId, OriginalDocumentReferencesType.InterfaceId, OriginalDocumentReferencesType.EventsId), _
-  System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)>  _
+  ComClass(OriginalDocumentReferencesType.ClassId, OriginalDocumentReferencesType.InterfaceId, OriginalDocumentReferencesType.EventsId)>  _
 Public Class OriginalDocumentReferencesType
 
     Public Const ClassId As String = "04878B48-9D5F-458c-B441-4D5634E98750"

@@ -8,8 +8,7 @@ Imports System.Xml.Serialization
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"), _
  System.Diagnostics.DebuggerStepThroughAttribute(), _
  System.ComponentModel.DesignerCategoryAttribute("code"), _
-  ComClass(SupplementType.ClassId, SupplementType.InterfaceId, SupplementType.EventsId), _
-  System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None)>  _
+  ComClass(SupplementType.ClassId, SupplementType.InterfaceId, SupplementType.EventsId)>  _
 Public Class SupplementType
 
     Public Const ClassId As String = "B1E1B0C0-A7E6-4271-8521-9144FC7D38FF"

@@ -16,11 +16,9 @@ Imports System.Xml.Serialization
 ''' </summary>
 <System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
- System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"),  _
- Microsoft.VisualBasic.ComClassAttribute(TaxSubTotalType.ClassId, TaxSubTotalType.InterfaceId, TaxSubTotalType.EventsId),  _
- System.Runtime.InteropServices.GuidAttribute(TaxSubTotalType.ClassId)>  _
+ Microsoft.VisualBasic.ComClassAttribute(TaxSubTotalType.ClassId, TaxSubTotalType.InterfaceId, TaxSubTotalType.EventsId)>  _
 Public Class TaxSubTotalType
     
     ''' <summary>
@@ -372,11 +370,9 @@ End Class
 ''' </summary>
 <System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
- System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"),  _
- Microsoft.VisualBasic.ComClassAttribute(TaxTotalType.ClassId, TaxTotalType.InterfaceId, TaxTotalType.EventsId),  _
- System.Runtime.InteropServices.GuidAttribute(TaxTotalType.ClassId)>  _
+ Microsoft.VisualBasic.ComClassAttribute(TaxTotalType.ClassId, TaxTotalType.InterfaceId, TaxTotalType.EventsId)>  _
 Public Class TaxTotalType
     
     Public Const ClassId As String = "7579D83B-22CB-4145-89BD-187C1D92F2F0"
@@ -526,11 +522,9 @@ End Class
 ''' </summary>
 <System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
- System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"),  _
- Microsoft.VisualBasic.ComClassAttribute(TaxedDepositType.ClassId, TaxedDepositType.InterfaceId, TaxedDepositType.EventsId),  _
- System.Runtime.InteropServices.GuidAttribute(TaxedDepositType.ClassId)>  _
+ Microsoft.VisualBasic.ComClassAttribute(TaxedDepositType.ClassId, TaxedDepositType.InterfaceId, TaxedDepositType.EventsId)>  _
 Public Class TaxedDepositType
     
     Public Const ClassId As String = "36E91B89-5AC5-44c0-A687-577916F322BC"
@@ -651,11 +645,9 @@ End Class
 
 <System.SerializableAttribute(),  _
  System.Diagnostics.DebuggerStepThroughAttribute(),  _
- System.Runtime.InteropServices.ClassInterfaceAttribute(System.Runtime.InteropServices.ClassInterfaceType.None),  _
  System.ComponentModel.DesignerCategoryAttribute("code"),  _
  System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "2.0.50727.42"),  _
- Microsoft.VisualBasic.ComClassAttribute(ClassifiedTaxCategoryType.ClassId, ClassifiedTaxCategoryType.InterfaceId, ClassifiedTaxCategoryType.EventsId),  _
- System.Runtime.InteropServices.GuidAttribute(ClassifiedTaxCategoryType.ClassId)>  _
+ Microsoft.VisualBasic.ComClassAttribute(ClassifiedTaxCategoryType.ClassId, ClassifiedTaxCategoryType.InterfaceId, ClassifiedTaxCategoryType.EventsId)>  _
 Public Class ClassifiedTaxCategoryType
     
     Public Const ClassId As String = "701B3565-5255-4c85-90F3-ED3BCCC6D545"

@@ -8,7 +8,8 @@
 //   GET             the item whose id, code, name, number or path key the path names; a list
 //                   {items,totalCount} of the items that refer to the path values or fit the query
 //                   (Offset/Limit page it); "Is…/Check…/Authorize…" routes answer whether such items exist.
-//   DELETE          removes the items the path or query names (404 when there is none).
+//                   A version check (If-None-Match) answers 304 when a stored item names that version.
+//   DELETE          removes the items the path or query names: 204, or 404 when there is none.
 // The token endpoint (…/connect/token) is a plain stand-in: it hands out a random bearer token; every
 // other route wants an Authorization header.
 using System.Net;
@@ -158,9 +159,13 @@ public sealed class AltevoServer : IAsyncDisposable
                 var asked = values.Concat(query.Values).ToList();
                 if (body is JsonObject bq)
                     asked.AddRange(bq.Where(p => p.Value is JsonValue).Select(p => p.Value.ToString()));
+                // a version check (If-None-Match: "v"): 304 when a stored item names that version too
+                string version = req.Headers.IfNoneMatch.ToString().Trim('"');
+                if (version.Length > 0) asked.Add(version);
                 bool authorization = segs[0].Equals("Authorization", StringComparison.OrdinalIgnoreCase);
                 var pool = authorization ? store.Where(s => !s.Key.Equals(segs[0], StringComparison.OrdinalIgnoreCase)).SelectMany(s => s.Value) : items;
                 bool any = pool.Any(i => asked.All(v => Refers(i, v)));
+                if (version.Length > 0) { status = any ? 304 : 200; goto Send; }
                 if (!authorization) { reply = JsonValue.Create(any); goto Send; }
                 status = any || !verb.StartsWith("Authorize", StringComparison.OrdinalIgnoreCase) ? 200 : 403;
                 reply = new JsonObject { ["accessGranted"] = any, ["reason"] = any ? "granted" : "no stored assignment names " + string.Join(", ", asked) };
@@ -202,7 +207,7 @@ public sealed class AltevoServer : IAsyncDisposable
                     gone = items.Where(i => values.All(v => Refers(i, v))).ToList();
                 if (gone.Count == 0) { status = 404; goto Send; }
                 items.RemoveAll(gone.Contains);
-                status = 200; reply = JsonValue.Create(true);
+                status = 204;
                 goto Send;
             }
             // POST, PUT, PATCH
