@@ -1,3 +1,4 @@
+using System.Data.OleDb;
 namespace Syvafen.Fenix.OOU.Business.DB
 {
     using System;
@@ -5,9 +6,7 @@ namespace Syvafen.Fenix.OOU.Business.DB
     using System.ComponentModel;
     using System.Data;
     using System.Data.Common;
-    using System.Data.OleDb;
     using System.Text;
-    using Syvafen.Fenix.OOU.Business.Entity;
     using Syvafen.Fenix.SpolecneKlient;
     using Syvafen.Fenix.SpolecneKlient.LicensingII;
 
@@ -892,74 +891,74 @@ namespace Syvafen.Fenix.OOU.Business.DB
         private void InitializeComponent()
         {
             System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(DtmAgendoveListy));
-            this.cmdNactiAgendoveListy = new System.Data.OleDb.OleDbCommand();
-            this.odaNactiAgendoveListy = new System.Data.OleDb.OleDbDataAdapter();
-            this.odaNactiCisOpravnenostZpracovaniAgenda = new System.Data.OleDb.OleDbDataAdapter();
-            this.cmdNactiCisOpravnenostZpracovaniAgenda = new System.Data.OleDb.OleDbCommand();
-            this.odaNactiCisUcelZpracovaniAgenda = new System.Data.OleDb.OleDbDataAdapter();
-            this.cmdNactiCisUcelZpracovaniAgenda = new System.Data.OleDb.OleDbCommand();
-            this.cmdNactiCisKategorieOuZvlastniAgenda = new System.Data.OleDb.OleDbCommand();
-            this.odaNactiCisKategorieOuZvlastniAgenda = new System.Data.OleDb.OleDbDataAdapter();
-            this.cmdNactiCisListinnaPodobaOuAgenda = new System.Data.OleDb.OleDbCommand();
-            this.odaNactiCisListinnaPodobaOuAgenda = new System.Data.OleDb.OleDbDataAdapter();
-            this.cmdNactiCisKategorieOuAtributAgenda = new System.Data.OleDb.OleDbCommand();
-            this.odaNactiCisKategorieOuAtributAgenda = new System.Data.OleDb.OleDbDataAdapter();
-            this.cmdNactiCisSuRoleAgenda = new System.Data.OleDb.OleDbCommand();
-            this.odaNactiCisSuRoleAgenda = new System.Data.OleDb.OleDbDataAdapter();
-            this.cmdNactiCisZdrojDatAgenda = new System.Data.OleDb.OleDbCommand();
-            this.odaNactiCisZdrojDatAgenda = new System.Data.OleDb.OleDbDataAdapter();
-            this.cmdNactiCisPrijemceDatAgenda = new System.Data.OleDb.OleDbCommand();
-            this.odaNactiCisPrijemceDatAgenda = new System.Data.OleDb.OleDbDataAdapter();
-            this.oleDbDeleteCommand1 = new System.Data.OleDb.OleDbCommand();
-            this.odaOpravnenostZpracovani = new System.Data.OleDb.OleDbDataAdapter();
-            this.oleDbInsertCommand1 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbInsertCommand2 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbDeleteCommand2 = new System.Data.OleDb.OleDbCommand();
-            this.odaUcelZpracovani = new System.Data.OleDb.OleDbDataAdapter();
-            this.oleDbDeleteCommand3 = new System.Data.OleDb.OleDbCommand();
-            this.odaKategorieOuZvlastni = new System.Data.OleDb.OleDbDataAdapter();
-            this.oleDbInsertCmd1 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbSelectCommand1 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbUpdateCommand1 = new System.Data.OleDb.OleDbCommand();
-            this.odaListinnaPodobaOu = new System.Data.OleDb.OleDbDataAdapter();
-            this.oleDbUpdateCommand2 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbDeleteCommand4 = new System.Data.OleDb.OleDbCommand();
-            this.odaKategorieOuAtribut = new System.Data.OleDb.OleDbDataAdapter();
-            this.oleDbCommand1 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbSelectCommand2 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbUpdateCommand3 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbDeleteCommand5 = new System.Data.OleDb.OleDbCommand();
-            this.odaSuRole = new System.Data.OleDb.OleDbDataAdapter();
-            this.oleDbCommand2 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbUpdateCommand4 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbDeleteCommand6 = new System.Data.OleDb.OleDbCommand();
-            this.odaZdrojDatAgenda = new System.Data.OleDb.OleDbDataAdapter();
-            this.oleDbCommand3 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbUpdateCommand5 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbDeleteCommand7 = new System.Data.OleDb.OleDbCommand();
-            this.odaPrijemceDatAgenda = new System.Data.OleDb.OleDbDataAdapter();
-            this.oleDbCommand4 = new System.Data.OleDb.OleDbCommand();
-            this.cmdUlozAgendovyList = new System.Data.OleDb.OleDbCommand();
-            this.odaNactiSubjektyAgenda = new System.Data.OleDb.OleDbDataAdapter();
-            this.cmdSelectSubjektyAgenda = new System.Data.OleDb.OleDbCommand();
-            this.oleDbSelectCommand3 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbInsertCommand3 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbUpdateCommand6 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbDeleteCommand8 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbDataAdapter1 = new System.Data.OleDb.OleDbDataAdapter();
-            this.cmdNactiArchivaceAgenda = new System.Data.OleDb.OleDbCommand();
-            this.odaNactiArchivaceAgenda = new System.Data.OleDb.OleDbDataAdapter();
-            this.oleDbConnection1 = new System.Data.OleDb.OleDbConnection();
-            this.oleDbSelectCommand4 = new System.Data.OleDb.OleDbCommand();
-            this.odaArchivace = new System.Data.OleDb.OleDbDataAdapter();
-            this.oleDbCommand7 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbCommand6 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbCommand5 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbSelectCommand5 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbInsertCommand4 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbUpdateCommand7 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbDeleteCommand9 = new System.Data.OleDb.OleDbCommand();
-            this.oleDbDataAdapter2 = new System.Data.OleDb.OleDbDataAdapter();
+            this.cmdNactiAgendoveListy = new OleDbCommand();
+            this.odaNactiAgendoveListy = new OleDbDataAdapter();
+            this.odaNactiCisOpravnenostZpracovaniAgenda = new OleDbDataAdapter();
+            this.cmdNactiCisOpravnenostZpracovaniAgenda = new OleDbCommand();
+            this.odaNactiCisUcelZpracovaniAgenda = new OleDbDataAdapter();
+            this.cmdNactiCisUcelZpracovaniAgenda = new OleDbCommand();
+            this.cmdNactiCisKategorieOuZvlastniAgenda = new OleDbCommand();
+            this.odaNactiCisKategorieOuZvlastniAgenda = new OleDbDataAdapter();
+            this.cmdNactiCisListinnaPodobaOuAgenda = new OleDbCommand();
+            this.odaNactiCisListinnaPodobaOuAgenda = new OleDbDataAdapter();
+            this.cmdNactiCisKategorieOuAtributAgenda = new OleDbCommand();
+            this.odaNactiCisKategorieOuAtributAgenda = new OleDbDataAdapter();
+            this.cmdNactiCisSuRoleAgenda = new OleDbCommand();
+            this.odaNactiCisSuRoleAgenda = new OleDbDataAdapter();
+            this.cmdNactiCisZdrojDatAgenda = new OleDbCommand();
+            this.odaNactiCisZdrojDatAgenda = new OleDbDataAdapter();
+            this.cmdNactiCisPrijemceDatAgenda = new OleDbCommand();
+            this.odaNactiCisPrijemceDatAgenda = new OleDbDataAdapter();
+            this.oleDbDeleteCommand1 = new OleDbCommand();
+            this.odaOpravnenostZpracovani = new OleDbDataAdapter();
+            this.oleDbInsertCommand1 = new OleDbCommand();
+            this.oleDbInsertCommand2 = new OleDbCommand();
+            this.oleDbDeleteCommand2 = new OleDbCommand();
+            this.odaUcelZpracovani = new OleDbDataAdapter();
+            this.oleDbDeleteCommand3 = new OleDbCommand();
+            this.odaKategorieOuZvlastni = new OleDbDataAdapter();
+            this.oleDbInsertCmd1 = new OleDbCommand();
+            this.oleDbSelectCommand1 = new OleDbCommand();
+            this.oleDbUpdateCommand1 = new OleDbCommand();
+            this.odaListinnaPodobaOu = new OleDbDataAdapter();
+            this.oleDbUpdateCommand2 = new OleDbCommand();
+            this.oleDbDeleteCommand4 = new OleDbCommand();
+            this.odaKategorieOuAtribut = new OleDbDataAdapter();
+            this.oleDbCommand1 = new OleDbCommand();
+            this.oleDbSelectCommand2 = new OleDbCommand();
+            this.oleDbUpdateCommand3 = new OleDbCommand();
+            this.oleDbDeleteCommand5 = new OleDbCommand();
+            this.odaSuRole = new OleDbDataAdapter();
+            this.oleDbCommand2 = new OleDbCommand();
+            this.oleDbUpdateCommand4 = new OleDbCommand();
+            this.oleDbDeleteCommand6 = new OleDbCommand();
+            this.odaZdrojDatAgenda = new OleDbDataAdapter();
+            this.oleDbCommand3 = new OleDbCommand();
+            this.oleDbUpdateCommand5 = new OleDbCommand();
+            this.oleDbDeleteCommand7 = new OleDbCommand();
+            this.odaPrijemceDatAgenda = new OleDbDataAdapter();
+            this.oleDbCommand4 = new OleDbCommand();
+            this.cmdUlozAgendovyList = new OleDbCommand();
+            this.odaNactiSubjektyAgenda = new OleDbDataAdapter();
+            this.cmdSelectSubjektyAgenda = new OleDbCommand();
+            this.oleDbSelectCommand3 = new OleDbCommand();
+            this.oleDbInsertCommand3 = new OleDbCommand();
+            this.oleDbUpdateCommand6 = new OleDbCommand();
+            this.oleDbDeleteCommand8 = new OleDbCommand();
+            this.oleDbDataAdapter1 = new OleDbDataAdapter();
+            this.cmdNactiArchivaceAgenda = new OleDbCommand();
+            this.odaNactiArchivaceAgenda = new OleDbDataAdapter();
+            this.oleDbConnection1 = new OleDbConnection();
+            this.oleDbSelectCommand4 = new OleDbCommand();
+            this.odaArchivace = new OleDbDataAdapter();
+            this.oleDbCommand7 = new OleDbCommand();
+            this.oleDbCommand6 = new OleDbCommand();
+            this.oleDbCommand5 = new OleDbCommand();
+            this.oleDbSelectCommand5 = new OleDbCommand();
+            this.oleDbInsertCommand4 = new OleDbCommand();
+            this.oleDbUpdateCommand7 = new OleDbCommand();
+            this.oleDbDeleteCommand9 = new OleDbCommand();
+            this.oleDbDataAdapter2 = new OleDbDataAdapter();
 
             this.oleConnVyvoj.ConnectionString = "Provider=SQLOLEDB;Data Source=localhost\\mssql2014;Password=<password>;User ID=fenix;Init" +
     "ial Catalog=Fenix_oou_14";
@@ -985,7 +984,7 @@ namespace Syvafen.Fenix.OOU.Business.DB
                         new System.Data.Common.DataColumnMapping("nazev_apl", "nazev_apl"),
                         new System.Data.Common.DataColumnMapping("prefix_modulu", "prefix_modulu"),
                         new System.Data.Common.DataColumnMapping("nazev_AL", "nazev_AL")})});
-            this.odaNactiAgendoveListy.RowUpdated += new System.Data.OleDb.OleDbRowUpdatedEventHandler(this.odaNactiAgendoveListy_RowUpdated);
+            this.odaNactiAgendoveListy.RowUpdated += new OleDbRowUpdatedEventHandler(this.odaNactiAgendoveListy_RowUpdated);
             // 
             // odaNactiCisOpravnenostZpracovaniAgenda
             // 
@@ -1003,8 +1002,8 @@ namespace Syvafen.Fenix.OOU.Business.DB
             // 
             this.cmdNactiCisOpravnenostZpracovaniAgenda.CommandText = resources.GetString("cmdNactiCisOpravnenostZpracovaniAgenda.CommandText");
             this.cmdNactiCisOpravnenostZpracovaniAgenda.Connection = this.oleConnVyvoj;
-            this.cmdNactiCisOpravnenostZpracovaniAgenda.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4)});
+            this.cmdNactiCisOpravnenostZpracovaniAgenda.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4)});
             // 
             // odaNactiCisUcelZpracovaniAgenda
             // 
@@ -1023,15 +1022,15 @@ namespace Syvafen.Fenix.OOU.Business.DB
             // 
             this.cmdNactiCisUcelZpracovaniAgenda.CommandText = resources.GetString("cmdNactiCisUcelZpracovaniAgenda.CommandText");
             this.cmdNactiCisUcelZpracovaniAgenda.Connection = this.oleConnVyvoj;
-            this.cmdNactiCisUcelZpracovaniAgenda.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4)});
+            this.cmdNactiCisUcelZpracovaniAgenda.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4)});
             // 
             // cmdNactiCisKategorieOuZvlastniAgenda
             // 
             this.cmdNactiCisKategorieOuZvlastniAgenda.CommandText = resources.GetString("cmdNactiCisKategorieOuZvlastniAgenda.CommandText");
             this.cmdNactiCisKategorieOuZvlastniAgenda.Connection = this.oleConnVyvoj;
-            this.cmdNactiCisKategorieOuZvlastniAgenda.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4)});
+            this.cmdNactiCisKategorieOuZvlastniAgenda.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4)});
             // 
             // odaNactiCisKategorieOuZvlastniAgenda
             // 
@@ -1049,8 +1048,8 @@ namespace Syvafen.Fenix.OOU.Business.DB
             // 
             this.cmdNactiCisListinnaPodobaOuAgenda.CommandText = resources.GetString("cmdNactiCisListinnaPodobaOuAgenda.CommandText");
             this.cmdNactiCisListinnaPodobaOuAgenda.Connection = this.oleConnVyvoj;
-            this.cmdNactiCisListinnaPodobaOuAgenda.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4, "id_agendovy_list")});
+            this.cmdNactiCisListinnaPodobaOuAgenda.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4, "id_agendovy_list")});
             // 
             // odaNactiCisListinnaPodobaOuAgenda
             // 
@@ -1067,8 +1066,8 @@ namespace Syvafen.Fenix.OOU.Business.DB
             // 
             this.cmdNactiCisKategorieOuAtributAgenda.CommandText = resources.GetString("cmdNactiCisKategorieOuAtributAgenda.CommandText");
             this.cmdNactiCisKategorieOuAtributAgenda.Connection = this.oleConnVyvoj;
-            this.cmdNactiCisKategorieOuAtributAgenda.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4)});
+            this.cmdNactiCisKategorieOuAtributAgenda.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4)});
             // 
             // odaNactiCisKategorieOuAtributAgenda
             // 
@@ -1087,8 +1086,8 @@ namespace Syvafen.Fenix.OOU.Business.DB
             // 
             this.cmdNactiCisSuRoleAgenda.CommandText = resources.GetString("cmdNactiCisSuRoleAgenda.CommandText");
             this.cmdNactiCisSuRoleAgenda.Connection = this.oleConnVyvoj;
-            this.cmdNactiCisSuRoleAgenda.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4)});
+            this.cmdNactiCisSuRoleAgenda.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4)});
             // 
             // odaNactiCisSuRoleAgenda
             // 
@@ -1108,8 +1107,8 @@ namespace Syvafen.Fenix.OOU.Business.DB
             // 
             this.cmdNactiCisZdrojDatAgenda.CommandText = resources.GetString("cmdNactiCisZdrojDatAgenda.CommandText");
             this.cmdNactiCisZdrojDatAgenda.Connection = this.oleConnVyvoj;
-            this.cmdNactiCisZdrojDatAgenda.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4)});
+            this.cmdNactiCisZdrojDatAgenda.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4)});
             // 
             // odaNactiCisZdrojDatAgenda
             // 
@@ -1130,8 +1129,8 @@ namespace Syvafen.Fenix.OOU.Business.DB
             // 
             this.cmdNactiCisPrijemceDatAgenda.CommandText = resources.GetString("cmdNactiCisPrijemceDatAgenda.CommandText");
             this.cmdNactiCisPrijemceDatAgenda.Connection = this.oleConnVyvoj;
-            this.cmdNactiCisPrijemceDatAgenda.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4)});
+            this.cmdNactiCisPrijemceDatAgenda.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4)});
             // 
             // odaNactiCisPrijemceDatAgenda
             // 
@@ -1152,8 +1151,8 @@ namespace Syvafen.Fenix.OOU.Business.DB
             // 
             this.oleDbDeleteCommand1.CommandText = "DELETE FROM oou_opravnenost_zpracovani WHERE ((id = ?))";
             this.oleDbDeleteCommand1.Connection = this.oleConnVyvoj;
-            this.oleDbDeleteCommand1.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("Original_id", System.Data.OleDb.OleDbType.Integer, 0, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.oleDbDeleteCommand1.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("Original_id", OleDbType.Integer, 0, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
             // 
             // odaOpravnenostZpracovani
             // 
@@ -1168,27 +1167,27 @@ namespace Syvafen.Fenix.OOU.Business.DB
             this.oleDbInsertCommand1.CommandText = "INSERT INTO oou_opravnenost_zpracovani\r\n                         (id, id_agendovy" +
     "_list, id_cis_pravni_zaklad)\r\nVALUES        (?,?,?)";
             this.oleDbInsertCommand1.Connection = this.oleConnVyvoj;
-            this.oleDbInsertCommand1.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id", System.Data.OleDb.OleDbType.Integer, 4, "id"),
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4, "id_agendovy_list"),
-            new System.Data.OleDb.OleDbParameter("id_cis_pravni_zaklad", System.Data.OleDb.OleDbType.Integer, 4, "id_cis_pravni_zaklad")});
+            this.oleDbInsertCommand1.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id", OleDbType.Integer, 4, "id"),
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4, "id_agendovy_list"),
+            new OleDbParameter("id_cis_pravni_zaklad", OleDbType.Integer, 4, "id_cis_pravni_zaklad")});
             // 
             // oleDbInsertCommand2
             // 
             this.oleDbInsertCommand2.CommandText = "INSERT INTO oou_pr_ucel_zpracovani (id, id_agendovy_list, id_cis_legislativa) VALU" +
     "ES (?, ?, ?)";
             this.oleDbInsertCommand2.Connection = this.oleConnVyvoj;
-            this.oleDbInsertCommand2.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id", System.Data.OleDb.OleDbType.Integer, 0, "id"),
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 0, "id_agendovy_list"),
-            new System.Data.OleDb.OleDbParameter("id_cis_legislativa", System.Data.OleDb.OleDbType.Integer, 0, "id_cis_legislativa")});
+            this.oleDbInsertCommand2.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id", OleDbType.Integer, 0, "id"),
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 0, "id_agendovy_list"),
+            new OleDbParameter("id_cis_legislativa", OleDbType.Integer, 0, "id_cis_legislativa")});
             // 
             // oleDbDeleteCommand2
             // 
             this.oleDbDeleteCommand2.CommandText = "DELETE FROM oou_pr_ucel_zpracovani\r\nWHERE        (id = ?)";
             this.oleDbDeleteCommand2.Connection = this.oleConnVyvoj;
-            this.oleDbDeleteCommand2.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id", System.Data.OleDb.OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.oleDbDeleteCommand2.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id", OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
             // 
             // odaUcelZpracovani
             // 
@@ -1204,8 +1203,8 @@ namespace Syvafen.Fenix.OOU.Business.DB
             // 
             this.oleDbDeleteCommand3.CommandText = "DELETE FROM oou_pr_kategorie_ou_zvlastni WHERE ((id = ?))";
             this.oleDbDeleteCommand3.Connection = this.oleConnVyvoj;
-            this.oleDbDeleteCommand3.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("Original_id", System.Data.OleDb.OleDbType.Integer, 0, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.oleDbDeleteCommand3.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("Original_id", OleDbType.Integer, 0, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
             // 
             // odaKategorieOuZvlastni
             // 
@@ -1220,10 +1219,10 @@ namespace Syvafen.Fenix.OOU.Business.DB
             this.oleDbInsertCmd1.CommandText = "INSERT INTO oou_pr_kategorie_ou_zvlastni\r\n                         (id, id_agendov" +
     "y_list, id_cis_kategorie_ou_zvlastni)\r\nVALUES        (?,?,?)";
             this.oleDbInsertCmd1.Connection = this.oleConnVyvoj;
-            this.oleDbInsertCmd1.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id", System.Data.OleDb.OleDbType.Integer, 4, "id"),
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4, "id_agendovy_list"),
-            new System.Data.OleDb.OleDbParameter("id_cis_kategorie_ou_zvlastni", System.Data.OleDb.OleDbType.Integer, 4, "id_cis_kategorie_ou_zvlastni")});
+            this.oleDbInsertCmd1.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id", OleDbType.Integer, 4, "id"),
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4, "id_agendovy_list"),
+            new OleDbParameter("id_cis_kategorie_ou_zvlastni", OleDbType.Integer, 4, "id_cis_kategorie_ou_zvlastni")});
             // 
             // oleDbSelectCommand1
             // 
@@ -1235,9 +1234,9 @@ namespace Syvafen.Fenix.OOU.Business.DB
             this.oleDbUpdateCommand1.CommandText = "UPDATE       oou_listinna_podoba_ou\r\nSET                id_agendovy_list = ?\r\nW" +
     "HERE        (id = ?)";
             this.oleDbUpdateCommand1.Connection = this.oleConnVyvoj;
-            this.oleDbUpdateCommand1.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4, "id_agendovy_list"),
-            new System.Data.OleDb.OleDbParameter("Original_id", System.Data.OleDb.OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.oleDbUpdateCommand1.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4, "id_agendovy_list"),
+            new OleDbParameter("Original_id", OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
             // 
             // odaListinnaPodobaOu
             // 
@@ -1251,16 +1250,16 @@ namespace Syvafen.Fenix.OOU.Business.DB
             // 
             this.oleDbUpdateCommand2.CommandText = "UPDATE oou_pr_aglist_ou_atribut SET id = ? WHERE ((id = ?))";
             this.oleDbUpdateCommand2.Connection = this.oleConnVyvoj;
-            this.oleDbUpdateCommand2.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id", System.Data.OleDb.OleDbType.Integer, 0, "id"),
-            new System.Data.OleDb.OleDbParameter("Original_id", System.Data.OleDb.OleDbType.Integer, 0, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.oleDbUpdateCommand2.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id", OleDbType.Integer, 0, "id"),
+            new OleDbParameter("Original_id", OleDbType.Integer, 0, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
             // 
             // oleDbDeleteCommand4
             // 
             this.oleDbDeleteCommand4.CommandText = "DELETE FROM oou_pr_aglist_ou_atribut WHERE ((id = ?))";
             this.oleDbDeleteCommand4.Connection = this.oleConnVyvoj;
-            this.oleDbDeleteCommand4.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("Original_id", System.Data.OleDb.OleDbType.Integer, 0, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.oleDbDeleteCommand4.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("Original_id", OleDbType.Integer, 0, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
             // 
             // odaKategorieOuAtribut
             // 
@@ -1276,10 +1275,10 @@ namespace Syvafen.Fenix.OOU.Business.DB
             this.oleDbCommand1.CommandText = "INSERT INTO oou_pr_aglist_ou_atribut\r\n                         (id, id_agendovy_" +
     "list, id_cis_ou_atribut)\r\nVALUES        (?,?,?)";
             this.oleDbCommand1.Connection = this.oleConnVyvoj;
-            this.oleDbCommand1.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id", System.Data.OleDb.OleDbType.Integer, 4, "id"),
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4, "id_agendovy_list"),
-            new System.Data.OleDb.OleDbParameter("id_cis_ou_atribut", System.Data.OleDb.OleDbType.Integer, 4, "id_cis_ou_atribut")});
+            this.oleDbCommand1.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id", OleDbType.Integer, 4, "id"),
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4, "id_agendovy_list"),
+            new OleDbParameter("id_cis_ou_atribut", OleDbType.Integer, 4, "id_cis_ou_atribut")});
             // 
             // oleDbSelectCommand2
             // 
@@ -1290,16 +1289,16 @@ namespace Syvafen.Fenix.OOU.Business.DB
             // 
             this.oleDbUpdateCommand3.CommandText = "UPDATE oou_pr_aglist_su_role SET id = ? WHERE ((id = ?))";
             this.oleDbUpdateCommand3.Connection = this.oleConnVyvoj;
-            this.oleDbUpdateCommand3.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id", System.Data.OleDb.OleDbType.Integer, 0, "id"),
-            new System.Data.OleDb.OleDbParameter("Original_id", System.Data.OleDb.OleDbType.Integer, 0, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.oleDbUpdateCommand3.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id", OleDbType.Integer, 0, "id"),
+            new OleDbParameter("Original_id", OleDbType.Integer, 0, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
             // 
             // oleDbDeleteCommand5
             // 
             this.oleDbDeleteCommand5.CommandText = "DELETE FROM oou_pr_aglist_su_role WHERE ((id = ?))";
             this.oleDbDeleteCommand5.Connection = this.oleConnVyvoj;
-            this.oleDbDeleteCommand5.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("Original_id", System.Data.OleDb.OleDbType.Integer, 0, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.oleDbDeleteCommand5.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("Original_id", OleDbType.Integer, 0, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
             // 
             // odaSuRole
             // 
@@ -1316,26 +1315,26 @@ namespace Syvafen.Fenix.OOU.Business.DB
             this.oleDbCommand2.CommandText = "INSERT INTO oou_pr_aglist_su_role\r\n                         (id, id_agendovy_li" +
     "st, id_cis_su_role)\r\nVALUES        (?,?,?)";
             this.oleDbCommand2.Connection = this.oleConnVyvoj;
-            this.oleDbCommand2.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id", System.Data.OleDb.OleDbType.Integer, 4, "id"),
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4, "id_agendovy_list"),
-            new System.Data.OleDb.OleDbParameter("id_cis_su_role", System.Data.OleDb.OleDbType.Integer, 4, "id_cis_su_role")});
+            this.oleDbCommand2.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id", OleDbType.Integer, 4, "id"),
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4, "id_agendovy_list"),
+            new OleDbParameter("id_cis_su_role", OleDbType.Integer, 4, "id_cis_su_role")});
             // 
             // oleDbUpdateCommand4
             // 
             this.oleDbUpdateCommand4.CommandText = "UPDATE       oou_pr_al_zdroj_dat\r\nSET                popis = ?\r\nWHERE        (i" +
     "d = ?)";
             this.oleDbUpdateCommand4.Connection = this.oleConnVyvoj;
-            this.oleDbUpdateCommand4.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("popis", System.Data.OleDb.OleDbType.VarChar, 2000, "popis"),
-            new System.Data.OleDb.OleDbParameter("Original_id", System.Data.OleDb.OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.oleDbUpdateCommand4.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("popis", OleDbType.VarChar, 2000, "popis"),
+            new OleDbParameter("Original_id", OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
             // 
             // oleDbDeleteCommand6
             // 
             this.oleDbDeleteCommand6.CommandText = "DELETE FROM oou_pr_al_zdroj_dat WHERE ((id = ?))";
             this.oleDbDeleteCommand6.Connection = this.oleConnVyvoj;
-            this.oleDbDeleteCommand6.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("Original_id", System.Data.OleDb.OleDbType.Integer, 0, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.oleDbDeleteCommand6.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("Original_id", OleDbType.Integer, 0, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
             // 
             // odaZdrojDatAgenda
             // 
@@ -1351,27 +1350,27 @@ namespace Syvafen.Fenix.OOU.Business.DB
             this.oleDbCommand3.CommandText = "INSERT INTO oou_pr_al_zdroj_dat\r\n                         (id, id_agendovy_li" +
     "st, id_typ_zdroj_dat, popis)\r\nVALUES        (?,?,?,?)";
             this.oleDbCommand3.Connection = this.oleConnVyvoj;
-            this.oleDbCommand3.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id", System.Data.OleDb.OleDbType.Integer, 4, "id"),
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4, "id_agendovy_list"),
-            new System.Data.OleDb.OleDbParameter("id_typ_zdroj_dat", System.Data.OleDb.OleDbType.Integer, 4, "id_typ_zdroj_dat"),
-            new System.Data.OleDb.OleDbParameter("popis", System.Data.OleDb.OleDbType.VarChar, 2000, "popis")});
+            this.oleDbCommand3.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id", OleDbType.Integer, 4, "id"),
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4, "id_agendovy_list"),
+            new OleDbParameter("id_typ_zdroj_dat", OleDbType.Integer, 4, "id_typ_zdroj_dat"),
+            new OleDbParameter("popis", OleDbType.VarChar, 2000, "popis")});
             // 
             // oleDbUpdateCommand5
             // 
             this.oleDbUpdateCommand5.CommandText = "UPDATE       oou_pr_al_prijemce_dat\r\nSET                popis = ?\r\nWHERE " +
     "       (id = ?)";
             this.oleDbUpdateCommand5.Connection = this.oleConnVyvoj;
-            this.oleDbUpdateCommand5.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("popis", System.Data.OleDb.OleDbType.VarChar, 2000, "popis"),
-            new System.Data.OleDb.OleDbParameter("Original_id", System.Data.OleDb.OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.oleDbUpdateCommand5.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("popis", OleDbType.VarChar, 2000, "popis"),
+            new OleDbParameter("Original_id", OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
             // 
             // oleDbDeleteCommand7
             // 
             this.oleDbDeleteCommand7.CommandText = "DELETE FROM oou_pr_al_prijemce_dat WHERE ((id = ?))";
             this.oleDbDeleteCommand7.Connection = this.oleConnVyvoj;
-            this.oleDbDeleteCommand7.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("Original_id", System.Data.OleDb.OleDbType.Integer, 0, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.oleDbDeleteCommand7.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("Original_id", OleDbType.Integer, 0, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
             // 
             // odaPrijemceDatAgenda
             // 
@@ -1387,11 +1386,11 @@ namespace Syvafen.Fenix.OOU.Business.DB
             this.oleDbCommand4.CommandText = "INSERT INTO oou_pr_al_prijemce_dat\r\n                         (id, id_agendovy_" +
     "list, id_typ_prijemce, popis)\r\nVALUES        (?,?,?,?)";
             this.oleDbCommand4.Connection = this.oleConnVyvoj;
-            this.oleDbCommand4.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id", System.Data.OleDb.OleDbType.Integer, 4, "id"),
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4, "id_agendovy_list"),
-            new System.Data.OleDb.OleDbParameter("id_typ_prijemce", System.Data.OleDb.OleDbType.Integer, 4, "id_typ_prijemce"),
-            new System.Data.OleDb.OleDbParameter("popis", System.Data.OleDb.OleDbType.VarChar, 2000, "popis")});
+            this.oleDbCommand4.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id", OleDbType.Integer, 4, "id"),
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4, "id_agendovy_list"),
+            new OleDbParameter("id_typ_prijemce", OleDbType.Integer, 4, "id_typ_prijemce"),
+            new OleDbParameter("popis", OleDbType.VarChar, 2000, "popis")});
             // 
             // cmdUlozAgendovyList
             // 
@@ -1399,13 +1398,13 @@ namespace Syvafen.Fenix.OOU.Business.DB
     "archivace = ?, tech_bezpecnost_opatreni = ?, id_uzivatel = ?, datumcas_zmeny =" +
     " ?\r\nWHERE        (id = ?)";
             this.cmdUlozAgendovyList.Connection = this.oleConnVyvoj;
-            this.cmdUlozAgendovyList.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("je_ou_z_rozsudku", System.Data.OleDb.OleDbType.SmallInt, 2, "je_ou_z_rozsudku"),
-            new System.Data.OleDb.OleDbParameter("doba_archivace", System.Data.OleDb.OleDbType.VarChar, 2000, "doba_archivace"),
-            new System.Data.OleDb.OleDbParameter("tech_bezpecnost_opatreni", System.Data.OleDb.OleDbType.VarChar, 2000, "tech_bezpecnost_opatreni"),
-            new System.Data.OleDb.OleDbParameter("id_uzivatel", System.Data.OleDb.OleDbType.Integer, 4, "id_uzivatel"),
-            new System.Data.OleDb.OleDbParameter("datumcas_zmeny", System.Data.OleDb.OleDbType.DBTimeStamp, 8, "datumcas_zmeny"),
-            new System.Data.OleDb.OleDbParameter("Original_id", System.Data.OleDb.OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.cmdUlozAgendovyList.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("je_ou_z_rozsudku", OleDbType.SmallInt, 2, "je_ou_z_rozsudku"),
+            new OleDbParameter("doba_archivace", OleDbType.VarChar, 2000, "doba_archivace"),
+            new OleDbParameter("tech_bezpecnost_opatreni", OleDbType.VarChar, 2000, "tech_bezpecnost_opatreni"),
+            new OleDbParameter("id_uzivatel", OleDbType.Integer, 4, "id_uzivatel"),
+            new OleDbParameter("datumcas_zmeny", OleDbType.DBTimeStamp, 8, "datumcas_zmeny"),
+            new OleDbParameter("Original_id", OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
             // 
             // odaNactiSubjektyAgenda
             // 
@@ -1420,9 +1419,9 @@ namespace Syvafen.Fenix.OOU.Business.DB
             // 
             this.cmdSelectSubjektyAgenda.CommandText = resources.GetString("cmdSelectSubjektyAgenda.CommandText");
             this.cmdSelectSubjektyAgenda.Connection = this.oleConnVyvoj;
-            this.cmdSelectSubjektyAgenda.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4, "id_agendovy_list"),
-            new System.Data.OleDb.OleDbParameter("ico_majitel", System.Data.OleDb.OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico_majitel", System.Data.DataRowVersion.Current, null)});
+            this.cmdSelectSubjektyAgenda.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4, "id_agendovy_list"),
+            new OleDbParameter("ico_majitel", OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico_majitel", System.Data.DataRowVersion.Current, null)});
             // 
             // oleDbDataAdapter1
             // 
@@ -1435,8 +1434,8 @@ namespace Syvafen.Fenix.OOU.Business.DB
             // 
             this.cmdNactiArchivaceAgenda.CommandText = resources.GetString("cmdNactiArchivaceAgenda.CommandText");
             this.cmdNactiArchivaceAgenda.Connection = this.oleConnVyvoj;
-            this.cmdNactiArchivaceAgenda.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4, "id_agendovy_list")});
+            this.cmdNactiArchivaceAgenda.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4, "id_agendovy_list")});
             // 
             // odaNactiArchivaceAgenda
             // 
@@ -1462,33 +1461,33 @@ namespace Syvafen.Fenix.OOU.Business.DB
             // 
             this.oleDbCommand7.CommandText = "DELETE FROM oou_archivace\r\nWHERE        (id = ?)";
             this.oleDbCommand7.Connection = this.oleConnVyvoj;
-            this.oleDbCommand7.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id", System.Data.OleDb.OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.oleDbCommand7.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id", OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
             // 
             // oleDbCommand6
             // 
             this.oleDbCommand6.CommandText = "INSERT INTO oou_archivace\r\n                         (id, id_agendovy_list, do" +
     "ba_archivace, popis, skart_znak, aktivni)\r\nVALUES        (?,?,?,?,?,?)";
             this.oleDbCommand6.Connection = this.oleConnVyvoj;
-            this.oleDbCommand6.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id", System.Data.OleDb.OleDbType.Integer, 4, "id"),
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4, "id_agendovy_list"),
-            new System.Data.OleDb.OleDbParameter("doba_archivace", System.Data.OleDb.OleDbType.Integer, 4, "doba_archivace"),
-            new System.Data.OleDb.OleDbParameter("popis", System.Data.OleDb.OleDbType.Char, 255, "popis"),
-            new System.Data.OleDb.OleDbParameter("skart_znak", System.Data.OleDb.OleDbType.Char, 1, "skart_znak"),
-            new System.Data.OleDb.OleDbParameter("aktivni", System.Data.OleDb.OleDbType.SmallInt, 2, "aktivni")});
+            this.oleDbCommand6.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id", OleDbType.Integer, 4, "id"),
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4, "id_agendovy_list"),
+            new OleDbParameter("doba_archivace", OleDbType.Integer, 4, "doba_archivace"),
+            new OleDbParameter("popis", OleDbType.Char, 255, "popis"),
+            new OleDbParameter("skart_znak", OleDbType.Char, 1, "skart_znak"),
+            new OleDbParameter("aktivni", OleDbType.SmallInt, 2, "aktivni")});
             // 
             // oleDbCommand5
             // 
             this.oleDbCommand5.CommandText = "UPDATE       oou_archivace\r\nSET                doba_archivace = ?, skart_znak" +
     " = ?, popis = ?, aktivni = ?\r\nWHERE        (id = ?)";
             this.oleDbCommand5.Connection = this.oleConnVyvoj;
-            this.oleDbCommand5.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("doba_archivace", System.Data.OleDb.OleDbType.Integer, 4, "doba_archivace"),
-            new System.Data.OleDb.OleDbParameter("skart_znak", System.Data.OleDb.OleDbType.Char, 1, "skart_znak"),
-            new System.Data.OleDb.OleDbParameter("popis", System.Data.OleDb.OleDbType.VarChar, 255, "popis"),
-            new System.Data.OleDb.OleDbParameter("aktivni", System.Data.OleDb.OleDbType.SmallInt, 2, "aktivni"),
-            new System.Data.OleDb.OleDbParameter("Original_id", System.Data.OleDb.OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.oleDbCommand5.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("doba_archivace", OleDbType.Integer, 4, "doba_archivace"),
+            new OleDbParameter("skart_znak", OleDbType.Char, 1, "skart_znak"),
+            new OleDbParameter("popis", OleDbType.VarChar, 255, "popis"),
+            new OleDbParameter("aktivni", OleDbType.SmallInt, 2, "aktivni"),
+            new OleDbParameter("Original_id", OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
             // 
             // oleDbDataAdapter2
             // 

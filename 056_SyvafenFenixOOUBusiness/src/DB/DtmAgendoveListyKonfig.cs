@@ -310,14 +310,14 @@ namespace Syvafen.Fenix.OOU.Business.DB
         private void InitializeComponent()
         {
             System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(DtmAgendoveListyKonfig));
-            this.cmdNactiAgendoveListy = new System.Data.OleDb.OleDbCommand();
-            this.odaNactiSubjektyAgenda = new System.Data.OleDb.OleDbDataAdapter();
-            this.cmdSelectSubjektyAgenda = new System.Data.OleDb.OleDbCommand();
-            this.cmdUlozAgendovyList = new System.Data.OleDb.OleDbCommand();
-            this.odaNactiAgendoveListy = new System.Data.OleDb.OleDbDataAdapter();
-            this.cmdUlozSubjektInsert = new System.Data.OleDb.OleDbCommand();
-            this.cmdUlozSubjektAgendaInsert = new System.Data.OleDb.OleDbCommand();
-            this.cmdUlozSubjektUpdate = new System.Data.OleDb.OleDbCommand();
+            this.cmdNactiAgendoveListy = new OleDbCommand();
+            this.odaNactiSubjektyAgenda = new OleDbDataAdapter();
+            this.cmdSelectSubjektyAgenda = new OleDbCommand();
+            this.cmdUlozAgendovyList = new OleDbCommand();
+            this.odaNactiAgendoveListy = new OleDbDataAdapter();
+            this.cmdUlozSubjektInsert = new OleDbCommand();
+            this.cmdUlozSubjektAgendaInsert = new OleDbCommand();
+            this.cmdUlozSubjektUpdate = new OleDbCommand();
             // 
             // cmdNactiAgendoveListy
             // 
@@ -339,8 +339,8 @@ namespace Syvafen.Fenix.OOU.Business.DB
             // 
             this.cmdSelectSubjektyAgenda.CommandText = resources.GetString("cmdSelectSubjektyAgenda.CommandText");
             this.cmdSelectSubjektyAgenda.Connection = this.oleConnVyvoj;
-            this.cmdSelectSubjektyAgenda.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("ico_majitel", System.Data.OleDb.OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico_majitel", System.Data.DataRowVersion.Current, null)});
+            this.cmdSelectSubjektyAgenda.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("ico_majitel", OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico_majitel", System.Data.DataRowVersion.Current, null)});
             // 
             // cmdUlozAgendovyList
             // 
@@ -348,13 +348,13 @@ namespace Syvafen.Fenix.OOU.Business.DB
     "= ?, tech_bezpecnost_opatreni = ?, id_uzivatel = ?, datumcas_zmeny = ?\r\nWHERE        (" +
     "id = ?)";
             this.cmdUlozAgendovyList.Connection = this.oleConnVyvoj;
-            this.cmdUlozAgendovyList.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("je_ou_z_rozsudku", System.Data.OleDb.OleDbType.SmallInt, 2, "je_ou_z_rozsudku"),
-            new System.Data.OleDb.OleDbParameter("doba_archivace", System.Data.OleDb.OleDbType.VarChar, 2000, "doba_archivace"),
-            new System.Data.OleDb.OleDbParameter("tech_bezpecnost_opatreni", System.Data.OleDb.OleDbType.VarChar, 2000, "tech_bezpecnost_opatreni"),
-            new System.Data.OleDb.OleDbParameter("id_uzivatel", System.Data.OleDb.OleDbType.Integer, 4, "id_uzivatel"),
-            new System.Data.OleDb.OleDbParameter("datumcas_zmeny", System.Data.OleDb.OleDbType.DBTimeStamp, 8, "datumcas_zmeny"),
-            new System.Data.OleDb.OleDbParameter("Original_id", System.Data.OleDb.OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.cmdUlozAgendovyList.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("je_ou_z_rozsudku", OleDbType.SmallInt, 2, "je_ou_z_rozsudku"),
+            new OleDbParameter("doba_archivace", OleDbType.VarChar, 2000, "doba_archivace"),
+            new OleDbParameter("tech_bezpecnost_opatreni", OleDbType.VarChar, 2000, "tech_bezpecnost_opatreni"),
+            new OleDbParameter("id_uzivatel", OleDbType.Integer, 4, "id_uzivatel"),
+            new OleDbParameter("datumcas_zmeny", OleDbType.DBTimeStamp, 8, "datumcas_zmeny"),
+            new OleDbParameter("Original_id", OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
             // 
             // odaNactiAgendoveListy
             // 
@@ -377,47 +377,47 @@ namespace Syvafen.Fenix.OOU.Business.DB
             // 
             this.cmdUlozSubjektInsert.CommandText = resources.GetString("cmdUlozSubjektInsert.CommandText");
             this.cmdUlozSubjektInsert.Connection = this.oleConnVyvoj;
-            this.cmdUlozSubjektInsert.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id", System.Data.OleDb.OleDbType.Integer, 4, "id"),
-            new System.Data.OleDb.OleDbParameter("ico_majitel", System.Data.OleDb.OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico_majitel", System.Data.DataRowVersion.Current, null),
-            new System.Data.OleDb.OleDbParameter("id_typ_subjektu", System.Data.OleDb.OleDbType.Integer, 4, "id_typ_subjektu"),
-            new System.Data.OleDb.OleDbParameter("subjekt_ico_majitel", System.Data.OleDb.OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "subjekt_ico_majitel", System.Data.DataRowVersion.Current, null),
-            new System.Data.OleDb.OleDbParameter("ico", System.Data.OleDb.OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico", System.Data.DataRowVersion.Current, null),
-            new System.Data.OleDb.OleDbParameter("nazev", System.Data.OleDb.OleDbType.Char, 255, "nazev"),
-            new System.Data.OleDb.OleDbParameter("adresa", System.Data.OleDb.OleDbType.Char, 1000, "adresa"),
-            new System.Data.OleDb.OleDbParameter("kontakt_titul", System.Data.OleDb.OleDbType.Char, 50, "kontakt_titul"),
-            new System.Data.OleDb.OleDbParameter("kontakt_jmeno", System.Data.OleDb.OleDbType.Char, 100, "kontakt_jmeno"),
-            new System.Data.OleDb.OleDbParameter("kontakt_prijmeni", System.Data.OleDb.OleDbType.Char, 100, "kontakt_prijmeni"),
-            new System.Data.OleDb.OleDbParameter("kontakt_nazev_txt", System.Data.OleDb.OleDbType.Char, 255, "kontakt_nazev_txt"),
-            new System.Data.OleDb.OleDbParameter("kontakt_telefon", System.Data.OleDb.OleDbType.Char, 50, "kontakt_telefon"),
-            new System.Data.OleDb.OleDbParameter("kontakt_email", System.Data.OleDb.OleDbType.Char, 50, "kontakt_email")});
+            this.cmdUlozSubjektInsert.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id", OleDbType.Integer, 4, "id"),
+            new OleDbParameter("ico_majitel", OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico_majitel", System.Data.DataRowVersion.Current, null),
+            new OleDbParameter("id_typ_subjektu", OleDbType.Integer, 4, "id_typ_subjektu"),
+            new OleDbParameter("subjekt_ico_majitel", OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "subjekt_ico_majitel", System.Data.DataRowVersion.Current, null),
+            new OleDbParameter("ico", OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico", System.Data.DataRowVersion.Current, null),
+            new OleDbParameter("nazev", OleDbType.Char, 255, "nazev"),
+            new OleDbParameter("adresa", OleDbType.Char, 1000, "adresa"),
+            new OleDbParameter("kontakt_titul", OleDbType.Char, 50, "kontakt_titul"),
+            new OleDbParameter("kontakt_jmeno", OleDbType.Char, 100, "kontakt_jmeno"),
+            new OleDbParameter("kontakt_prijmeni", OleDbType.Char, 100, "kontakt_prijmeni"),
+            new OleDbParameter("kontakt_nazev_txt", OleDbType.Char, 255, "kontakt_nazev_txt"),
+            new OleDbParameter("kontakt_telefon", OleDbType.Char, 50, "kontakt_telefon"),
+            new OleDbParameter("kontakt_email", OleDbType.Char, 50, "kontakt_email")});
             // 
             // cmdUlozSubjektAgendaInsert
             // 
             this.cmdUlozSubjektAgendaInsert.CommandText = "INSERT INTO oou_subjekt_al\r\n                         (id, id_agendovy_list, i" +
     "d_subjekt)\r\nVALUES        (?,?,?)";
             this.cmdUlozSubjektAgendaInsert.Connection = this.oleConnVyvoj;
-            this.cmdUlozSubjektAgendaInsert.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("id", System.Data.OleDb.OleDbType.Integer, 4, "id"),
-            new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4, "id_agendovy_list"),
-            new System.Data.OleDb.OleDbParameter("id_subjekt", System.Data.OleDb.OleDbType.Integer, 4, "id_subjekt")});
+            this.cmdUlozSubjektAgendaInsert.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("id", OleDbType.Integer, 4, "id"),
+            new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4, "id_agendovy_list"),
+            new OleDbParameter("id_subjekt", OleDbType.Integer, 4, "id_subjekt")});
             // 
             // cmdUlozSubjektUpdate
             // 
             this.cmdUlozSubjektUpdate.CommandText = resources.GetString("cmdUlozSubjektUpdate.CommandText");
             this.cmdUlozSubjektUpdate.Connection = this.oleConnVyvoj;
-            this.cmdUlozSubjektUpdate.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-            new System.Data.OleDb.OleDbParameter("subjekt_ico_majitel", System.Data.OleDb.OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "subjekt_ico_majitel", System.Data.DataRowVersion.Current, null),
-            new System.Data.OleDb.OleDbParameter("ico", System.Data.OleDb.OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico", System.Data.DataRowVersion.Current, null),
-            new System.Data.OleDb.OleDbParameter("nazev", System.Data.OleDb.OleDbType.Char, 255, "nazev"),
-            new System.Data.OleDb.OleDbParameter("adresa", System.Data.OleDb.OleDbType.Char, 1000, "adresa"),
-            new System.Data.OleDb.OleDbParameter("kontakt_titul", System.Data.OleDb.OleDbType.Char, 50, "kontakt_titul"),
-            new System.Data.OleDb.OleDbParameter("kontakt_jmeno", System.Data.OleDb.OleDbType.Char, 100, "kontakt_jmeno"),
-            new System.Data.OleDb.OleDbParameter("kontakt_prijmeni", System.Data.OleDb.OleDbType.Char, 100, "kontakt_prijmeni"),
-            new System.Data.OleDb.OleDbParameter("kontakt_nazev_txt", System.Data.OleDb.OleDbType.Char, 255, "kontakt_nazev_txt"),
-            new System.Data.OleDb.OleDbParameter("kontakt_telefon", System.Data.OleDb.OleDbType.Char, 50, "kontakt_telefon"),
-            new System.Data.OleDb.OleDbParameter("kontakt_email", System.Data.OleDb.OleDbType.Char, 50, "kontakt_email"),
-            new System.Data.OleDb.OleDbParameter("Original_id", System.Data.OleDb.OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.cmdUlozSubjektUpdate.Parameters.AddRange(new OleDbParameter[] {
+            new OleDbParameter("subjekt_ico_majitel", OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "subjekt_ico_majitel", System.Data.DataRowVersion.Current, null),
+            new OleDbParameter("ico", OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico", System.Data.DataRowVersion.Current, null),
+            new OleDbParameter("nazev", OleDbType.Char, 255, "nazev"),
+            new OleDbParameter("adresa", OleDbType.Char, 1000, "adresa"),
+            new OleDbParameter("kontakt_titul", OleDbType.Char, 50, "kontakt_titul"),
+            new OleDbParameter("kontakt_jmeno", OleDbType.Char, 100, "kontakt_jmeno"),
+            new OleDbParameter("kontakt_prijmeni", OleDbType.Char, 100, "kontakt_prijmeni"),
+            new OleDbParameter("kontakt_nazev_txt", OleDbType.Char, 255, "kontakt_nazev_txt"),
+            new OleDbParameter("kontakt_telefon", OleDbType.Char, 50, "kontakt_telefon"),
+            new OleDbParameter("kontakt_email", OleDbType.Char, 50, "kontakt_email"),
+            new OleDbParameter("Original_id", OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
 
         }
 

@@ -45,7 +45,7 @@ namespace Syvafen.Fenix.OOU.Business.DB {
             InitDbConnection();
         }
 
-        private System.Data.OleDb.OleDbTransaction Transaction {
+        private OleDbTransaction Transaction {
             get;
             set;
         }
@@ -356,7 +356,7 @@ namespace Syvafen.Fenix.OOU.Business.DB {
             cmdUlozCisLegislativa.CommandText = "UPDATE       oou_cis_legislativa\r\nSET                kod = ?, nazev = ?\r\nWHERE        (id = ?)";
             cmdUlozCisLegislativa.Connection = oleConnVyvoj;
             cmdUlozCisLegislativa.Parameters.AddRange(new OleDbParameter[] {
-                new OleDbParameter("kod", OleDbType.Integer, 4, "kod"),
+                new OleDbParameter("kod", OleDbType.VarChar, 50, "kod"),
                 new OleDbParameter("nazev", OleDbType.Char, 255, "nazev"),
                 new OleDbParameter("Original_id", OleDbType.Integer, 4, ParameterDirection.Input, false, 0, 0, "id", DataRowVersion.Original, null)});
         }

@@ -7,21 +7,21 @@ namespace Syvafen.Fenix.OOU.Business.DB {
         
         private System.ComponentModel.IContainer components;
         
-        private global::System.Data.OleDb.OleDbDataAdapter odaPrehledMajiteluSubjektu;
+        private global::OleDbDataAdapter odaPrehledMajiteluSubjektu;
         
-        private global::System.Data.OleDb.OleDbCommand cmdPrehledMajiteluSubjektuSelect;
+        private global::OleDbCommand cmdPrehledMajiteluSubjektuSelect;
         
-        private global::System.Data.OleDb.OleDbCommand cmdPrehledSubjektu;
+        private global::OleDbCommand cmdPrehledSubjektu;
         
-        private global::System.Data.OleDb.OleDbDataAdapter odaPrehledSubjektu;
+        private global::OleDbDataAdapter odaPrehledSubjektu;
         
-        private global::System.Data.OleDb.OleDbCommand cmdUlozSubjektMajiteleInsert;
+        private global::OleDbCommand cmdUlozSubjektMajiteleInsert;
         
-        private global::System.Data.OleDb.OleDbCommand cmdUlozSubjektMajiteleIUpdate;
+        private global::OleDbCommand cmdUlozSubjektMajiteleIUpdate;
         
-        private global::System.Data.OleDb.OleDbCommand cmdSelectSubjektyAgendy;
+        private global::OleDbCommand cmdSelectSubjektyAgendy;
         
-        private global::System.Data.OleDb.OleDbDataAdapter odaNactiSubjektyAgendy;
+        private global::OleDbDataAdapter odaNactiSubjektyAgendy;
         
         [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
         public DtmMajitelKonfig() {
@@ -45,14 +45,14 @@ namespace Syvafen.Fenix.OOU.Business.DB {
         
         [global::System.Diagnostics.DebuggerNonUserCodeAttribute()]
         private void InitializeComponent() {
-            this.odaPrehledMajiteluSubjektu = new global::System.Data.OleDb.OleDbDataAdapter();
-            this.cmdPrehledMajiteluSubjektuSelect = new global::System.Data.OleDb.OleDbCommand();
-            this.cmdPrehledSubjektu = new global::System.Data.OleDb.OleDbCommand();
-            this.odaPrehledSubjektu = new global::System.Data.OleDb.OleDbDataAdapter();
-            this.cmdUlozSubjektMajiteleInsert = new global::System.Data.OleDb.OleDbCommand();
-            this.cmdUlozSubjektMajiteleIUpdate = new global::System.Data.OleDb.OleDbCommand();
-            this.cmdSelectSubjektyAgendy = new global::System.Data.OleDb.OleDbCommand();
-            this.odaNactiSubjektyAgendy = new global::System.Data.OleDb.OleDbDataAdapter();
+            this.odaPrehledMajiteluSubjektu = new global::OleDbDataAdapter();
+            this.cmdPrehledMajiteluSubjektuSelect = new global::OleDbCommand();
+            this.cmdPrehledSubjektu = new global::OleDbCommand();
+            this.odaPrehledSubjektu = new global::OleDbDataAdapter();
+            this.cmdUlozSubjektMajiteleInsert = new global::OleDbCommand();
+            this.cmdUlozSubjektMajiteleIUpdate = new global::OleDbCommand();
+            this.cmdSelectSubjektyAgendy = new global::OleDbCommand();
+            this.odaNactiSubjektyAgendy = new global::OleDbDataAdapter();
             // 
             // oleConnVyvoj
             // 
@@ -113,43 +113,43 @@ namespace Syvafen.Fenix.OOU.Business.DB {
             // 
             // cmdUlozSubjektMajiteleInsert
             // 
-            this.cmdUlozSubjektMajiteleInsert.CommandText = @"INSERT INTO oou_subjekt (id, ico_majitel, id_typ_subjektu, subjekt_ico_majitel, ico, nazev, adresa, kontakt_titul, kontakt_jmeno, kontakt_prijmeni, kontakt_nazev_txt, kontakt_telefon, kontakt_email) VALUES (@id, @ico_majitel, @id_typ_subjektu, @subjekt_ico_majitel, @ico, @nazev, @adresa, @kontakt_titul, @kontakt_jmeno, @kontakt_prijmeni, @kontakt_nazev_txt, @kontakt_telefon, @kontakt_email)";
+            this.cmdUlozSubjektMajiteleInsert.CommandText = @"INSERT INTO oou_subjekt (id, ico_majitel, id_typ_subjektu, subjekt_ico_majitel, ico, nazev, adresa, kontakt_titul, kontakt_jmeno, kontakt_prijmeni, kontakt_nazev_txt, kontakt_telefon, kontakt_email) VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)";
             this.cmdUlozSubjektMajiteleInsert.Connection = this.oleConnVyvoj;
-            this.cmdUlozSubjektMajiteleInsert.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-                        new System.Data.OleDb.OleDbParameter("id", System.Data.OleDb.OleDbType.Integer, 4, "id"),
-                        new System.Data.OleDb.OleDbParameter("ico_majitel", System.Data.OleDb.OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico_majitel", System.Data.DataRowVersion.Current, null),
-                        new System.Data.OleDb.OleDbParameter("id_typ_subjektu", System.Data.OleDb.OleDbType.Integer, 4, "id_typ_subjektu"),
-                        new System.Data.OleDb.OleDbParameter("subjekt_ico_majitel", System.Data.OleDb.OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "subjekt_ico_majitel", System.Data.DataRowVersion.Current, null),
-                        new System.Data.OleDb.OleDbParameter("ico", System.Data.OleDb.OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico", System.Data.DataRowVersion.Current, null),
-                        new System.Data.OleDb.OleDbParameter("nazev", System.Data.OleDb.OleDbType.VarChar, 255, "nazev"),
-                        new System.Data.OleDb.OleDbParameter("adresa", System.Data.OleDb.OleDbType.VarChar, 1000, "adresa"),
-                        new System.Data.OleDb.OleDbParameter("kontakt_titul", System.Data.OleDb.OleDbType.VarChar, 50, "kontakt_titul"),
-                        new System.Data.OleDb.OleDbParameter("kontakt_jmeno", System.Data.OleDb.OleDbType.VarChar, 100, "kontakt_jmeno"),
-                        new System.Data.OleDb.OleDbParameter("kontakt_prijmeni", System.Data.OleDb.OleDbType.VarChar, 100, "kontakt_prijmeni"),
-                        new System.Data.OleDb.OleDbParameter("kontakt_nazev_txt", System.Data.OleDb.OleDbType.VarChar, 255, "kontakt_nazev_txt"),
-                        new System.Data.OleDb.OleDbParameter("kontakt_telefon", System.Data.OleDb.OleDbType.VarChar, 50, "kontakt_telefon"),
-                        new System.Data.OleDb.OleDbParameter("kontakt_email", System.Data.OleDb.OleDbType.VarChar, 50, "kontakt_email")});
+            this.cmdUlozSubjektMajiteleInsert.Parameters.AddRange(new OleDbParameter[] {
+                        new OleDbParameter("id", OleDbType.Integer, 4, "id"),
+                        new OleDbParameter("ico_majitel", OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico_majitel", System.Data.DataRowVersion.Current, null),
+                        new OleDbParameter("id_typ_subjektu", OleDbType.Integer, 4, "id_typ_subjektu"),
+                        new OleDbParameter("subjekt_ico_majitel", OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "subjekt_ico_majitel", System.Data.DataRowVersion.Current, null),
+                        new OleDbParameter("ico", OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico", System.Data.DataRowVersion.Current, null),
+                        new OleDbParameter("nazev", OleDbType.VarChar, 255, "nazev"),
+                        new OleDbParameter("adresa", OleDbType.VarChar, 1000, "adresa"),
+                        new OleDbParameter("kontakt_titul", OleDbType.VarChar, 50, "kontakt_titul"),
+                        new OleDbParameter("kontakt_jmeno", OleDbType.VarChar, 100, "kontakt_jmeno"),
+                        new OleDbParameter("kontakt_prijmeni", OleDbType.VarChar, 100, "kontakt_prijmeni"),
+                        new OleDbParameter("kontakt_nazev_txt", OleDbType.VarChar, 255, "kontakt_nazev_txt"),
+                        new OleDbParameter("kontakt_telefon", OleDbType.VarChar, 50, "kontakt_telefon"),
+                        new OleDbParameter("kontakt_email", OleDbType.VarChar, 50, "kontakt_email")});
             // 
             // cmdUlozSubjektMajiteleIUpdate
             // 
-            this.cmdUlozSubjektMajiteleIUpdate.CommandText = "UPDATE oou_subjekt SET subjekt_ico_majitel = @subjekt_ico_majitel, ico = @ico, naz" +
-                "ev = @nazev, adresa = @adresa, kontakt_titul = @kontakt_titul, kontakt_jmeno = @" +
-                "kontakt_jmeno, kontakt_prijmeni = @kontakt_prijmeni, kontakt_nazev_txt = @kontak" +
-                "t_nazev_txt, kontakt_telefon = @kontakt_telefon, kontakt_email = @kontakt_email " +
-                "WHERE (id = @Original_id)";
+            this.cmdUlozSubjektMajiteleIUpdate.CommandText = "UPDATE oou_subjekt SET subjekt_ico_majitel = ?, ico = ?, naz" +
+                "ev = ?, adresa = ?, kontakt_titul = ?, kontakt_jmeno = ?" +
+                ", kontakt_prijmeni = ?, kontakt_nazev_txt = ?" +
+                ", kontakt_telefon = ?, kontakt_email = ? " +
+                "WHERE (id = ?)";
             this.cmdUlozSubjektMajiteleIUpdate.Connection = this.oleConnVyvoj;
-            this.cmdUlozSubjektMajiteleIUpdate.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-                        new System.Data.OleDb.OleDbParameter("subjekt_ico_majitel", System.Data.OleDb.OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "subjekt_ico_majitel", System.Data.DataRowVersion.Current, null),
-                        new System.Data.OleDb.OleDbParameter("ico", System.Data.OleDb.OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico", System.Data.DataRowVersion.Current, null),
-                        new System.Data.OleDb.OleDbParameter("nazev", System.Data.OleDb.OleDbType.VarChar, 255, "nazev"),
-                        new System.Data.OleDb.OleDbParameter("adresa", System.Data.OleDb.OleDbType.VarChar, 1000, "adresa"),
-                        new System.Data.OleDb.OleDbParameter("kontakt_titul", System.Data.OleDb.OleDbType.VarChar, 50, "kontakt_titul"),
-                        new System.Data.OleDb.OleDbParameter("kontakt_jmeno", System.Data.OleDb.OleDbType.VarChar, 100, "kontakt_jmeno"),
-                        new System.Data.OleDb.OleDbParameter("kontakt_prijmeni", System.Data.OleDb.OleDbType.VarChar, 100, "kontakt_prijmeni"),
-                        new System.Data.OleDb.OleDbParameter("kontakt_nazev_txt", System.Data.OleDb.OleDbType.VarChar, 255, "kontakt_nazev_txt"),
-                        new System.Data.OleDb.OleDbParameter("kontakt_telefon", System.Data.OleDb.OleDbType.VarChar, 50, "kontakt_telefon"),
-                        new System.Data.OleDb.OleDbParameter("kontakt_email", System.Data.OleDb.OleDbType.VarChar, 50, "kontakt_email"),
-                        new System.Data.OleDb.OleDbParameter("Original_id", System.Data.OleDb.OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
+            this.cmdUlozSubjektMajiteleIUpdate.Parameters.AddRange(new OleDbParameter[] {
+                        new OleDbParameter("subjekt_ico_majitel", OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "subjekt_ico_majitel", System.Data.DataRowVersion.Current, null),
+                        new OleDbParameter("ico", OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico", System.Data.DataRowVersion.Current, null),
+                        new OleDbParameter("nazev", OleDbType.VarChar, 255, "nazev"),
+                        new OleDbParameter("adresa", OleDbType.VarChar, 1000, "adresa"),
+                        new OleDbParameter("kontakt_titul", OleDbType.VarChar, 50, "kontakt_titul"),
+                        new OleDbParameter("kontakt_jmeno", OleDbType.VarChar, 100, "kontakt_jmeno"),
+                        new OleDbParameter("kontakt_prijmeni", OleDbType.VarChar, 100, "kontakt_prijmeni"),
+                        new OleDbParameter("kontakt_nazev_txt", OleDbType.VarChar, 255, "kontakt_nazev_txt"),
+                        new OleDbParameter("kontakt_telefon", OleDbType.VarChar, 50, "kontakt_telefon"),
+                        new OleDbParameter("kontakt_email", OleDbType.VarChar, 50, "kontakt_email"),
+                        new OleDbParameter("Original_id", OleDbType.Integer, 4, System.Data.ParameterDirection.Input, false, ((byte)(0)), ((byte)(0)), "id", System.Data.DataRowVersion.Original, null)});
             // 
             // cmdSelectSubjektyAgendy
             // 
@@ -160,12 +160,12 @@ namespace Syvafen.Fenix.OOU.Business.DB {
                 "ontakt_prijmeni, oou_subjekt.kontakt_nazev_txt, oou_subjekt.kontakt_email FROM o" +
                 "ou_subjekt INNER JOIN oou_subjekt_agendy ON oou_subjekt_agendy.id_subjekt = oou_s" +
                 "ubjekt.id LEFT OUTER JOIN oou_cis_typ_subjektu ON oou_cis_typ_subjektu.id = oou_s" +
-                "ubjekt.id_typ_subjektu WHERE (oou_subjekt_agendy.id_agendovy_list = @id_agendovy" +
-                "_list) AND (oou_subjekt.ico_majitel = @ico_majitel)";
+                "ubjekt.id_typ_subjektu WHERE (oou_subjekt_agendy.id_agendovy_list = ?" +
+                ") AND (oou_subjekt.ico_majitel = ?)";
             this.cmdSelectSubjektyAgendy.Connection = this.oleConnVyvoj;
-            this.cmdSelectSubjektyAgendy.Parameters.AddRange(new System.Data.OleDb.OleDbParameter[] {
-                        new System.Data.OleDb.OleDbParameter("id_agendovy_list", System.Data.OleDb.OleDbType.Integer, 4, "id_agendovy_list"),
-                        new System.Data.OleDb.OleDbParameter("ico_majitel", System.Data.OleDb.OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico_majitel", System.Data.DataRowVersion.Current, null)});
+            this.cmdSelectSubjektyAgendy.Parameters.AddRange(new OleDbParameter[] {
+                        new OleDbParameter("id_agendovy_list", OleDbType.Integer, 4, "id_agendovy_list"),
+                        new OleDbParameter("ico_majitel", OleDbType.Numeric, 9, System.Data.ParameterDirection.Input, false, ((byte)(10)), ((byte)(0)), "ico_majitel", System.Data.DataRowVersion.Current, null)});
             // 
             // odaNactiSubjektyAgendy
             // 
