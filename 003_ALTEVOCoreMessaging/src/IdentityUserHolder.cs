@@ -15,8 +15,8 @@ namespace ALTEVO.Core.Messaging
         }
 
         ScopedContextHolder<IRequestSecurityContext> ScopedContextHolder { get; }
-        public ClaimsPrincipal User => this.ScopedContextHolder.Context.User;
-        public string MessageSecurityCode => this.ScopedContextHolder.Context.EndpointData.TryGetValue("MessageSecurityCode", out var value)  ? value.ToString() : null;
+        public ClaimsPrincipal User => this.ScopedContextHolder.Context?.User;
+        public string MessageSecurityCode => this.ScopedContextHolder.Context?.EndpointData is { } endpointData && endpointData.TryGetValue("MessageSecurityCode", out var value)  ? value.ToString() : null;
 
         internal void SetSecurityContextAndMessageCode(ClaimsPrincipal claimsPrincipal, string messageSecurityCode)
         {
