@@ -101,7 +101,7 @@ internal sealed class Request : IRequest, IBodyBuilder
         }
         else if (values != null)
         {
-            foreach (var property in values.GetType().GetProperties().Where(p => p.CanRead && p.GetIndexParameters().Length == 0))
+            foreach (var property in values.GetType().GetProperties(System.Reflection.BindingFlags.Public | System.Reflection.BindingFlags.Instance).Where(p => p.CanRead && p.GetIndexParameters().Length == 0))
             {
                 WithArgument(property.Name, property.GetValue(values));
             }
