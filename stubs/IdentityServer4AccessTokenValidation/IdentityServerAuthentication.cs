@@ -31,6 +31,10 @@ namespace IdentityServer4.AccessTokenValidation
                 jwt.RequireHttpsMetadata = options.RequireHttpsMetadata;
                 jwt.Audience = options.ApiName;
                 jwt.TokenValidationParameters.ValidateAudience = !string.IsNullOrEmpty(options.ApiName);
+                // As the original: claim types stay as the authority wrote them ("sub", "role" ...).
+                jwt.MapInboundClaims = false;
+                jwt.TokenValidationParameters.NameClaimType = "name";
+                jwt.TokenValidationParameters.RoleClaimType = "role";
                 if (options.JwtBearerEvents != null) jwt.Events = options.JwtBearerEvents;
             });
         }
