@@ -7,7 +7,8 @@
 //                   into the item the path names; a multipart upload keeps the file's bytes.
 //   GET             the item whose id, code, name, number or path key the path names; a list
 //                   {items,totalCount} of the items that refer to the path values or fit the query
-//                   (Offset/Limit page it); "Is…/Check…/Authorize…" routes answer whether such items exist.
+//                   (Offset/Limit page it; a single item answers as the item and as a one-item page);
+//                   "Is…/Check…/Authorize…" routes answer whether such items exist.
 //                   A version check (If-None-Match) answers 304 when a stored item names that version.
 //   DELETE          removes the items the path or query names: 204, or 404 when there is none.
 // The token endpoint (…/connect/token) is a plain stand-in: it hands out a random bearer token; every
@@ -185,7 +186,7 @@ public sealed class AltevoServer : IAsyncDisposable
                         file = it;
                         goto Send;
                     }
-                    status = 200; reply = it.Data.DeepClone();
+                    status = 200; reply = Both(it);
                     goto Send;
                 }
                 var list = items.Where(i => values.All(v => Refers(i, v)) && query.All(q => Fits(i, q.Key, q.Value))).ToList();
@@ -196,8 +197,9 @@ public sealed class AltevoServer : IAsyncDisposable
                 }
                 int offset = int.TryParse(req.Query["Offset"], out var o) ? o : 0;
                 int limit = int.TryParse(req.Query["Limit"], out var l) ? l : int.MaxValue;
-                var page = new JsonArray(list.Skip(offset).Take(limit).Select(i => i.Data.DeepClone()).ToArray());
-                status = 200; reply = new JsonObject { ["items"] = page, ["totalCount"] = list.Count };
+                var found = list.Skip(offset).Take(limit).ToList();
+                status = 200;
+                reply = found.Count == 1 ? Both(found[0]) : new JsonObject { ["items"] = new JsonArray(found.Select(i => i.Data.DeepClone()).ToArray()), ["totalCount"] = list.Count };
                 goto Send;
             }
             if (HttpMethods.IsDelete(method))
@@ -224,17 +226,21 @@ public sealed class AltevoServer : IAsyncDisposable
             if (body is JsonObject obj)
             {
                 foreach (var p in obj.ToList())
+                {
+                    if (p.Key.Equals("id", StringComparison.OrdinalIgnoreCase) && Id(obj) == null && Id(target.Data) != null)
+                        continue; // an update without an id keeps the item's id
                     target.Data[p.Key] = p.Value?.DeepClone();
+                }
             }
             else if (body != null)
                 target.Data["value"] = body.DeepClone();
             if (Id(target.Data) == null)
-                target.Data["id"] = Guid.NewGuid().ToString();
+                target.Data[target.Data.Select(p => p.Key).FirstOrDefault(k => k.Equals("id", StringComparison.OrdinalIgnoreCase)) ?? "id"] = Guid.NewGuid().ToString();
             if (content != null) { target.Content = content; target.ContentType = contentType; target.Uploaded = true; }
             else if (target.Content == null)
             {
                 // an item made from an upload (its body names the upload's id) takes the upload's bytes
-                var from = store.Values.SelectMany(l => l).FirstOrDefault(i => i.Content != null && target.Data.Any(p => p.Value is JsonValue && i.Data["id"] != null && Same(p.Value, i.Data["id"].ToString())));
+                var from = store.Values.SelectMany(l => l).FirstOrDefault(i => i.Content != null && Id(i.Data) is string uid && target.Data.Any(p => p.Value is JsonValue && Same(p.Value, uid)));
                 if (from != null) { target.Content = from.Content; target.ContentType = from.ContentType; }
             }
             reply = target.Data.DeepClone();
@@ -244,7 +250,7 @@ public sealed class AltevoServer : IAsyncDisposable
         if (file != null)
         {
             ctx.Response.ContentType = file.ContentType ?? "application/octet-stream";
-            ctx.Response.Headers.ETag = $"\"{file.Data["id"]}\"";
+            ctx.Response.Headers.ETag = $"\"{Id(file.Data)}\"";
             await ctx.Response.Body.WriteAsync(file.Content);
         }
         else if (reply != null)
@@ -252,6 +258,18 @@ public sealed class AltevoServer : IAsyncDisposable
             ctx.Response.ContentType = "application/json";
             await ctx.Response.WriteAsync(reply?.ToJsonString() ?? "null");
         }
+    }
+
+    /// <summary>
+    /// One item answers in both shapes a caller may read: the item's own fields, and a one-item
+    /// page {items,totalCount} (the routes do not tell which of the two the caller wants).
+    /// </summary>
+    private static JsonObject Both(Item i)
+    {
+        var o = (JsonObject)i.Data.DeepClone();
+        o["items"] = new JsonArray(i.Data.DeepClone());
+        o["totalCount"] = 1;
+        return o;
     }
 
     private List<Item> Items(string coll)
@@ -262,9 +280,12 @@ public sealed class AltevoServer : IAsyncDisposable
 
     private static string Id(JsonObject o)
     {
-        var p = o.FirstOrDefault(x => x.Key.Equals("id", StringComparison.OrdinalIgnoreCase));
-        string s = p.Value is JsonValue v ? v.ToString() : null;
-        return string.IsNullOrEmpty(s) || s == Guid.Empty.ToString() || s == "0" ? null : s;
+        foreach (var p in o.Where(x => x.Key.Equals("id", StringComparison.OrdinalIgnoreCase)))
+        {
+            string s = p.Value is JsonValue v ? v.ToString() : null;
+            if (!(string.IsNullOrEmpty(s) || s == Guid.Empty.ToString() || s == "0")) return s;
+        }
+        return null;
     }
 
     /// <summary>The item is the one this value names: its id, code, name, number … or a path key it was stored under.</summary>
