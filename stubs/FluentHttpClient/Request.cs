@@ -60,8 +60,19 @@ public static class RequestExtensions
 {
     public static IRequest WithBody<T>(this IRequest request, T body) => request.WithBody(b => b.Model(body));
 
-    public static IRequest WithOptions(this IRequest request, bool? ignoreHttpErrors = null, bool? ignoreNullArguments = null)
-        => request.WithOptions(new RequestOptions { IgnoreHttpErrors = ignoreHttpErrors, IgnoreNullArguments = ignoreNullArguments });
+    /// <summary>
+    /// Sets the options. Besides ignoreHttpErrors, the code names the same switch in other ways:
+    /// acceptNotFound, allowAnyHttpStatus and ignoreStatusCode mean ignoreHttpErrors;
+    /// interpretNotSuccessAsError, throwExceptionOnError, throwExceptions and throwOnError mean its opposite.
+    /// </summary>
+    public static IRequest WithOptions(this IRequest request, bool? ignoreHttpErrors = null, bool? ignoreNullArguments = null,
+        bool? acceptNotFound = null, bool? allowAnyHttpStatus = null, bool? ignoreStatusCode = null,
+        bool? interpretNotSuccessAsError = null, bool? throwExceptionOnError = null, bool? throwExceptions = null, bool? throwOnError = null)
+    {
+        var throwing = interpretNotSuccessAsError ?? throwExceptionOnError ?? throwExceptions ?? throwOnError;
+        var ignore = ignoreHttpErrors ?? acceptNotFound ?? allowAnyHttpStatus ?? ignoreStatusCode ?? (throwing == null ? null : !throwing);
+        return request.WithOptions(new RequestOptions { IgnoreHttpErrors = ignore, IgnoreNullArguments = ignoreNullArguments });
+    }
 
     public static IRequest WithBearerAuthentication(this IRequest request, string token) => request.WithAuthentication("Bearer", token);
 }
