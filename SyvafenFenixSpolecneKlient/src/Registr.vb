@@ -5,7 +5,7 @@ Imports Microsoft.Win32
 ''' společná větev (Software\VELTETRA\Fenix\!Spol) a politiky správce.
 ''' </summary>
 Public NotInheritable Class Registr
-    Private Const conUserNode As String = "HKEY_CURRENT_USER\Software\VELTETRA\Fenix\"
+    Private Const conUserNode As String = "Software\VELTETRA\Fenix\"
     Private Const conSpolNode As String = conUserNode & "!Spol\"
     Private Const conPolicyNode As String = "Software\Policies\VELTETRA\Fenix"
 
@@ -14,11 +14,27 @@ Public NotInheritable Class Registr
         Return zaklad & sekce
     End Function
 
-    Private Shared Function Cti(ByVal uzel As String, ByVal klic As String, ByVal defValue As String) As String
-        Dim v As Object = Registry.GetValue(uzel, klic, defValue)
-        If v Is Nothing Then Return defValue
-        Return v.ToString()
+    ''' <summary>
+    ''' Název hodnoty bez ohledu na velikost písmen, jako v registru Windows (i nad registrem Mona).
+    ''' </summary>
+    Private Shared Function Nazev(ByVal k As RegistryKey, ByVal klic As String) As String
+        Return If(k.GetValueNames().FirstOrDefault(Function(n) String.Equals(n, klic, StringComparison.OrdinalIgnoreCase)), klic)
     End Function
+
+    Private Shared Function Cti(ByVal uzel As String, ByVal klic As String, ByVal defValue As String) As String
+        Using k As RegistryKey = Registry.CurrentUser.OpenSubKey(uzel)
+            If k Is Nothing Then Return defValue
+            Dim v As Object = k.GetValue(Nazev(k, klic))
+            If v Is Nothing Then Return defValue
+            Return v.ToString()
+        End Using
+    End Function
+
+    Private Shared Sub Pis(ByVal uzel As String, ByVal klic As String, ByVal hodnota As String, ByVal typ As RegistryValueKind)
+        Using k As RegistryKey = Registry.CurrentUser.CreateSubKey(uzel)
+            k.SetValue(Nazev(k, klic), hodnota, typ)
+        End Using
+    End Sub
 
     Public Shared Function CtiReg(ByVal appName As String, ByVal klic As String, Optional ByVal defValue As String = "", Optional ByVal sekce As String = "") As String
         Return Cti(Uzel(conUserNode & appName & "\", sekce), klic, defValue)
@@ -26,7 +42,7 @@ Public NotInheritable Class Registr
 
     Public Shared Sub PisReg(ByVal appName As String, ByVal klic As String, ByVal hodnota As String,
                              Optional ByVal typ As RegistryValueKind = RegistryValueKind.String, Optional ByVal sekce As String = "")
-        Registry.SetValue(Uzel(conUserNode & appName & "\", sekce), klic, hodnota, typ)
+        Pis(Uzel(conUserNode & appName & "\", sekce), klic, hodnota, typ)
     End Sub
 
     Public Shared Function CtiSpolReg(ByVal klic As String, Optional ByVal defValue As String = "", Optional ByVal sekce As String = "") As String
@@ -35,7 +51,7 @@ Public NotInheritable Class Registr
 
     Public Shared Sub PisSpolReg(ByVal klic As String, ByVal hodnota As String,
                                  Optional ByVal typ As RegistryValueKind = RegistryValueKind.String, Optional ByVal sekce As String = "")
-        Registry.SetValue(Uzel(conSpolNode, sekce), klic, hodnota, typ)
+        Pis(Uzel(conSpolNode, sekce), klic, hodnota, typ)
     End Sub
 
     ''' <summary>
@@ -45,7 +61,7 @@ Public NotInheritable Class Registr
         For Each koren As RegistryKey In {Registry.LocalMachine, Registry.CurrentUser}
             Try
                 Using k As RegistryKey = koren.OpenSubKey(conPolicyNode)
-                    If k IsNot Nothing AndAlso k.GetValue(klic) IsNot Nothing Then Return k.GetValue(klic).ToString()
+                    If k IsNot Nothing AndAlso k.GetValue(Nazev(k, klic)) IsNot Nothing Then Return k.GetValue(Nazev(k, klic)).ToString()
                 End Using
             Catch ex As Exception
             End Try

@@ -44,6 +44,17 @@ Public Class SpolecneKlientTests
     End Sub
 
     <Fact>
+    Public Sub AutoRunConnectionComesFromTheExecutorRegistryKeyAsTheSettingsFormWritesIt()
+        Dim app As String = "SpolecneKlientTest"
+        Registr.PisReg(app, "Provider", "0", Microsoft.Win32.RegistryValueKind.String, "Executor")
+        Registr.PisReg(app, "Server", "(local)", Microsoft.Win32.RegistryValueKind.String, "Executor")
+        Registr.PisReg(app, "Database", "fenix", Microsoft.Win32.RegistryValueKind.String, "Executor")
+        Registr.PisReg(app, "Login", "fenix", Microsoft.Win32.RegistryValueKind.String, "Executor")
+        Registr.PisReg(app, "PWD", Convert.ToBase64String(System.Text.Encoding.Unicode.GetBytes("fenix")), Microsoft.Win32.RegistryValueKind.String, "Executor")
+        Assert.Equal(ConnString, SpojeniDb.GetAutoConnString(app))
+    End Sub
+
+    <Fact>
     Public Sub DbValuesTurnDbNullIntoEmptyDefaults()
         Assert.Equal("", DbVal.ToStr(DBNull.Value))
         Assert.Equal(0, DbVal.ToInt(DBNull.Value))
