@@ -29,8 +29,8 @@ namespace ALTEVO.Core.Telemetry.Client.AspNetCore
                         jwtHeaders.ToString().StartsWith("Bearer ", StringComparison.Ordinal))
                     {
                         JwtSecurityTokenHandler jwtHandler = new JwtSecurityTokenHandler();
-                        // Removes every occurrence of "Bearer ", not just the leading prefix.
-                        string rawToken = jwtHeaders.ToString().Replace("Bearer ", string.Empty);
+                        // Removes only the leading "Bearer " prefix.
+                        string rawToken = jwtHeaders.ToString().Substring("Bearer ".Length);
 
                         if (jwtHandler.CanReadToken(rawToken))
                         {

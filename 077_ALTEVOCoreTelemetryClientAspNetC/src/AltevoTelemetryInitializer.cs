@@ -28,11 +28,10 @@ namespace ALTEVO.Core.Telemetry.Client.AspNetCore
         public AltevoTelemetryInitializer(IConfiguration configuration, 
                                         IOptions<AuthorizationServiceOptions> authorizationServiceOptions)
         {
-            // Throws a NullReferenceException at the next line when the "Telemetry" section is
-            // missing, because Get returns null then.
+            // A missing "Telemetry" section leaves the role name unset.
             TelemetryOptions telemetryOptions = configuration.GetSection("Telemetry").Get<TelemetryOptions>();
 
-            roleName = telemetryOptions.ServiceName;
+            roleName = telemetryOptions?.ServiceName;
 
             // Computed once per process, so every item from one run shares a minute-precision
             // start stamp, for example "202401311405".
