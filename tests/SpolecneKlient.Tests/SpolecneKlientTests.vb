@@ -95,6 +95,25 @@ Public Class SpolecneKlientTests
     End Sub
 
     <Fact>
+    Public Sub MailGoesOutThroughTheSmtpServerOfTheGlobalSettings()
+        Dim sink As New SmtpSink.SmtpServer(25425, Path.Combine(Path.GetTempPath(), "sk-mail"))
+        Try
+            ConnectionKeeper.SetConnStringIfEmpty(ConnString, SpojeniDb.ESupportedProviders.Klient_SQLServer)
+            SauUzivNastaveni.SetGlobal(ConnString, "SMTP_Server", "127.0.0.1")
+            SauUzivNastaveni.SetGlobal(ConnString, "SMTP_Port", "25425")
+            SauUzivNastaveni.SetGlobal(ConnString, "SMTP_Odesilatel", "ire@fenix.test")
+            Dim chyba As String = ""
+            Dim odesilatel As New MailSender With {.IsMessageBodyHtml = True}
+            Assert.True(odesilatel.SendMail("a@fenix.test; b@fenix.test", "", "c@fenix.test", "Změny v ISIR", "<b>3 subjekty</b>", chyba), chyba)
+            Assert.Single(sink.Messages)
+            Assert.Equal(3, sink.Messages(0).To.Count)
+            Assert.False(Mailer.VerifyEmailAddress("a@fenix"))
+        Finally
+            sink.Stop()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LicenceCheckRefusesWithoutAndWithAnUnverifiableRecord()
         Run("DELETE FROM sau_licence")
         Dim bezZaznamu As New LicenceChecker()
