@@ -14,7 +14,7 @@ Public MustInherit Class ComConnectorPredek
     Public Overridable Function Initialize(ByVal vgConnect As String, ByVal vAppName As String, ByVal vUserName As String) As Boolean
         Dim connStr As String = SpojeniDb.GetNetConstrFromDsnConnect(vgConnect)
         Dim errMsg As String = ""
-        _Initialized = SpojeniDb.VerifyConnString(connStr, errMsg, True)
+        _Initialized = SpojeniDb.VerifyConnString(connStr, errMsg, False)
         If _Initialized Then
             ConnectionKeeper.SetConnStringIfEmpty(connStr, If(connStr.ToLower().Contains("oracle"), SpojeniDb.ESupportedProviders.Oracle, SpojeniDb.ESupportedProviders.Klient_SQLServer))
             PrihlasenaOsoba.DejPrihlasenouOsobu(vUserName)
