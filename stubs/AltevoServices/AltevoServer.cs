@@ -110,7 +110,8 @@ public sealed class AltevoServer : IAsyncDisposable
                 content = ms.ToArray();
                 contentType = upload.ContentType;
                 o["fileName"] = upload.FileName;
-                o["size"] = content.Length;
+                o["fileSize"] = content.Length;
+                o["uploadedBytes"] = content.Length;
             }
             body = o;
         }
@@ -236,11 +237,11 @@ public sealed class AltevoServer : IAsyncDisposable
                 target.Data["value"] = body.DeepClone();
             if (Id(target.Data) == null)
                 target.Data[target.Data.Select(p => p.Key).FirstOrDefault(k => k.Equals("id", StringComparison.OrdinalIgnoreCase)) ?? "id"] = Guid.NewGuid().ToString();
-            if (content != null) { target.Content = content; target.ContentType = contentType; target.Uploaded = true; }
+            if (content != null) { target.Content = content; target.ContentType = contentType; target.Uploaded = true; target.Data["uploadId"] = Id(target.Data); }
             else if (target.Content == null)
             {
-                // an item made from an upload (its body names the upload's id) takes the upload's bytes
-                var from = store.Values.SelectMany(l => l).FirstOrDefault(i => i.Content != null && Id(i.Data) is string uid && target.Data.Any(p => p.Value is JsonValue && Same(p.Value, uid)));
+                // an item made from an upload (its path or body names the upload's id) takes the upload's bytes
+                var from = store.Values.SelectMany(l => l).FirstOrDefault(i => i.Content != null && Id(i.Data) is string uid && (target.Keys.Contains(uid) || target.Data.Any(p => p.Value is JsonValue && Same(p.Value, uid))));
                 if (from != null) { target.Content = from.Content; target.ContentType = from.ContentType; }
             }
             reply = target.Data.DeepClone();
