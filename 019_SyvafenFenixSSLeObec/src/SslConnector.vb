@@ -92,7 +92,7 @@ Public Class SslConnector
         ws = New eobec4vitaPortTypeClient(tmpBinding, tmpEndpoint)
         ' The certificate object itself is not attached; WCF finds it again by serial number in
         ' the CurrentUser personal store, so the chosen certificate must be installed there.
-        ws.ClientCredentials.ClientCertificate.SetCertificate(StoreLocation.CurrentUser, StoreName.My, X509FindType.FindBySerialNumber, cert.GetSerialNumber)
+        ws.ClientCredentials.ClientCertificate.SetCertificate(StoreLocation.CurrentUser, StoreName.My, X509FindType.FindBySerialNumber, cert.GetSerialNumberString)
     End Sub
 
     Private Function DejParametrSsl(klic As String, Optional DefValue As String = "") As String
@@ -121,7 +121,7 @@ Public Class SslConnector
             _UzivatelSsl = New UzivatelSsl(vUserName, ETypSSL.eObec, _ConStr)
             If Not IsNothing(_UzivatelSsl) Then
                 _Odbor = Trim(_UzivatelSsl.Odbor)
-                _Uzivatel = Trim(_UzivatelSsl.Uzivatel)
+                _Uzivatel = Trim(_UzivatelSsl.UzivatelSsl)
             End If
             ' A user without a records-service mapping gets a message, but the remaining setup
             ' steps still run.
@@ -148,6 +148,7 @@ Public Class SslConnector
                 ' the message below appears. The stored serial number is kept, so the picker is
                 ' not offered again.
                 _Cert = GetCertBySerialNumber(SN)
+                _Initialized = Not IsNothing(_Cert)
             End If
             If Not IsNothing(_Cert) Then
                 Call pripravitWebovouSluzbu(_UrlWs, _Cert)
@@ -176,9 +177,10 @@ Public Class SslConnector
         _ConStr = connStr
         If VerifyConnString(_ConStr, Msg) Then
             _KodAplikace = DejParametrSsl("eObecKodApl")
+            _UzivatelSsl = New UzivatelSsl(vUserName, ETypSSL.eObec, _ConStr)
             If Not IsNothing(_UzivatelSsl) Then
                 _Odbor = Trim(_UzivatelSsl.Odbor)
-                _Uzivatel = Trim(_UzivatelSsl.Uzivatel)
+                _Uzivatel = Trim(_UzivatelSsl.UzivatelSsl)
             End If
             If _Uzivatel.Length = 0 Then
                 MsgBox("Uživatel <" + vUserName + "> nemá nastaven přístup do spisové služby", MsgBoxStyle.Exclamation, "Pozor")
@@ -195,6 +197,7 @@ Public Class SslConnector
                 End If
             Else
                 _Cert = GetCertBySerialNumber(SN)
+                _Initialized = Not IsNothing(_Cert)
             End If
             If Not IsNothing(_Cert) Then
                 Call pripravitWebovouSluzbu(_UrlWs, _Cert)

@@ -1,4 +1,4 @@
-Imports Syvafen.Fenix.SSL.SslConnector
+Imports Syvafen.Fenix.SSL.eObec.SslConnector
 Imports System.Text
 Imports System.Data.OleDb
 
@@ -38,7 +38,7 @@ Public Class UzivatelSsl
         ' The LEFT JOIN together with "typ_ssl IS NULL" keeps users that have no uzivatel_ssl row,
         ' so they still load, with empty SSL fields.
         Sql &= " LEFT JOIN uzivatel_ssl s ON (u.id_uziv=s.id_uziv)" &
-          IIf(TypSsl > 0, " WHERE (typ_ssl=" & TypSsl & " OR typ_ssl IS NULL)", "").ToString
+          IIf(TypSsl > 0, " WHERE (typ_ssl=" & TypSsl & " OR typ_ssl IS NULL)", " WHERE 1=1").ToString
         ' OleDb placeholders are positional, so this "?" is bound by the order of Parameters.Add,
         ' not by the parameter name.
         Sql &= " AND u.login_uziv=?"
@@ -163,7 +163,7 @@ Public Class UzivatelSslList
                         Do While .Read
                             uziList.Add(New UzivatelSsl(.Item(0), .Item(1),
                                            DbNaString(.Item(2)), TypSsl, DbNaString(.Item(3)),
-                                           DbNaString(.Item(4)), DbNaString(.Item(6)), DbNaString(.Item(5))))
+                                           IIf(TypSsl = ETypSSL.eObec, DbNaString(.Item(4)), ""), IIf(TypSsl = ETypSSL.Ginis, DbNaString(.Item(.FieldCount - 1)), IIf(TypSsl = ETypSSL.Athena, DbNaString(.Item(4)), "")), IIf(TypSsl = ETypSSL.Ginis, DbNaString(.Item(4)), "")))
                         Loop
                     End With
                 End Using

@@ -459,13 +459,13 @@ Public Class Singner
 
         Dim SQLPrikaz As String = "SELECT certifikat FROM usp_certifikat WHERE klic = ?"
 
-        Using connection As New System.Data.OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+        Using connection As New OleDbConnection(ConnectionKeeper.ConnString)
             connection.Open()
 
-            Using Prikaz As New OleDb.OleDbCommand(SQLPrikaz, connection)
+            Using Prikaz As New OleDbCommand(SQLPrikaz, connection)
                 ' OLE DB binds ? placeholders by position. The parameter name is not used for
                 ' matching.
-                Prikaz.Parameters.Add(New OleDb.OleDbParameter("klic", OleDb.OleDbType.VarChar)).Value = klic
+                Prikaz.Parameters.Add(New OleDbParameter("klic", OleDbType.VarChar)).Value = klic
 
                 Dim čertifikaZDbBajty As Byte() = Nothing
                 Dim Object2Bytes As Object = Nothing
@@ -573,14 +573,14 @@ Public Class Singner
 
         Dim SQLPrikaz As String = "SELECT vyzadovat_heslo FROM usp_certifikat WHERE klic = ?"
 
-        Using connection As New System.Data.OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+        Using connection As New OleDbConnection(ConnectionKeeper.ConnString)
             connection.Open()
 
-            Using Prikaz As New OleDb.OleDbCommand(SQLPrikaz, connection)
-                Prikaz.Parameters.Add(New OleDb.OleDbParameter("klic", OleDb.OleDbType.VarChar)).Value = klicCertifikatu
+            Using Prikaz As New OleDbCommand(SQLPrikaz, connection)
+                Prikaz.Parameters.Add(New OleDbParameter("klic", OleDbType.VarChar)).Value = klicCertifikatu
 
-                Using dr As OleDb.OleDbDataReader = Prikaz.ExecuteReader()
-                    Dim dr2 As OleDb.OleDbDataReader = dr
+                Using dr As OleDbDataReader = Prikaz.ExecuteReader()
+                    Dim dr2 As OleDbDataReader = dr
 
                     While dr2.Read()
                         vyzadovatHeslo = CInt(dr2.Item(0))
@@ -637,14 +637,14 @@ Public Class Singner
 
         Dim SQLPrikaz As String = "SELECT popis FROM usp_certifikat WHERE klic = ?"
 
-        Using connection As New System.Data.OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+        Using connection As New OleDbConnection(ConnectionKeeper.ConnString)
             connection.Open()
 
-            Using Prikaz As New OleDb.OleDbCommand(SQLPrikaz, connection)
-                Prikaz.Parameters.Add(New OleDb.OleDbParameter("klic", OleDb.OleDbType.VarChar)).Value = klicCertifikatu
+            Using Prikaz As New OleDbCommand(SQLPrikaz, connection)
+                Prikaz.Parameters.Add(New OleDbParameter("klic", OleDbType.VarChar)).Value = klicCertifikatu
 
-                Using dr As OleDb.OleDbDataReader = Prikaz.ExecuteReader()
-                    Dim dr2 As OleDb.OleDbDataReader = dr
+                Using dr As OleDbDataReader = Prikaz.ExecuteReader()
+                    Dim dr2 As OleDbDataReader = dr
 
                     While dr2.Read()
                         popis = dr2.Item(0).ToString()
@@ -678,14 +678,14 @@ Public Class Singner
         Dim SQLPrikaz As String = "SELECT heslo FROM usp_certifikat WHERE klic = ?"
 
 
-        Using connection As New System.Data.OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+        Using connection As New OleDbConnection(ConnectionKeeper.ConnString)
             connection.Open()
 
-            Using Prikaz As New OleDb.OleDbCommand(SQLPrikaz, connection)
-                Prikaz.Parameters.Add(New OleDb.OleDbParameter("klic", OleDb.OleDbType.VarChar)).Value = klicCertifikatu
+            Using Prikaz As New OleDbCommand(SQLPrikaz, connection)
+                Prikaz.Parameters.Add(New OleDbParameter("klic", OleDbType.VarChar)).Value = klicCertifikatu
 
-                Using dr As OleDb.OleDbDataReader = Prikaz.ExecuteReader()
-                    Dim dr2 As OleDb.OleDbDataReader = dr
+                Using dr As OleDbDataReader = Prikaz.ExecuteReader()
+                    Dim dr2 As OleDbDataReader = dr
 
                     While dr2.Read()
                         hesloCert = dr2.Item(0).ToString()
@@ -718,14 +718,14 @@ Public Class Singner
         Dim SQLPrikaz As String = "SELECT vyzadovat_heslo FROM usp_certifikat WHERE klic = ?"
 
 
-        Using connection As New System.Data.OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+        Using connection As New OleDbConnection(ConnectionKeeper.ConnString)
             connection.Open()
 
-            Using Prikaz As New OleDb.OleDbCommand(SQLPrikaz, connection)
-                Prikaz.Parameters.Add(New OleDb.OleDbParameter("klic", OleDb.OleDbType.VarChar)).Value = klicCertifikatu
+            Using Prikaz As New OleDbCommand(SQLPrikaz, connection)
+                Prikaz.Parameters.Add(New OleDbParameter("klic", OleDbType.VarChar)).Value = klicCertifikatu
 
-                Using dr As OleDb.OleDbDataReader = Prikaz.ExecuteReader()
-                    Dim dr2 As OleDb.OleDbDataReader = dr
+                Using dr As OleDbDataReader = Prikaz.ExecuteReader()
+                    Dim dr2 As OleDbDataReader = dr
 
                     While dr2.Read()
                         vyzadovatHeslo = CInt(dr2.Item(0))
@@ -786,24 +786,24 @@ Public Class Singner
                     SQLPrikaz = "UPDATE usp_certifikat SET certifikat = ?, popis = ?, heslo = ?, vyzadovat_heslo = ? WHERE klic = ?"
 
                     ' Vytvoření propojení s DB pro update
-                    Using connectionUpd As New System.Data.OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+                    Using connectionUpd As New OleDbConnection(ConnectionKeeper.ConnString)
                         connectionUpd.Open()
 
-                        Using cmdUpdate As New System.Data.OleDb.OleDbCommand(SQLPrikaz, connectionUpd)
-                            cmdUpdate.Parameters.Add(New System.Data.OleDb.OleDbParameter("certifikat", OleDb.OleDbType.LongVarBinary)).Value = certifikatyBajty
+                        Using cmdUpdate As New OleDbCommand(SQLPrikaz, connectionUpd)
+                            cmdUpdate.Parameters.Add(New OleDbParameter("certifikat", OleDbType.LongVarBinary)).Value = certifikatyBajty
 
                             KontrolovanyText = popis
-                            cmdUpdate.Parameters.Add(New System.Data.OleDb.OleDbParameter("popis", System.Data.OleDb.OleDbType.VarChar)).Value = KontrolovanyText
+                            cmdUpdate.Parameters.Add(New OleDbParameter("popis", OleDbType.VarChar)).Value = KontrolovanyText
 
-                            cmdUpdate.Parameters.Add(New System.Data.OleDb.OleDbParameter("heslo", System.Data.OleDb.OleDbType.VarChar)).Value = HesloCertifikatu
+                            cmdUpdate.Parameters.Add(New OleDbParameter("heslo", OleDbType.VarChar)).Value = HesloCertifikatu
 
                             ' Stored as 1 or 0 because KontrolaHeslaCertifikatuDb recognises only
                             ' these two values.
                             Dim vyzadovatHesloShort As Short = IIf(vyzadovatHeslo, 1, 0)
 
-                            cmdUpdate.Parameters.Add(New System.Data.OleDb.OleDbParameter("vyzadovat_heslo", System.Data.OleDb.OleDbType.SmallInt)).Value = vyzadovatHesloShort
+                            cmdUpdate.Parameters.Add(New OleDbParameter("vyzadovat_heslo", OleDbType.SmallInt)).Value = vyzadovatHesloShort
 
-                            cmdUpdate.Parameters.Add(New System.Data.OleDb.OleDbParameter("klic", OleDb.OleDbType.VarChar)).Value = klic
+                            cmdUpdate.Parameters.Add(New OleDbParameter("klic", OleDbType.VarChar)).Value = klic
                             cmdUpdate.ExecuteNonQuery()
                         End Using
 
@@ -823,20 +823,20 @@ Public Class Singner
                     SQLPrikaz = "UPDATE usp_certifikat SET popis = ?, heslo = ?, vyzadovat_heslo = ? WHERE klic = ?"
 
                     ' Vytvoření propojení s DB pro update
-                    Using connectionUpd As New System.Data.OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+                    Using connectionUpd As New OleDbConnection(ConnectionKeeper.ConnString)
                         connectionUpd.Open()
 
-                        Using cmdUpdate As New System.Data.OleDb.OleDbCommand(SQLPrikaz, connectionUpd)
+                        Using cmdUpdate As New OleDbCommand(SQLPrikaz, connectionUpd)
                             KontrolovanyText = popis
-                            cmdUpdate.Parameters.Add(New System.Data.OleDb.OleDbParameter("popis", System.Data.OleDb.OleDbType.VarChar)).Value = KontrolovanyText
+                            cmdUpdate.Parameters.Add(New OleDbParameter("popis", OleDbType.VarChar)).Value = KontrolovanyText
 
-                            cmdUpdate.Parameters.Add(New System.Data.OleDb.OleDbParameter("heslo", System.Data.OleDb.OleDbType.VarChar)).Value = HesloCertifikatu
+                            cmdUpdate.Parameters.Add(New OleDbParameter("heslo", OleDbType.VarChar)).Value = HesloCertifikatu
 
                             Dim vyzadovatHesloShort As Short = IIf(vyzadovatHeslo, 1, 0)
 
-                            cmdUpdate.Parameters.Add(New System.Data.OleDb.OleDbParameter("vyzadovat_heslo", System.Data.OleDb.OleDbType.SmallInt)).Value = vyzadovatHesloShort
+                            cmdUpdate.Parameters.Add(New OleDbParameter("vyzadovat_heslo", OleDbType.SmallInt)).Value = vyzadovatHesloShort
 
-                            cmdUpdate.Parameters.Add(New System.Data.OleDb.OleDbParameter("klic", OleDb.OleDbType.VarChar)).Value = klic
+                            cmdUpdate.Parameters.Add(New OleDbParameter("klic", OleDbType.VarChar)).Value = klic
                             cmdUpdate.ExecuteNonQuery()
                         End Using
 
@@ -863,25 +863,25 @@ Public Class Singner
 
 
                 ' Pokud certifikát neexistuje, je nutné provést použít INSERT
-                Using connection As New System.Data.OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+                Using connection As New OleDbConnection(ConnectionKeeper.ConnString)
                     connection.Open()
 
                     ' Získání dalšího unikátního ID
                     Dim IDCertifikat As Integer = CInt(SpolecneKlient.SpojeniDb.GetNextID("usp_certifikat", "id_certifikat", connection, Nothing))
 
-                    Using cmd As New System.Data.OleDb.OleDbCommand(SQLPrikaz, connection)
-                        cmd.Parameters.Add(New System.Data.OleDb.OleDbParameter("id_certifikat", System.Data.OleDb.OleDbType.Integer)).Value = IDCertifikat
-                        cmd.Parameters.Add(New System.Data.OleDb.OleDbParameter("klic", System.Data.OleDb.OleDbType.VarChar)).Value = klic
+                    Using cmd As New OleDbCommand(SQLPrikaz, connection)
+                        cmd.Parameters.Add(New OleDbParameter("id_certifikat", OleDbType.Integer)).Value = IDCertifikat
+                        cmd.Parameters.Add(New OleDbParameter("klic", OleDbType.VarChar)).Value = klic
 
-                        cmd.Parameters.Add(New System.Data.OleDb.OleDbParameter("certifikat", OleDb.OleDbType.LongVarBinary)).Value = certifikatyBajty
+                        cmd.Parameters.Add(New OleDbParameter("certifikat", OleDbType.LongVarBinary)).Value = certifikatyBajty
 
                         KontrolovanyText = popis
-                        cmd.Parameters.Add(New System.Data.OleDb.OleDbParameter("popis", System.Data.OleDb.OleDbType.VarChar)).Value = KontrolovanyText
+                        cmd.Parameters.Add(New OleDbParameter("popis", OleDbType.VarChar)).Value = KontrolovanyText
 
-                        cmd.Parameters.Add(New System.Data.OleDb.OleDbParameter("heslo", System.Data.OleDb.OleDbType.VarChar)).Value = HesloCertifikatu
+                        cmd.Parameters.Add(New OleDbParameter("heslo", OleDbType.VarChar)).Value = HesloCertifikatu
 
                         Dim vyzadovatHesloShort As Short = IIf(vyzadovatHeslo, 1, 0)
-                        cmd.Parameters.Add(New System.Data.OleDb.OleDbParameter("vyzadovat_heslo", System.Data.OleDb.OleDbType.SmallInt)).Value = vyzadovatHesloShort
+                        cmd.Parameters.Add(New OleDbParameter("vyzadovat_heslo", OleDbType.SmallInt)).Value = vyzadovatHesloShort
                         cmd.ExecuteNonQuery()
                     End Using
 
@@ -928,11 +928,11 @@ Public Class Singner
         ' Data z DB
         Dim SQLPrikaz As String = "DELETE usp_certifikat WHERE klic = ?"
 
-        Using connection As New System.Data.OleDb.OleDbConnection(_ConStrFenix)
+        Using connection As New OleDbConnection(_ConStrFenix)
             connection.Open()
 
-            Using command As New System.Data.OleDb.OleDbCommand(SQLPrikaz, connection)
-                command.Parameters.Add(New System.Data.OleDb.OleDbParameter("klic", System.Data.OleDb.OleDbType.VarChar)).Value = klicCertifikatu
+            Using command As New OleDbCommand(SQLPrikaz, connection)
+                command.Parameters.Add(New OleDbParameter("klic", OleDbType.VarChar)).Value = klicCertifikatu
                 KodProvedeni = command.ExecuteNonQuery()
             End Using
 
@@ -958,14 +958,14 @@ Public Class Singner
         ' Data z DB
         Dim SQLPrikaz As String = "SELECT COUNT(*) FROM usp_certifikat WHERE klic = ?"
 
-        Using connection As New System.Data.OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+        Using connection As New OleDbConnection(ConnectionKeeper.ConnString)
             connection.Open()
 
-            Using command As New System.Data.OleDb.OleDbCommand(SQLPrikaz, connection)
-                command.Parameters.Add(New System.Data.OleDb.OleDbParameter("klic", System.Data.OleDb.OleDbType.VarChar)).Value = klicCertifikatu
+            Using command As New OleDbCommand(SQLPrikaz, connection)
+                command.Parameters.Add(New OleDbParameter("klic", OleDbType.VarChar)).Value = klicCertifikatu
 
-                Using dr As OleDb.OleDbDataReader = command.ExecuteReader()
-                    Dim dr2 As OleDb.OleDbDataReader = dr
+                Using dr As OleDbDataReader = command.ExecuteReader()
+                    Dim dr2 As OleDbDataReader = dr
 
                     While dr2.Read()
                         PocetVDB = CInt(dr2.Item(0))
