@@ -65,7 +65,7 @@ namespace Syvafen.Fenix.OOU.Reports
 
             // The trailing backslash is appended so that cestaRequest is a directory path ending
             // in a separator.
-            string cestaRequest = Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location) + @"\"; //cesta aplikace
+            string cestaRequest = Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location) + Path.DirectorySeparatorChar; //cesta aplikace
             string rychlyTiskNazev = "AgendovyList";                                                             //název aplikace pro tisk - pro načtení šablony sestavy
             try
             {
@@ -111,7 +111,7 @@ namespace Syvafen.Fenix.OOU.Reports
 				Tisk tisk = new Tisk(colPolozkaSlucPole);
                 // The report template is looked up by the name "AgendovyList" relative to the
                 // application directory, and the sheet is printed on A4 paper.
-                tisk.TiskSestavy(cestaRequest, rychlyTiskNazev, EnFormatPapiru.A4, true);
+                tisk.TiskSestavy(cestaRequest, rychlyTiskNazev, EnFormatPapiru.eA4NaVysku, true);
 			}
             catch (Exception e)
             {
