@@ -110,7 +110,13 @@ public partial class InMemoryMongoServer
                 var c = Coll(db, cmd[0].AsString);
                 var before = c.Indexes.Count;
                 foreach (BsonDocument index in cmd["indexes"].AsBsonArray)
-                    if (!c.Indexes.Any(i => i["name"] == index["name"])) c.Indexes.Add(index);
+                {
+                    if (c.Indexes.Any(i => i["name"] == index["name"])) continue;
+                    var keys = index["key"].AsBsonDocument.Names.ToList();
+                    if (index.GetValue("unique", false).ToBoolean() && c.Docs.GroupBy(d => new BsonArray(keys.Select(k => First(d, k))).ToJson()).Any(g => g.Count() > 1))
+                        return Error(11000, $"E11000 duplicate key error index: {index["name"]}", "DuplicateKey");
+                    c.Indexes.Add(index);
+                }
                 return Ok(new BsonDocument { { "createdCollectionAutomatically", created }, { "numIndexesBefore", before }, { "numIndexesAfter", c.Indexes.Count } });
             }
             case "dropIndexes":
