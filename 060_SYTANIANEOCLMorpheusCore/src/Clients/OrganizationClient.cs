@@ -40,7 +40,7 @@ public class OrganizationClient : IOrganizationClient, IServiceClient
             // is resolved from that scope.
             await this.RunAsService(async (scope, ct) => {
                 var identityManagerClient = scope.ScopeProvider.GetRequiredService<IServiceClientHelper<IIdentityManagerClient>>();
-                await ApiClientHelper.GetResultOrThrowErrorWithDetailsAsync(() => identityManagerClient.Client.GetOrganizationsAsync(pagingFilter, ct), (msg, ex) =>
+                organizations = await ApiClientHelper.GetResultOrThrowErrorWithDetailsAsync(() => identityManagerClient.Client.GetOrganizationsAsync(pagingFilter, ct), (msg, ex) =>
                 {
                     // The helper logs the remote error detail and wraps it in an
                     // ApiClientException. The outer catch then logs that exception as a warning.
@@ -48,7 +48,7 @@ public class OrganizationClient : IOrganizationClient, IServiceClient
                     return new ApiClientException("System can not get organizations.", ex);
                 });
 
-            }, tenantId, organizationId);
+            }, tenantId, null, ct);
         }
         catch (Exception x)
         {
@@ -76,7 +76,7 @@ public class OrganizationClient : IOrganizationClient, IServiceClient
                     return new ApiClientException("System can not get organization.", ex);
                 });
 
-            }, tenantId, organizationId);
+            }, tenantId, null, ct);
         }
         catch (Exception x)
         {

@@ -81,7 +81,7 @@ namespace SYTANIA.NEO.CL.Morpheus.Core.Clients
                     // resolved from the scope see the target tenant.
                     Scope.ScopeProvider.GetRequiredService<ITenantContextHolder>().TenantContext = new TenantContext
                     {
-                        Tenant = new TenantInfo(tenantId!)
+                        Tenant = new TenantInfo(tenantId!, null)
                     };
                     var serviceIdentity = ClaimsPrincipalBuilder
                         .CreateClientPrincipal(Scope.SsoAuthOptions.ClientId!, tenantId!)

@@ -38,10 +38,3 @@ public class ObservableEntity<TKey> : Entity<TKey>, IObservableEntity<TKey>
         ModifiedOn = DateTime.UtcNow;
     }
 }
-
-public interface IObservableEntity<out TKey> : IEntity<TKey>
-{
-    DateTime ModifiedOn { get; }
-
-    string ModifiedBy { get; }
-}

@@ -136,7 +136,7 @@ namespace SYTANIA.NEO.CL.Morpheus.Core.Extensions
         * <param name="ClaimsPrincipal?"><example><em>User</em></example></param>
         * <returns>Name</returns>
         ***/
-        public static string? GetNameValueFromPrincipal(ClaimsPrincipal user)
+        public static string? GetNameValueFromPrincipal(this ClaimsPrincipal user)
         {
             // Principal solo tiene nombre si es un User
             if (!string.IsNullOrEmpty(user.Identity!.Name))

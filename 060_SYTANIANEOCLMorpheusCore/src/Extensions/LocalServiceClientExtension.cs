@@ -109,7 +109,7 @@ public static class LocalServiceClientExtension
         Func<IRuntimeContextScope, CancellationToken, Task> action,
         string targetTenantId,
         string traceId,
-        CancellationToken ct)
+        CancellationToken ct = default)
     {
         using IServiceScope serviceScope = client.ServiceProvider.CreateScope();
         using IRuntimeContextScope runtimeScope = serviceScope.ServiceProvider.GetRequiredService<IRuntimeContextScope>();
@@ -142,7 +142,7 @@ public static class LocalServiceClientExtension
         Func<IRuntimeContextScope, CancellationToken, Task<T>> action,
         string targetTenantId,
         string traceId,
-        CancellationToken ct)
+        CancellationToken ct = default)
     {
         using IServiceScope serviceScope = client.ServiceProvider.CreateScope();
         using IRuntimeContextScope runtimeScope = serviceScope.ServiceProvider.GetRequiredService<IRuntimeContextScope>();
@@ -240,7 +240,7 @@ public static class LocalServiceClientExtension
         Func<IRuntimeContextScope, CancellationToken, Task> action,
         string targetTenantId,
         string traceId,
-        CancellationToken ct)
+        CancellationToken ct = default)
     {
         using IServiceScope serviceScope = client.CreateScope();
         using IRuntimeContextScope runtimeScope = serviceScope.ServiceProvider.GetRequiredService<IRuntimeContextScope>();
@@ -271,7 +271,7 @@ public static class LocalServiceClientExtension
         Func<IRuntimeContextScope, CancellationToken, Task<T>> action,
         string targetTenantId,
         string traceId,
-        CancellationToken ct)
+        CancellationToken ct = default)
     {
         using IServiceScope serviceScope = client.CreateScope();
         using IRuntimeContextScope runtimeScope = serviceScope.ServiceProvider.GetRequiredService<IRuntimeContextScope>();

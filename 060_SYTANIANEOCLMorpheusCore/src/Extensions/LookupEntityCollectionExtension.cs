@@ -154,7 +154,7 @@ public static class LookupEntityCollectionExtension
                 pt => new LookupEntityLookupModelMiddle()
                 {
                     Type = pt.Type,
-                    Name = pt.Name.Values.Where(x => x.Locale == languageCode).Select(x => x.Value) is not null ? pt.Name.Values.Where(x => x.Locale == languageCode).Select(x => x.Value) : pt.Name.Values.Where(x => x.Locale == "en-US").Select(x => x.Value),
+                    Name = pt.Name.Values.Any(x => x.Locale == languageCode) ? pt.Name.Values.Where(x => x.Locale == languageCode).Select(x => x.Value) : pt.Name.Values.Where(x => x.Locale == "en-US").Select(x => x.Value),
                     Order = pt.Order,
                     Code = pt.Code
                 }),

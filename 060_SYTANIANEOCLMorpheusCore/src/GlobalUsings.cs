@@ -1,0 +1,2 @@
+global using AutoMapper;
+global using SYTANIA.NEO.CL.Morpheus.Core.Services;
