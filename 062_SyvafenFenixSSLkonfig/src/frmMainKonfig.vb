@@ -2,6 +2,7 @@ Imports System.Data.OleDb
 Imports Syvafen.Fenix.SSL.eObec
 Imports Syvafen.Fenix.SSL.Ezop
 Imports Syvafen.Fenix.SpolecneKlient
+Imports Registr = Syvafen.Fenix.SSL.eObec.Registr
 
 ''' <summary>
 ''' Settings dialog. The ConfigLocation registry value decides whether service parameters live in

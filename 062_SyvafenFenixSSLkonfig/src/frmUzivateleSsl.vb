@@ -105,10 +105,10 @@ Public Class frmUzivateleSsl
                 Case ETypSSL.eObec
                     Syvafen.Fenix.SSL.eObec.UzivatelSslList.AktualizujUzivatele(.Cells(0).FormattedValue, _typSSL, .Cells(4).FormattedValue, .Cells(3).FormattedValue, _conStr, String.Empty, String.Empty)
 
-                Case ETypSSL.rEsms
+                Case ETypSSL.Ginis
                     Syvafen.Fenix.SSL.eObec.UzivatelSslList.AktualizujUzivatele(.Cells(0).Value, _typSSL, String.Empty, .Cells(3).Value.ToString(), _conStr, .Cells(_cnstPasswordColumn).Value.ToString(), .Cells(4).Value.ToString())
 
-                Case ETypSSL.Ezop
+                Case ETypSSL.Ezop, ETypSSL.Athena
                     Syvafen.Fenix.SSL.eObec.UzivatelSslList.AktualizujUzivatele(.Cells(0).Value, _typSSL, String.Empty, .Cells(3).Value.ToString(), _conStr, .Cells(4).Value.ToString(), String.Empty)
 
                 Case Else
@@ -127,7 +127,7 @@ Public Class frmUzivateleSsl
         If Not tb Is Nothing Then
             tb.PasswordChar = String.Empty
 
-            If _typSSL = ETypSSL.rEsms AndAlso dgvUzivatele.CurrentCell.ColumnIndex = _cnstPasswordColumn Then
+            If _typSSL = ETypSSL.Ginis AndAlso dgvUzivatele.CurrentCell.ColumnIndex = _cnstPasswordColumn Then
                 tb.PasswordChar = "*"c
             End If
         End If
@@ -136,7 +136,7 @@ Public Class frmUzivateleSsl
     Private Sub dgvUzivatele_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles dgvUzivatele.CellFormatting
         If dgvUzivatele.CurrentCell Is Nothing Then Return
 
-        If _typSSL = ETypSSL.rEsms AndAlso e.ColumnIndex = _cnstPasswordColumn AndAlso Not e.Value Is Nothing Then
+        If _typSSL = ETypSSL.Ginis AndAlso e.ColumnIndex = _cnstPasswordColumn AndAlso Not e.Value Is Nothing Then
             e.Value = New String("*"c, e.Value.ToString().Length)
         End If
     End Sub

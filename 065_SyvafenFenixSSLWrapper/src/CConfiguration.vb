@@ -48,10 +48,10 @@ Public NotInheritable Class CConfiguration
 
         ' Only "1" switches to shared user settings in the database. Any other value, or none,
         ' reads the registry, and connectionString is then unused.
-        If Registr.CtiReg("ConfigLocation") = "1" Then
+        If eObec.Registr.CtiReg("ConfigLocation") = "1" Then
             DejParametrSsl = SauUzivNastaveni.GetGlobal(connectionString, klic, DefValue)
         Else
-            DejParametrSsl = Registr.CtiReg(klic, DefValue)
+            DejParametrSsl = eObec.Registr.CtiReg(klic, DefValue)
         End If
 
     End Function
@@ -60,10 +60,10 @@ Public NotInheritable Class CConfiguration
 
         ' Writes go to the same store that DejParametrSsl reads from under the same
         ' ConfigLocation.
-        If Registr.CtiReg("ConfigLocation") = "1" Then
+        If eObec.Registr.CtiReg("ConfigLocation") = "1" Then
             SauUzivNastaveni.SetGlobal(connectionString, Klic, Hodnota)
         Else
-            Registr.PisReg(Klic, Hodnota)
+            eObec.Registr.PisReg(Klic, Hodnota)
         End If
 
     End Sub

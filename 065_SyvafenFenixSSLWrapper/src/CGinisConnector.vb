@@ -44,14 +44,14 @@ Friend Class CGinisConnector
         End If
     End Sub
 
-    Private Sub addItemToTypDokumentuSeznam(ByVal item As eObec.TypDokumentu)
+    Private Sub addItemToTypDokumentuSeznam(ByVal item As TypDokumentu)
         ' The first type with a given id wins, and later duplicates are dropped.
         If Not Me.TypDokumentuSeznam.ContainsKey(item.IdTypuDokumentu) Then
             Me.TypDokumentuSeznam.Add(item.IdTypuDokumentu, item)
         End If
     End Sub
 
-    Friend Function DejEsu(ByVal idSubjektu As Integer) As eObec.Subjekt
+    Friend Function DejEsu(ByVal idSubjektu As Integer) As Subjekt
 
         ' Ids below 1 are rejected before any service call.
         If idSubjektu < 1 Then
@@ -59,7 +59,7 @@ Friend Class CGinisConnector
         End If
 
         Try
-            Dim ret As eObec.Subjekt = Nothing
+            Dim ret As Subjekt = Nothing
             Dim wsRequest As New Syvafen.Fenix.SSL.Wrapper.WSgin.DetailEsuRequest.XrgDetailesu
             Dim wsResponse As Syvafen.Fenix.SSL.Wrapper.WsGin.DetailEsu.Response.Xrg
             Dim xrgRequest As New WSgin.DetailEsuRequest.Xrg
@@ -73,21 +73,21 @@ Friend Class CGinisConnector
             wsResponse = _bo.DoWsCall("detail-esu", CSslBoCommon.WSGroup.Gin, xrgRequest, GetType(Syvafen.Fenix.SSL.Wrapper.WsGin.DetailEsu.Response.Xrg))
             ' A null response gives Nothing instead of an exception.
             If Not wsResponse Is Nothing Then
-                Dim typVztahu As eObec.Subjekt.enTypOsoby
+                Dim typVztahu As Subjekt.enTypOsoby
                 Select Case wsResponse.Detailesu.Typesu
                     Case WsGin.DetailEsu.Response.XrgDetailesuTypesu.fyzosoba
-                        typVztahu = eObec.Subjekt.enTypOsoby.Fyzicka
+                        typVztahu = Subjekt.enTypOsoby.Fyzicka
                     Case WsGin.DetailEsu.Response.XrgDetailesuTypesu.pravnickaosoba
-                        typVztahu = eObec.Subjekt.enTypOsoby.Pravnicka
+                        typVztahu = Subjekt.enTypOsoby.Pravnicka
                     Case WsGin.DetailEsu.Response.XrgDetailesuTypesu.fyzosobaosvc
-                        typVztahu = eObec.Subjekt.enTypOsoby.FyzickaOSVC
+                        typVztahu = Subjekt.enTypOsoby.FyzickaOSVC
                     Case WsGin.DetailEsu.Response.XrgDetailesuTypesu.neurceno
-                        typVztahu = eObec.Subjekt.enTypOsoby.Neurceno
+                        typVztahu = Subjekt.enTypOsoby.Neurceno
                     Case Else
                         Throw New SslWrapperException(String.Format("Neznámý typ osoby (WSResponse.Detailesu.Typesu = {0})", wsResponse.Detailesu.Typesu))
                 End Select
 
-                ret = New eObec.Subjekt(wsResponse.Detailesu, typVztahu, Me)
+                ret = New Subjekt(wsResponse.Detailesu, typVztahu, Me)
             End If
             Return ret
 
@@ -153,9 +153,9 @@ Friend Class CGinisConnector
         End Try
     End Function
 
-    Friend Function DejSeznamTypuDokumentu(ByVal kDatu As Date) As eObec.TypDokumentu()
+    Friend Function DejSeznamTypuDokumentu(ByVal kDatu As Date) As TypDokumentu()
         Try
-            Dim oRet As New List(Of eObec.TypDokumentu)
+            Dim oRet As New List(Of TypDokumentu)
             Dim wsResponse As WsGin.PrehledTypuDokumentu.Response.Xrg
             Dim wsRequest As New WsGin.PrehledTypuDokumentu.Request.XrgPrehledtypudokumentu
             Dim xrgRequest As New WsGin.PrehledTypuDokumentu.Request.Xrg
@@ -173,7 +173,7 @@ Friend Class CGinisConnector
             ' A missing list gives an empty array, not Nothing.
             If Not wsResponse.Prehledtypudokumentu Is Nothing Then
                 For Each itm As WsGin.PrehledTypuDokumentu.Response.XrgPrehledtypudokumentu In wsResponse.Prehledtypudokumentu
-                    oRet.Add(New eObec.TypDokumentu(itm))
+                    oRet.Add(New TypDokumentu(itm))
                 Next
             End If
 
@@ -184,14 +184,14 @@ Friend Class CGinisConnector
     End Function
 
 
-    Friend Function DejDokument(ByVal idDokument As Integer) As eObec.Dokument
+    Friend Function DejDokument(ByVal idDokument As Integer) As Dokument
         ' The type cache is loaded first, so it is filled before the Dokument constructor,
         ' which receives this connector, runs.
         Me.FillTypDokumentuCacheIfEmpty()
-        Dim ret As eObec.Dokument = Nothing
+        Dim ret As Dokument = Nothing
         Dim wsrez As WsGin.DetailDokumentu.Response.Xrg = Me.DejDetailDokumentu(Me.IdTransformer.GetIdCizi(Me.cnstDokument, idDokument))
         If wsrez IsNot Nothing Then
-            ret = New eObec.Dokument(wsrez, Me)
+            ret = New Dokument(wsrez, Me)
         End If
         Return ret
     End Function
@@ -217,8 +217,8 @@ Friend Class CGinisConnector
         End Try
     End Function
 
-    Friend Function DejSeznamDokumentu(ByVal idTypuDokumentu As String, ByVal rokPodani As Short, ByVal datumPodaniOd As DateTime, ByVal datumPodaniDo As DateTime, ByVal priznakSpisu As SslConnector.enPriznakSpisu, ByVal maximalniPocetRadku As Integer) As eObec.Dokument()
-        Dim ret As New List(Of eObec.Dokument)
+    Friend Function DejSeznamDokumentu(ByVal idTypuDokumentu As String, ByVal rokPodani As Short, ByVal datumPodaniOd As DateTime, ByVal datumPodaniDo As DateTime, ByVal priznakSpisu As SslConnector.enPriznakSpisu, ByVal maximalniPocetRadku As Integer) As Dokument()
+        Dim ret As New List(Of Dokument)
 
         ' An unset date compares below the lower bound in the check that follows, so it falls
         ' through to the year or default range.
@@ -297,13 +297,13 @@ Friend Class CGinisConnector
                 If itm.Priznakspisu <> WsSsl.PrehledDokumentu.Response.XrgPrehleddokumentuPriznakspisu.spis AndAlso
                    itm.Stavdokumentu = WsSsl.PrehledDokumentu.Response.XrgPrehleddokumentuStavdokumentu.nevyrizen Then
                     'spis se nebude vracet v response, aby se nemusel odebírat objekt spis z databáze SSL
-                    ret.Add(New eObec.Dokument(itm, Me))
+                    ret.Add(New Dokument(itm, Me))
                 End If
             Next itm
         End If
 
         ' Sorted newest first, because dok2 is compared against dok1.
-        ret.Sort(Function(dok1 As eObec.Dokument, dok2 As eObec.Dokument) dok2.DatumPodani.CompareTo(dok1.DatumPodani))
+        ret.Sort(Function(dok1 As Dokument, dok2 As Dokument) dok2.DatumPodani.CompareTo(dok1.DatumPodani))
 
         Return ret.ToArray()
     End Function
@@ -431,7 +431,7 @@ Friend Class CGinisConnector
         Me._connectionString = conenctionString
         Me._uzivatelSsl = uzivatelSSL
         Me._idTransformer = New CIdTransformer(Me._connectionString)
-        Me._bo = New CSslBoCommon(Me._uzivatelSsl, SslConnector.ETypSSL.Gin, Me._connectionString)
+        Me._bo = New CSslBoCommon(Me._uzivatelSsl, eObec.SslConnector.ETypSSL.Ginis, Me._connectionString)
     End Sub
 
 End Class

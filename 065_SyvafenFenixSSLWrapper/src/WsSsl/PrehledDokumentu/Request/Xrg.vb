@@ -1,0 +1,27 @@
+Option Strict On
+
+Imports System.ComponentModel
+Imports System.Xml.Serialization
+
+' Written again in the form of the xsd.exe classes beside it (the generated file is lost).
+Namespace WsSsl.PrehledDokumentu.Request
+
+<System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.8.4084.0"),  _
+ System.SerializableAttribute(),  _
+ System.Diagnostics.DebuggerStepThroughAttribute(),  _
+ System.ComponentModel.DesignerCategoryAttribute("code"),  _
+ System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=true, [Namespace]:="http://www.telvovio.cz/xrg/ssl/wfl-dokument/prehled-dokumentu/request/v_1.0.0.0"),  _
+ System.Xml.Serialization.XmlRootAttribute([Namespace]:="http://www.telvovio.cz/xrg/ssl/wfl-dokument/prehled-dokumentu/request/v_1.0.0.0", IsNullable:=false)>  _
+Public Class Xrg
+
+    <System.Xml.Serialization.XmlElementAttribute("Prehled-dokumentu")>  _
+    Public Property Prehleddokumentu() As XrgPrehleddokumentu
+
+    <System.Xml.Serialization.XmlElementAttribute("Rizeni-prehledu")>  _
+    Public Property Rizeniprehledu() As XrgRizeniprehledu
+
+    <System.Xml.Serialization.XmlAttributeAttribute()>  _
+    Public Property ixsExt() As String
+End Class
+
+End Namespace
