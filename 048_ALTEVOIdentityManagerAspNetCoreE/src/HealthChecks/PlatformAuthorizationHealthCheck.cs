@@ -63,10 +63,10 @@ public class PlatformAuthorizationHealthCheck(IServiceProvider serviceProvider) 
             // value outside the enum also reports Degraded rather than Unhealthy.
             switch (options!.Value.ServiceRoleStrictMode)
             {
-                case ServiceAuthorizationStrictMode.Development:
-                case ServiceAuthorizationStrictMode.Enabled:
+                case ServiceAuthorizationStrictMode.Warning:
+                case ServiceAuthorizationStrictMode.WarningWithCustomAuthLog:
                     return Task.FromResult(HealthCheckResult.Degraded($"{nameof(IPlatformAuthorizationService)} service has development settings. Contains insecure settings."));
-                case ServiceAuthorizationStrictMode.Strict:
+                case ServiceAuthorizationStrictMode.Exception:
                     return Task.FromResult(HealthCheckResult.Healthy());
                 default:
                     return Task.FromResult(HealthCheckResult.Degraded($"{nameof(IPlatformAuthorizationService)}.{nameof(AuthorizationServiceOptions.ServiceRoleStrictMode)} have unknown value."));

@@ -39,11 +39,11 @@ public static class IdentityManagerServiceCollectionExtensions
             {
                 var connectorOptions = sp.GetRequiredService<IOptions<IdentityManagerClientOptions>>();
                 return new IdentityManagerClient(
-                    clientOptions: connectorOptions,
+                    options: connectorOptions,
                     logger: loggger,
                     tokenProvider: tokenProvider,
-                    requestHeaderProviders: requestHeaderProviders,
-                    client: null);
+                    headerProviders: requestHeaderProviders,
+                    baseClient: null);
             }
 
             // With a delegate, the options system is bypassed and the delegate is applied to
@@ -52,11 +52,11 @@ public static class IdentityManagerServiceCollectionExtensions
             options(connectorOptions2);
 
             return new IdentityManagerClient(
-                clientOptions: connectorOptions2,
+                options: connectorOptions2,
                 logger: loggger,
                 tokenProvider: tokenProvider,
-                requestHeaderProviders: requestHeaderProviders,
-                client: null);
+                headerProviders: requestHeaderProviders,
+                baseClient: null);
         });
 
         // The handler uses TryAdd and can be overridden by an earlier registration, while the

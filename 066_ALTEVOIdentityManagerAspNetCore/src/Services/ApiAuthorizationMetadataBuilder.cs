@@ -199,7 +199,7 @@ public class ApiAuthorizationMetadataBuilder
         {
             OptionsType = nameof(RightsObjectApiEndpointOptionsModelCreate),
             Route = controllerRouteAtt is null ? $"{control.Code!}" : controllerRouteAtt.Template.Replace("[controller]",control.Code!),
-            EndpointType = ApiEndpointType.Rest,
+            EndpointType = ApiEndpointType.RestAPI,
         };
         control.Options = new RightsObjectApiEndpointOptionsModelCreate[] { controlOptions };
 
@@ -236,7 +236,7 @@ public class ApiAuthorizationMetadataBuilder
             {
                 OptionsType = nameof(RightsObjectApiEndpointOptionsModelCreate),
                 Route = controllerRouteAtt is null ? $"" : controlOptions.Route!,
-                EndpointType = ApiEndpointType.Rest,
+                EndpointType = ApiEndpointType.RestAPI,
             };
             if (actionRouteAtt is not null)
             {

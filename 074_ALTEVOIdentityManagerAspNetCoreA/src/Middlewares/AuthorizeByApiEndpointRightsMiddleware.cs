@@ -134,7 +134,7 @@ public class AuthorizeByApiEndpointRightsMiddleware
         // the UnauthorizedAccessException escapes and Next is never reached.
         switch (options.Value.ServiceRoleStrictMode)
         {
-            case ServiceAuthorizationStrictMode.CheckWithFallback:
+            case ServiceAuthorizationStrictMode.Warning:
             case ServiceAuthorizationStrictMode.WarningWithCustomAuthLog:
                 await this.AuthorizeWithWarningOnlyAsync(authService, context, options.Value, options.Value.ApplicationCode, endpointCacheItem, runtimeContext, accessLevel);
                 break;
@@ -209,7 +209,7 @@ public class AuthorizeByApiEndpointRightsMiddleware
         RightObjectAuthorizationRequirement requirement = new RightObjectAuthorizationRequirement()
         {
             ApplicationCode = applicationCode,
-            Permission = Permission.APICall,
+            Permission = Permission.Execute,
             RightObjectCode = endpointCacheItem.ExpectedRightsObjectCode,
         };
         try
