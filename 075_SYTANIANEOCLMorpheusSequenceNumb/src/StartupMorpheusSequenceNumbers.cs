@@ -1,11 +1,8 @@
 using ALTEVO.Core.Domain;
-using ALTEVO.Core.Domain.Extensions;
-using ALTEVO.Core.Identity.Security.Authorization;
 using ALTEVO.Core.Multitenancy.MongoDb.Extensions;
 using ALTEVO.Core.Paging.Contracts;
 using ALTEVO.Core.Paging.Contracts.Extensions;
 using ALTEVO.Core.Persistence.MongoDb.Migrations;
-using ALTEVO.Core.Persistence.MongoDb.Repositories;
 using ALTEVO.Core.Processing;
 using SYTANIA.DMS.Persistence.Migrations;
 using SYTANIA.NEO.CL.Morpheus.Core;
@@ -13,7 +10,6 @@ using SYTANIA.NEO.CL.Morpheus.SequenceNumbers.Commands;
 using SYTANIA.NEO.CL.Morpheus.SequenceNumbers.CommandHandlers;
 using SYTANIA.NEO.CL.Morpheus.SequenceNumbers.Entities;
 using SYTANIA.NEO.CL.Morpheus.SequenceNumbers.Facades;
-using SYTANIA.NEO.CL.Morpheus.SequenceNumbers.Filters;
 using SYTANIA.NEO.CL.Morpheus.SequenceNumbers.MongoDb.Repositories;
 using SYTANIA.NEO.CL.Morpheus.SequenceNumbers.Queries;
 using SYTANIA.NEO.CL.Morpheus.SequenceNumbers.QueryHandler;
@@ -77,6 +73,7 @@ namespace SYTANIA.NEO.CL.Morpheus.SequenceNumbers
             // TryAdd keeps any facade already registered, so a host can supply its own before
             // calling this.
             services.TryAddTransient<ISequenceNumberFacade, SequenceNumberFacade<TOptions>>();
+            services.TryAddTransient<ISequenceNumberService, SequenceNumberService>();
 
             services = services.AddMorpheusSequenceNumbers(configuration);
 

@@ -30,7 +30,7 @@ public class SequenceNumberGenerateCommandHandler : BaseCommandHandler,
         // cannot be cancelled from here.
         var result =
             await SequenceNumberService.GetNextSequenceNumberAsync(command.ApplicationCode, command.AgendaId,
-                command.SubAgenda, command.Year, command.Mask, default);
+                command.SubAgenda, command.Year, command.Mask, ct);
         
         // Always reports success once the service returns, even if the result is null.
         return new ExecutionResult<string>(result, ExecutionStatus.Successful);

@@ -4,6 +4,7 @@ using SYTANIA.NEO.CL.Morpheus.SequenceNumbers.Entities;
 using SYTANIA.NEO.CL.Morpheus.SequenceNumbers.Queries;
 using SYTANIA.NEO.CL.Morpheus.SequenceNumbers.Repositories;
 using ALTEVO.Core.Domain;
+using ALTEVO.Core.Domain.Contracts;
 using ALTEVO.Core.Identity;
 using ALTEVO.Core.Paging.Contracts;
 using ALTEVO.Core.Processing;

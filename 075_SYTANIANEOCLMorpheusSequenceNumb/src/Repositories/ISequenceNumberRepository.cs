@@ -5,7 +5,7 @@ using SYTANIA.NEO.CL.Morpheus.SequenceNumbers.Entities;
 
 namespace SYTANIA.NEO.CL.Morpheus.SequenceNumbers.Repositories;
 
-public interface ISequenceNumberRepository : IRepository<SequenceNumber>,
+public interface ISequenceNumberRepository : IRepository<SequenceNumber, string>,
     ISequenceNumberReadOnlyRepository
 {
     /// <summary>

@@ -283,7 +283,7 @@ public class SequenceNumberService : BaseService, ISequenceNumberService
         var org = await OrganizationClient.GetOrganizationById(RuntimeContext.Security.SelectedOrganizationId, RuntimeContext.Security.TenantId, true);
         // Keeps at most the first 7 characters of the organization name, then trims trailing
         // spaces.
-        var orgName = org.Name.Length > 7 ? org.Name.Substring(0, 7) : org.Name;
+        var orgName = org?.Name == null ? string.Empty : org.Name.Length > 7 ? org.Name.Substring(0, 7) : org.Name;
 
         return orgName.TrimEnd();
     }
@@ -291,6 +291,6 @@ public class SequenceNumberService : BaseService, ISequenceNumberService
     private async Task<string> GetOrganizationName(CancellationToken ct = default)
     {
         var org = await OrganizationClient.GetOrganizationById(RuntimeContext.Security.SelectedOrganizationId, RuntimeContext.Security.TenantId, true);
-        return org.Name;
+        return org?.Name;
     }
 }
