@@ -1,3 +1,5 @@
+using SYTANIA.IntegratorESSL.Contracts.Integrations;
+
 namespace SYTANIA.IntegratorESSL.Contracts.Filters
 {
     /// <summary>
@@ -6,7 +8,7 @@ namespace SYTANIA.IntegratorESSL.Contracts.Filters
     public class FoldersFilter
     {
         public string ApplicationSourceId { get; set; }
-        public AuthorizationModel Authorization { get; set; }
+        public IntegrationAuthorizationModel Authorization { get; set; }
         public string HolderCodes { get; set; }
         public string NameSearch { get; set; }
         public string FolderSymbol { get; set; }
