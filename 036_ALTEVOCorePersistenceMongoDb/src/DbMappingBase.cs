@@ -119,7 +119,8 @@ namespace ALTEVO.Core.Persistence.MongoDb
             conventionPack.Add(new EnumRepresentationConvention(BsonType.String));
 
             // Make sure to apply the convention to all enums
-            ConventionRegistry.Register("EnumStringConvention", conventionPack, t => t.IsEnum);
+            // The filter is asked about the mapped classes, not the enums; the convention itself only touches enum members.
+            ConventionRegistry.Register("EnumStringConvention", conventionPack, t => true);
         }
 
         public void RegisterClassMaps(bool useStandardEntityMappings = true)

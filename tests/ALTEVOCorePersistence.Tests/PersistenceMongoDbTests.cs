@@ -125,3 +125,44 @@ public class PersistenceMongoDbTests : IClassFixture<MongoHost>
         Assert.Equal(new[] { "App1" }, db.GetCollectionNamePrefixesOfApplications());
     }
 }
+
+public enum ShopKind { Store, Online }
+
+public class Shop : BaseEntity<string>
+{
+    public Shop() { }
+    public Shop(string id, ClaimsPrincipal user) : base(id, user) { }
+    public ShopKind Kind { get; set; }
+}
+
+public class ShopMapping : DbMappingBase
+{
+    protected override void MapDomainEntities()
+    {
+        ConfigureAllEnumAsStringConvention();
+        TryMapEntity<Shop>(map => map.AutoMap());
+    }
+}
+
+public class MappingTests : IClassFixture<MongoHost>
+{
+    private readonly MongoHost _mongo;
+    public MappingTests(MongoHost mongo) => _mongo = mongo;
+
+    [Fact]
+    public void Mapped_domain_entities_keep_audit_fields_get_guid_ids_and_store_enums_as_strings()
+    {
+        new ShopMapping().RegisterClassMaps();
+        var sp = _mongo.Services("mapping").AddScoped<MongoRepository<Shop, string>>().BuildServiceProvider();
+        var repo = sp.GetRequiredService<MongoRepository<Shop, string>>();
+        var alice = new ClaimsPrincipal(new ClaimsIdentity(new[] { new Claim(ClaimTypes.Name, "alice") }, "test"));
+        repo.Add(new Shop("s-1", alice) { Kind = ShopKind.Online });
+        var generated = repo.Add(new Shop { Kind = ShopKind.Store });
+
+        Assert.True(Guid.TryParse(generated.Id, out _));
+        Assert.Equal("alice", repo.GetById("s-1").CreatedBy);
+        var shops = sp.GetRequiredService<IDbContext>().GetCollection<Shop>();
+        var raw = shops.Database.GetCollection<MongoDB.Bson.BsonDocument>(shops.CollectionNamespace.CollectionName).Find(d => d["_id"] == "s-1").Single();
+        Assert.Equal("Online", raw["Kind"].AsString);
+    }
+}
