@@ -1,9 +1,9 @@
+using System.Data.OleDb;
 namespace Syvafen.Fenix.UpdateServiceControl
 {
     using System.Collections.Generic;
     using System.ComponentModel;
     using System;
-    using System.Data.OleDb;
     using System.Windows.Forms;
 
     public class LogReviewList : BindingList<LogReviewRecord>
@@ -94,7 +94,7 @@ namespace Syvafen.Fenix.UpdateServiceControl
                 dc.Open();
                 const string sqlSelect = @"SELECT install_date, type, MAX(CASE message_level WHEN 0 THEN 1 ELSE message_level END) AS msg_level, id FROM usv_log_instal GROUP BY install_date, type, id ORDER BY 1 DESC, 3 ASC";
 
-                using (System.Data.OleDb.OleDbCommand dbCmd = new OleDbCommand(sqlSelect, dc))
+                using (OleDbCommand dbCmd = new OleDbCommand(sqlSelect, dc))
                 {
                     try
                     {
