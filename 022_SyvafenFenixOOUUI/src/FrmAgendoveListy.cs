@@ -53,7 +53,7 @@ namespace Syvafen.Fenix.OOU.UI
             // The filter is spliced in raw after "IN", so GetLicensedModules must return a
             // parenthesised, quoted list in DataView filter syntax; anything else makes the
             // assignment throw.
-            this.agendoveListyBindingSource.Filter = "prefix_modulu IN " + licensedModules;
+            this.agendoveListyBindingSource.Filter = "prefix_modulu IN " + (licensedModules.Length > 2 ? licensedModules : "('')");
 
             this.RefreshData();
 

@@ -118,7 +118,7 @@ namespace Syvafen.Fenix.OOU.Business
                     switch (i)
                     {
                         // Position 0 is the switch; "-nppx" is rewritten to "-px" plus everything
-                        // from the seventh character on, so "-nppx12345" becomes "-px2345".
+                        // from the sixth character on, so "-nppx12345" becomes "-px12345".
                         case 0:
                             //Argument switch '-nppx' je zkrácená varianta '-namedPipesPortXXX'
 
@@ -129,7 +129,7 @@ namespace Syvafen.Fenix.OOU.Business
                                 // never reaches this length check.
                                 if (val.Length >= 6)
                                 {
-                                    s = s + val.Substring(6);
+                                    s = s + val.Substring(5);
                                 }
                                 // Only the recoded switch marks the start as coming from the
                                 // launcher; any other first argument leaves the flag false.

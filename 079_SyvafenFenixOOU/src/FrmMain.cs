@@ -121,7 +121,7 @@ namespace Syvafen.Fenix.OOU
         /// </summary>
         private void NastavPristupPoliDleOpravneni()
         {
-            PrideleneOpravneni lobjOpravneni = FenixClient.Instance.PridelenaOpravneni;
+            OpravneniFxI lobjOpravneni = FenixClient.Instance.PridelenaOpravneni;
 
             if (lobjOpravneni.DejPrideleneOpravneni("550"))
             {
@@ -455,7 +455,7 @@ namespace Syvafen.Fenix.OOU
                     await System.Threading.Tasks.Task.Delay(50);
                 }
 
-                m_PipeForServerLibrary.SendNamedValue("MainWindowTitle", headerText);
+                m_PipeForServerLibrary?.SendNamedValue("MainWindowTitle", headerText);
             }
             else
             {

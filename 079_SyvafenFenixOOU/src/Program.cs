@@ -59,7 +59,7 @@ namespace Syvafen.Fenix.OOU
                         var ssp = new Syvafen.Fenix.SpolecneKlient.Starter.SessionStartProperties();
                         ssp.OpenSession(FenixClient.Instance.SessionName);
                         ssp.CloseSession();
-                        LogFile.LogToFile(FenixClient.Instance.LogFileName, "Main:IsShowAlFromVB6:SessionUzavřena.", true, true);
+                        LogFile.LogToFile(FenixClient.Instance.LogFileName, "Main:IsPrintAlFromVB6:SessionUzavřena.", true, true);
                     }
                 }
                 else
