@@ -9,11 +9,14 @@ using Xunit;
 
 namespace ALTEVO.Core.Messaging.Tests;
 
-public class RecordingAcceptHandler : IMetadataAcceptHandler
+public class RecordingAcceptHandler(int failures = 0) : IMetadataAcceptHandler
 {
     public readonly TaskCompletionSource<MetadataAccept> Accepted = new();
+    private int _failures = failures;
+
     public Task HandleAsync(MetadataAccept metadataAccept, CancellationToken ct = default)
     {
+        if (_failures-- > 0) throw new InvalidOperationException("metadata store not ready");
         Accepted.TrySetResult(metadataAccept);
         return Task.CompletedTask;
     }
@@ -22,9 +25,9 @@ public class RecordingAcceptHandler : IMetadataAcceptHandler
 public class MetadataExchangeTests
 {
     /// <summary>One service that asks itself for metadata; returns the accept its handler got, or null.</summary>
-    private static async Task<MetadataAccept> RunService(string requested, string offered, TimeSpan wait)
+    private static async Task<MetadataAccept> RunService(string requested, string offered, TimeSpan wait, int failures = 0)
     {
-        var handler = new RecordingAcceptHandler();
+        var handler = new RecordingAcceptHandler(failures);
         var builder = Host.CreateApplicationBuilder();
         builder.Services.AddMassTransit(x =>
         {
@@ -59,5 +62,12 @@ public class MetadataExchangeTests
     public async Task A_request_for_a_code_not_offered_gets_no_answer()
     {
         Assert.Null(await RunService("prices", "units", TimeSpan.FromSeconds(2)));
+    }
+
+    [Fact]
+    public async Task A_failed_accept_is_requested_again_with_the_next_retry_number()
+    {
+        var accept = await RunService("units", "units", TimeSpan.FromSeconds(20), failures: 1);
+        Assert.Equal(2, accept.Retry);
     }
 }
