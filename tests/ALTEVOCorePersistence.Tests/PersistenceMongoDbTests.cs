@@ -166,3 +166,34 @@ public class MappingTests : IClassFixture<MongoHost>
         Assert.Equal("Online", raw["Kind"].AsString);
     }
 }
+
+[ApplicationIsolation]
+public class Setting : IEntity<string>
+{
+    public string Id { get; set; }
+}
+
+public record HostedApp(string ApplicationCode, string CollectionNamePrefix) : IMongoDbApplicationInfo
+{
+    public bool IsValid => true;
+}
+
+public class ApplicationIsolationTests : IClassFixture<MongoHost>
+{
+    private readonly MongoHost _mongo;
+    public ApplicationIsolationTests(MongoHost mongo) => _mongo = mongo;
+
+    [Fact]
+    public void Isolated_entities_of_a_hosted_application_get_its_own_collections()
+    {
+        var sp = _mongo.Services("hosted").AddScoped<MongoRepository<Setting, string>>().AddScoped<MongoRepository<Note, string>>().BuildServiceProvider();
+        using var scope = sp.CreateScope();
+        scope.ServiceProvider.GetRequiredService<MongoDbApplicationInfoHolder>().SetInfo(new HostedApp("BILLING", "Billing"));
+        scope.ServiceProvider.GetRequiredService<MongoRepository<Setting, string>>().Add(new Setting { Id = "s" });
+        scope.ServiceProvider.GetRequiredService<MongoRepository<Note, string>>().Add(new Note { Id = "n" });
+
+        var db = scope.ServiceProvider.GetRequiredService<IDbContext>();
+        Assert.Equal(new[] { "Billing.Setting", "notes" }, db.GetCollectionNames(true).OrderBy(n => n));
+        Assert.Equal(new[] { "Billing" }, db.GetCollectionNamePrefixesOfApplications());
+    }
+}
