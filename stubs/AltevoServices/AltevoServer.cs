@@ -268,6 +268,8 @@ public sealed class AltevoServer : IAsyncDisposable
     private static JsonObject Both(Item i)
     {
         var o = (JsonObject)i.Data.DeepClone();
+        foreach (var k in o.Select(p => p.Key).Where(k => k.Equals("items", StringComparison.OrdinalIgnoreCase) || k.Equals("totalCount", StringComparison.OrdinalIgnoreCase)).ToList())
+            o.Remove(k); // the page's fields win over an item's own of the same name
         o["items"] = new JsonArray(i.Data.DeepClone());
         o["totalCount"] = 1;
         return o;
