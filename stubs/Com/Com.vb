@@ -2,6 +2,7 @@
 ' ProgId attribute or full name fits the given ProgId, looked up in the loaded assemblies and in the
 ' .dll files beside the entry assembly. The module stands in the global namespace, so that VB
 ' CreateObject calls bind to it before Microsoft.VisualBasic.Interaction.CreateObject.
+Imports System.Collections.Generic
 Imports System.IO
 Imports System.Reflection
 Imports System.Runtime.InteropServices
@@ -19,9 +20,20 @@ Public Module ComActivator
             Dim t = FindIn(a, progId)
             If t IsNot Nothing Then Return t
         Next
+        ' beside the entry assembly; a test host runs from elsewhere: the application base and the
+        ' (not shadow-copied) folder of this module's own assembly too
         Dim entry = Assembly.GetEntryAssembly()
-        Dim dir = If(entry IsNot Nothing, Path.GetDirectoryName(entry.Location), AppDomain.CurrentDomain.BaseDirectory)
-        For Each f In Directory.GetFiles(dir, "*.dll")
+        Dim dirs As New List(Of String)
+        If entry IsNot Nothing Then dirs.Add(Path.GetDirectoryName(entry.Location))
+        dirs.Add(AppDomain.CurrentDomain.BaseDirectory)
+        dirs.Add(Path.GetDirectoryName(New Uri(GetType(ComActivator).Assembly.CodeBase).LocalPath))
+        Dim files As New List(Of String)
+        For Each d In dirs
+            For Each f In Directory.GetFiles(d, "*.dll")
+                If Not files.Exists(Function(x) String.Equals(Path.GetFileName(x), Path.GetFileName(f), StringComparison.OrdinalIgnoreCase)) Then files.Add(f)
+            Next
+        Next
+        For Each f In files
             Dim a As Assembly
             Try
                 a = Assembly.LoadFrom(f)

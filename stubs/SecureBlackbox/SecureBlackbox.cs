@@ -214,9 +214,10 @@ namespace SBPDF
 
             public Task<byte[]> GetSignatureAsync(Stream stream)
             {
-                var data = new MemoryStream();
-                stream.CopyTo(data);
-                var cms = new SignedCms(new ContentInfo(data.ToArray()), true);
+                stream.Position = 0;
+                var data = new byte[stream.Length];
+                for (int read = 0, n; read < data.Length && (n = stream.Read(data, read, data.Length - read)) > 0;) read += n;
+                var cms = new SignedCms(new ContentInfo(data), true);
                 var signer = new System.Security.Cryptography.Pkcs.CmsSigner(_cert) { DigestAlgorithm = new Oid("2.16.840.1.101.3.4.2.1") };
                 if (_time != default(DateTime)) signer.SignedAttributes.Add(new Pkcs9SigningTime(_time));
                 cms.ComputeSignature(signer);
