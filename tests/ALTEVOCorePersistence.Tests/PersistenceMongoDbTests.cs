@@ -88,14 +88,15 @@ public class PersistenceMongoDbTests : IClassFixture<MongoHost>
     {
         var services = _mongo.Services("audit").AddScoped<MongoRepository<Invoice, string>>();
         services.AddMongoDbAudit();
-        var sp = services.BuildServiceProvider();
-        var repo = sp.GetRequiredService<MongoRepository<Invoice, string>>();
+        using var sp = services.BuildServiceProvider().CreateScope();
+        ((ALTEVO.Core.Persistence.Audit.AuditScope)sp.ServiceProvider.GetRequiredService<ALTEVO.Core.Persistence.Audit.IAuditScope>()).User = new ClaimsPrincipal(new ClaimsIdentity(new[] { new Claim(ClaimTypes.Name, "bob") }, "test"));
+        var repo = sp.ServiceProvider.GetRequiredService<MongoRepository<Invoice, string>>();
         repo.Add(new Invoice { Id = "i1", Amount = 10 });
         repo.Update(new Invoice { Id = "i1", Amount = 12 });
 
-        var history = sp.GetRequiredService<IDbContext>().AuditProvider.GetHistory<Invoice>().ToList();
-        Assert.Equal(2, history.Count);
-        Assert.Contains("Invoice_hist", sp.GetRequiredService<IDbContext>().GetCollectionNames());
+        var history = sp.ServiceProvider.GetRequiredService<IDbContext>().AuditProvider.GetHistory<Invoice>().ToList();
+        Assert.Equal(new[] { "bob", "bob" }, history.Select(h => h.ModifiedBy));
+        Assert.Contains("Invoice_hist", sp.ServiceProvider.GetRequiredService<IDbContext>().GetCollectionNames());
     }
 
     [Fact]
