@@ -88,4 +88,18 @@ public class TelemetryTests
         Assert.DoesNotContain("quiet info", text);
         Assert.Contains("\"altevo_service_name\":\"orders\"", text);
     }
+
+    [Fact]
+    public void The_logging_builder_path_sends_logs_to_application_insights()
+    {
+        var channel = new CapturingChannel();
+        var services = new ServiceCollection()
+            .Configure<TelemetryConfiguration>(c => { c.TelemetryChannel = channel; c.ConnectionString = "InstrumentationKey=00000000-0000-0000-0000-000000000000"; })
+#pragma warning disable CS0618
+            .AddLogging(logging => logging.AddTelemetryLogger())
+#pragma warning restore CS0618
+            .BuildServiceProvider();
+        services.GetRequiredService<ILoggerFactory>().CreateLogger("Orders").LogDebug("debug reaches the provider");
+        Assert.Contains(channel.Items.OfType<AI.TraceTelemetry>(), t => t.Message == "debug reaches the provider");
+    }
 }
