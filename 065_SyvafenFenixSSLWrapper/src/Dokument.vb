@@ -221,7 +221,7 @@ Public Class Dokument
             _sezSouboru.Add(sslDok)
         End If
         ' Prilohydokumentu must not be Nothing. An empty collection just adds no attachments.
-        For Each p As WsGin.DetailDokumentu.Response.XrgPrilohydokumentu In data.Prilohydokumentu
+        For Each p As WsGin.DetailDokumentu.Response.XrgPrilohydokumentu In If(data.Prilohydokumentu, New WsGin.DetailDokumentu.Response.XrgPrilohydokumentu() {})
             Dim sslDok As New Soubor
             sslDok.DatumZmenySouboru = p.Datumzmenysouboru
             sslDok.JmenoSouboru = p.Jmenosouboru

@@ -126,7 +126,7 @@ Public Class SslConnector
         Dim retXml As String = String.Empty
         Select Case Me._typSSL
             Case eObec.SslConnector.ETypSSL.Ginis
-                retXml = Me._ginisConnector.DejWsInfo.ToString
+                retXml = Me._ginisConnector.DejWsInfo.OuterXml
             Case eObec.SslConnector.ETypSSL.Athena
                 retXml = Me._athenaConnector.TestWS()
             Case eObec.SslConnector.ETypSSL.ezop, eObec.SslConnector.ETypSSL.eObec
