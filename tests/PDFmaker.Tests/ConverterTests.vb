@@ -46,9 +46,10 @@ Public Class ConverterTests
         End Using
     End Function
 
+    ' Through the PDFCreator route only with BezMsgboxu, so that a failure throws instead of waiting on a message box.
     <Fact>
-    Public Sub KonvertujSouborByPdfCreator()
-        Dim pdf = conv.KonvertujSoubor(Soubor("dopis.txt", "Vážený pane," & vbCrLf & "zasíláme fakturu."))
+    Public Sub KonvertujSouborDleParametruByPdfCreator()
+        Dim pdf = conv.KonvertujSouborDleParametruByPdfCreator(Soubor("dopis.txt", "Vážený pane," & vbCrLf & "zasíláme fakturu."))
         Assert.True(File.Exists(pdf))
         Assert.Equal(1, Stran(pdf))
     End Sub
@@ -83,7 +84,7 @@ Public Class ConverterTests
 
     <Fact>
     Public Sub PodepsatPdfStopsAtTheSigningLibraryLicence()
-        Dim pdf = conv.KonvertujSoubor(Soubor("dopis.txt", "text"))
+        Dim pdf = conv.KonvertujByPdfCreator(Soubor("dopis.txt", "text"), True)
         Dim ex = Assert.ThrowsAny(Of Exception)(Function() New Signer().PodepsatPDF(pdf, True))
         Assert.Contains("licence", ex.InnerException.Message)
     End Sub
@@ -99,10 +100,10 @@ Public Class ConverterTests
     <Fact>
     Public Sub PodepsatCertifikatemWritesAValidSignature()
         ' Starts behind the licence check of the signing library.
-        Dim pdf = conv.KonvertujSoubor(Soubor("dopis.txt", "text"))
+        Dim pdf = conv.KonvertujByPdfCreator(Soubor("dopis.txt", "text"), True)
         Dim cert As New SBX509.TElX509Certificate
         Assert.Equal(0, cert.LoadFromBufferPFX(File.ReadAllBytes("podpis.pfx"), "test"))
-        Assert.True(New BlackBoxEnvelope().PodepsatCertifikatem(pdf, cert, "Praha", "Jan Novák", "Schváleno", False))
+        Assert.True(New BlackBoxEnvelope().PodepsatCertifikatem(pdf, cert, "Praha", "Jan Novák", "Schváleno", True))
 
         Dim data = File.ReadAllBytes(pdf)
         Dim obsah = System.Text.Encoding.GetEncoding(28591).GetString(data)
