@@ -76,4 +76,15 @@ public class CodeManagerTests
         var spd = new QrMessageCzBankSpdCommon { AccountIBAN = "CZ5855000000001265098001", Amount = 480.5m, CurrencyCode = "CZK", UseCrc32 = true };
         Assert.Equal("SPD*1.0*ACC:CZ5855000000001265098001*AM:480.50*CC:CZK*CRC32:94903D76", spd.QrContent);
     }
+
+    [Fact]
+    public void CodeControlShowsTheCode()
+    {
+        using (var control = new CodeControl { Width = 240, Height = 240, CodeType = CodeType.QrCode, Text = "Fenix 2024" })
+        using (var bitmap = new Bitmap(240, 240))
+        {
+            control.DrawToBitmap(bitmap, new Rectangle(0, 0, 240, 240));
+            Assert.Equal("Fenix 2024", Read(bitmap, BarcodeFormat.QR_CODE)?.Text);
+        }
+    }
 }
