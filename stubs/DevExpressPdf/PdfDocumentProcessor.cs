@@ -30,8 +30,6 @@ namespace DevExpress.Pdf
         public double Bottom { get; }
         public double Right { get; }
         public double Top { get; }
-        public double Width => Right - Left;
-        public double Height => Top - Bottom;
     }
 
     public class PdfFileAttachment
