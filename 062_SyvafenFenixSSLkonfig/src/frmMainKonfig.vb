@@ -72,7 +72,7 @@ Public Class frmMainKonfig
 
             txtWsUrlEzop.Text = DejParametrSsl("EzopUrl", "")
             txtWsLoginEzop.Text = DejParametrSsl("EzopLogin", "")
-            txtWsPwdEzop.Text = DejParametrSsl("EzopPwd", "")
+            txtWsPwdEzop.Text = Sif.DecryptData(DejParametrSsl("EzopPwd", ""))
             txtWsAgendaEzop.Text = DejParametrSsl("EzopAgenda", "")
             txtWsUtvarEzop.Text = DejParametrSsl("EzopUtvar", "")
 

@@ -3,7 +3,8 @@ Imports Microsoft.Win32
 ''' <summary>
 ''' The Ezop records-service link: signs on with the settings the configuration tool stores under
 ''' HKCU\Software\VELTETRA\Fenix\Ezop (EzopUrl, EzopLogin, EzopPwd, EzopAgenda, EzopUtvar), reads
-''' the ways of delivery and signs off. Result.ID 0 is success.
+''' the ways of delivery and signs off. Result.ID 0 is success. The password is kept encrypted the way
+''' the configuration tool (062) stores it.
 ''' </summary>
 Public Class Ezop
 
@@ -18,7 +19,8 @@ Public Class Ezop
         Try
             _ws.Url = CtiReg("EzopUrl")
             Dim popis As String = ""
-            Dim id = _ws.Logon(CtiReg("EzopLogin"), CtiReg("EzopPwd"), CtiReg("EzopAgenda"), CtiReg("EzopUtvar"), popis)
+            Dim heslo = New Syvafen.Fenix.SSL.eObec.Sifrator("PoZe_").DecryptData(CtiReg("EzopPwd"))
+            Dim id = _ws.Logon(CtiReg("EzopLogin"), heslo, CtiReg("EzopAgenda"), CtiReg("EzopUtvar"), popis)
             If String.IsNullOrEmpty(id) Then Return New Result(1, popis)
             Session = New Session(id)
             Return New Result(0, "")
