@@ -71,18 +71,18 @@ namespace Syvafen.Fenix.IRE.Connector
                 // An Id above 0 means the subject is already on a watch list. The watched record
                 // is verified then, presumably so its stored status is also updated. Otherwise the
                 // bare subject is verified.
-                SledovanySubjekt sledovanySubjekt = new SledovanySubjekt(eksubFx.Id, SledovanySubjekt.ETypExtSubjektu.EKONOMICKY_SUBJEKT);
+                SledovanySubjekt sledovanySubjekt = new SledovanySubjekt(eksubFx.Id, SledovanySubjekt.ETypExtSubjektu.Ek_subjekt);
                 // The constructor never yields null here, so the else branch is only defensive.
                 if (sledovanySubjekt != null)
                 {
                     if (sledovanySubjekt.Id > 0)
-                        Result_Vratit = sledovanySubjekt.OveritVIsir();
+                        Result_Vratit = (EStavIsir)sledovanySubjekt.OveritVIsir();
                     else
-                        Result_Vratit = eksubFx.OveritVIsir();
+                        Result_Vratit = (EStavIsir)eksubFx.OveritVIsir();
                 }
                 else
                 {
-                    Result_Vratit = eksubFx.OveritVIsir();
+                    Result_Vratit = (EStavIsir)eksubFx.OveritVIsir();
                 }
             }
             else
@@ -105,17 +105,17 @@ namespace Syvafen.Fenix.IRE.Connector
             Dluznik dluznik = Dluznik.DejDluznika(idPlatcePohledavek);
             if (dluznik != null)
             {
-                SledovanySubjekt sledovanySubjekt = new SledovanySubjekt(dluznik.Id, SledovanySubjekt.ETypExtSubjektu.PLATCE_POHLEDAVEK);
+                SledovanySubjekt sledovanySubjekt = new SledovanySubjekt(dluznik.Id, SledovanySubjekt.ETypExtSubjektu.Plátce_poh);
                 if (sledovanySubjekt != null)
                 {
                     if (sledovanySubjekt.Id > 0)
-                        Result_Vratit = sledovanySubjekt.OveritVIsir();
+                        Result_Vratit = (EStavIsir)sledovanySubjekt.OveritVIsir();
                     else
-                        Result_Vratit = dluznik.OveritVIsir();
+                        Result_Vratit = (EStavIsir)dluznik.OveritVIsir();
                 }
                 else
                 {
-                    Result_Vratit = dluznik.OveritVIsir();
+                    Result_Vratit = (EStavIsir)dluznik.OveritVIsir();
                 }
             }
             else
@@ -172,7 +172,7 @@ namespace Syvafen.Fenix.IRE.Connector
             bool Result_Vratit = true;
 
             // predplatitle pro uživatele
-            PredplatitelNotifikaciSeznam predplatitele = PredplatitelNotifikaciSeznam.DejSeznam(PredplatitelNotifikaci.EStavPredplatitele.AKTIVNI, loginUzivateleFenix);
+            PredplatitelNotifikaciSeznam predplatitele = PredplatitelNotifikaciSeznam.DejSeznam(PredplatitelNotifikaci.EStavPredplatitele.Aktivní, loginUzivateleFenix);
             if (predplatitele.Count > 0)
             {
                 // Count - 1 + 1 is simply Count. For example, 3 subscribers give indexes 0 to 2.
@@ -205,7 +205,7 @@ namespace Syvafen.Fenix.IRE.Connector
             bool Result_Vratit = true;
 
             // predplatitle pro uživatele
-            PredplatitelNotifikaciSeznam predplatitele = PredplatitelNotifikaciSeznam.DejSeznam(PredplatitelNotifikaci.EStavPredplatitele.AKTIVNI, loginUzivateleFenix);
+            PredplatitelNotifikaciSeznam predplatitele = PredplatitelNotifikaciSeznam.DejSeznam(PredplatitelNotifikaci.EStavPredplatitele.Aktivní, loginUzivateleFenix);
             if (predplatitele.Count > 0)
             {
                 int[] poleIdPredplatitelu = new int[predplatitele.Count - 1 + 1];
@@ -221,7 +221,7 @@ namespace Syvafen.Fenix.IRE.Connector
                         dluznikAktualni = new Dluznik(poleIdPlatcuPohledavek[j]);
                         if ((dluznikAktualni != null))
                         {
-                            sledovanySubjektAktualni = new SledovanySubjekt(dluznikAktualni.Id, SledovanySubjekt.ETypExtSubjektu.PLATCE_POHLEDAVEK);
+                            sledovanySubjektAktualni = new SledovanySubjekt(dluznikAktualni.Id, SledovanySubjekt.ETypExtSubjektu.Plátce_poh);
                             if ((sledovanySubjektAktualni != null))
                             {
                                 SledovanySubjekt.VymazSledSubjektPredplatitele(sledovanySubjektAktualni.Id, predplatitelAktualni.Id);
@@ -248,7 +248,7 @@ namespace Syvafen.Fenix.IRE.Connector
             {
                 if ((poleIdPlatcuPohledavek.Length > 0))
                 {
-                    frmHromadneOverovani frmHromadneOverovani = new frmHromadneOverovani(poleIdPlatcuPohledavek, SledovanySubjekt.ETypExtSubjektu.PLATCE_POHLEDAVEK);
+                    frmHromadneOverovani frmHromadneOverovani = new frmHromadneOverovani(poleIdPlatcuPohledavek, SledovanySubjekt.ETypExtSubjektu.Plátce_poh);
                     frmHromadneOverovani.ShowDialog();
                 }
             }
@@ -284,7 +284,7 @@ namespace Syvafen.Fenix.IRE.Connector
             int Result_Vratit = 0;
 
             // predplatitle pro uživatele
-            PredplatitelNotifikaciSeznam predplatitele = PredplatitelNotifikaciSeznam.DejSeznam(PredplatitelNotifikaci.EStavPredplatitele.AKTIVNI, loginUzivateleFenix);
+            PredplatitelNotifikaciSeznam predplatitele = PredplatitelNotifikaciSeznam.DejSeznam(PredplatitelNotifikaci.EStavPredplatitele.Aktivní, loginUzivateleFenix);
             // Existing subscribers only trigger a confirmation, with No as the default button. A
             // login may end up with several subscribers.
             if (predplatitele.Count > 0)
@@ -326,7 +326,7 @@ namespace Syvafen.Fenix.IRE.Connector
         /// </summary>
         public bool ZkontrolujExistenciPredplatiteleProLogin(string loginUzivateleFenix)
         {
-            return PredplatitelNotifikaciSeznam.DejSeznam(PredplatitelNotifikaci.EStavPredplatitele.AKTIVNI, loginUzivateleFenix).Count > 0;
+            return PredplatitelNotifikaciSeznam.DejSeznam(PredplatitelNotifikaci.EStavPredplatitele.Aktivní, loginUzivateleFenix).Count > 0;
         }
     }
 }

@@ -20,7 +20,7 @@ Public Class AutoExecutor
         If Not result Then
             Return False
         End If
-        If _conStr.Length = 0 Then
+        If _conStr.Length <> 0 Then
             ConnectionKeeper.SetConnStringIfEmpty(_conStr, provider)
         End If
         Return True
@@ -64,7 +64,7 @@ Public Class AutoExecutor
         Dim vsechnyKeAktualizaci As New PredplatitelNotifikaciSeznam
         Try
             For Each kdoJeNaRadu As PredplatitelNotifikaci In all
-                If kdoJeNaRadu.TypReportu = PredplatitelNotifikaci.ETypReportu.Nesmi_nikdy_dostavat_aktualizacni_email Then
+                If kdoJeNaRadu.TypReportu = PredplatitelNotifikaci.ETypReportu._Nezasílat Then
                     Continue For
                 End If
                 vsechnyKeAktualizaci.Add(kdoJeNaRadu)

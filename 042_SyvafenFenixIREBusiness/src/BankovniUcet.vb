@@ -61,12 +61,12 @@ Public Class BankovniUcet
     ''' message, but a failed Open is not wrapped.
     ''' </summary>
     Friend Sub New(ByVal IdBankovniSpojeniHeg As Integer)
-        Using conn As New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+        Using conn As New OleDbConnection(ConnectionKeeper.ConnString)
             conn.Open()
             Dim cmd As String = "SELECT id_ucet FROM heg_bankovni_spojeni WHERE bankovni_spojeni_ext = ?"
             Try
-                Using mysqlModeCmd As New OleDb.OleDbCommand(cmd, conn)
-                    mysqlModeCmd.Parameters.Add(New OleDb.OleDbParameter("bankovni_spojeni_ext", OleDb.OleDbType.Integer)).Value = IdBankovniSpojeniHeg
+                Using mysqlModeCmd As New OleDbCommand(cmd, conn)
+                    mysqlModeCmd.Parameters.Add(New OleDbParameter("bankovni_spojeni_ext", OleDbType.Integer)).Value = IdBankovniSpojeniHeg
                     Dim idUcet As Integer = DbVal.ToInt(mysqlModeCmd.ExecuteScalar)
                     If idUcet > 0 Then
                         NaplnSeDleIdFx(idUcet)
@@ -177,14 +177,14 @@ Public Class BankovniUcet
     ''' <param name="IdUcet"></param>
     ''' <remarks></remarks>
     Friend Sub NaplnSeDleIdFx(ByVal IdUcet As Integer)
-        Using conn As New OleDb.OleDbConnection(SpolecneKlient.ConnectionKeeper.ConnString)
+        Using conn As New OleDbConnection(SpolecneKlient.ConnectionKeeper.ConnString)
             conn.Open()
             ' Column 1 is a constant and is never read. A state of 1 means active, an account
             ' type of 2 means foreign, and a special symbol of 0 becomes empty.
             Dim cmdString As String = "SELECT ucet,1, bic, ucet_d, ucet_zahranici, kod_ban, stav, typ_uctu, spec_sym FROM kdd_ucet u WHERE ucet=?"
-            Using cmd As New OleDb.OleDbCommand(cmdString, conn)
-                cmd.Parameters.Add(New OleDb.OleDbParameter("ucet", OleDb.OleDbType.Integer)).Value = IdUcet
-                Using Reader As OleDb.OleDbDataReader = cmd.ExecuteReader
+            Using cmd As New OleDbCommand(cmdString, conn)
+                cmd.Parameters.Add(New OleDbParameter("ucet", OleDbType.Integer)).Value = IdUcet
+                Using Reader As OleDbDataReader = cmd.ExecuteReader
                     With Reader
                         ' If no row is found, the fields stay unchanged. If there are several
                         ' rows, the last one wins. The currency code is always cleared, and

@@ -250,7 +250,7 @@ Public Class DatabaseChecker
     Friend Shared Function ExistujeTabulka(ByVal Tabulka As String) As Boolean
         ' The connection is opened outside the Try, so a connection failure throws instead of
         ' reporting the table as missing.
-        Using conn As New System.Data.OleDb.OleDbConnection(Syvafen.Fenix.SpolecneKlient.ConnectionKeeper.ConnString)
+        Using conn As New OleDbConnection(Syvafen.Fenix.SpolecneKlient.ConnectionKeeper.ConnString)
             conn.Open()
             ' WHERE 0=1 returns no rows and only checks that the name resolves. Any error at all
             ' counts as a missing table.
@@ -273,7 +273,7 @@ Public Class DatabaseChecker
     ''' <returns></returns>
     ''' <remarks></remarks>
     Friend Shared Function ExistujeSloupecVTabulce(ByVal Tabulka As String, ByVal Sloupec As String) As Boolean
-        Using conn As New System.Data.OleDb.OleDbConnection(Syvafen.Fenix.SpolecneKlient.ConnectionKeeper.ConnString)
+        Using conn As New OleDbConnection(Syvafen.Fenix.SpolecneKlient.ConnectionKeeper.ConnString)
             conn.Open()
             ' Same probe as ExistujeTabulka. Any error, including a missing table, counts as a
             ' missing column.
@@ -290,7 +290,7 @@ Public Class DatabaseChecker
 
     Friend Shared Function PocetVetVTabulce(ByVal Tabulka As String, Optional ByVal Podminka As String = "") As Integer
         Dim Pocet As Integer = 0
-        Using conn As New System.Data.OleDb.OleDbConnection(Syvafen.Fenix.SpolecneKlient.ConnectionKeeper.ConnString)
+        Using conn As New OleDbConnection(Syvafen.Fenix.SpolecneKlient.ConnectionKeeper.ConnString)
             conn.Open()
             Using cmd As New OleDbCommand("SELECT COUNT(*) FROM " & Tabulka & _
                                           IIf(Podminka.Length > 0, " WHERE " & Podminka, "").ToString, conn)
@@ -310,7 +310,7 @@ Public Class DatabaseChecker
     Friend Shared Sub VykonejSkript(ByVal Skript As String, Optional ByVal IgnoreExc As Boolean = False)
         ' Each statement gets its own connection and no shared transaction, so every statement
         ' succeeds or fails on its own.
-        Using conn As New System.Data.OleDb.OleDbConnection(Syvafen.Fenix.SpolecneKlient.ConnectionKeeper.ConnString)
+        Using conn As New OleDbConnection(Syvafen.Fenix.SpolecneKlient.ConnectionKeeper.ConnString)
             conn.Open()
             Using cmd As New OleDbCommand(Skript, conn)
                 Try
@@ -342,7 +342,7 @@ Public Class DatabaseChecker
                                              "1234567890 1234567890 1234567890 1234567890 1234567890 " & _
                                              "1234567890 1234567890 1234567890 1234567890')"
         Dim sqldelDUMMY As String = "DELETE ire_predplatitel WHERE id_predplatitel = ?"
-        Using conn As New System.Data.OleDb.OleDbConnection(Syvafen.Fenix.SpolecneKlient.ConnectionKeeper.ConnString)
+        Using conn As New OleDbConnection(Syvafen.Fenix.SpolecneKlient.ConnectionKeeper.ConnString)
             Dim cmd As New OleDbCommand
             ' detekce nového id
             Try

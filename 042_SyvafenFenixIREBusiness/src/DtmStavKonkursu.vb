@@ -24,10 +24,10 @@ Public Class DtmStavKonkursu
         Dim sql As String = "SELECT stav_konkursu, popis_stavu " &
                              "FROM ire_stav_konkursu WHERE id_stav_konkursu = ?"
 
-        Using db As New OleDb.OleDbConnection(ConnString)
+        Using db As New OleDbConnection(ConnString)
             db.Open()
-            Using cmd As New OleDb.OleDbCommand(sql, db)
-                cmd.Parameters.Add("id_stav_konkursu", OleDb.OleDbType.Integer).Value = stavId
+            Using cmd As New OleDbCommand(sql, db)
+                cmd.Parameters.Add("id_stav_konkursu", OleDbType.Integer).Value = stavId
 
                 Using reader = cmd.ExecuteReader()
                     With reader

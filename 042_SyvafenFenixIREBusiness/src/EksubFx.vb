@@ -7,9 +7,7 @@ Imports System.Data.OleDb
 ''' clients built against the class. COM creates instances through the public parameterless
 ''' constructor.
 ''' </summary>
-<System.Runtime.InteropServices.Guid("bba6008d-063f-4efd-91e8-2e761c9b0f7d"),
- System.Runtime.InteropServices.ClassInterface(System.Runtime.InteropServices.ClassInterfaceType.None),
- Microsoft.VisualBasic.ComClass("bba6008d-063f-4efd-91e8-2e761c9b0f7d", "3f53732d-76f9-461f-82b2-b1857a80321a", "acac023d-3a28-4e3d-bf7a-30cf73b21791")> _
+<Microsoft.VisualBasic.ComClass("bba6008d-063f-4efd-91e8-2e761c9b0f7d", "3f53732d-76f9-461f-82b2-b1857a80321a", "acac023d-3a28-4e3d-bf7a-30cf73b21791")> _
  Public Class EksubFx
 
     Public Const ClassId As String = "bba6008d-063f-4efd-91e8-2e761c9b0f7d"
@@ -313,7 +311,7 @@ Imports System.Data.OleDb
             ' Loaded once on first access, using its own connection. Nothing means not loaded yet;
             ' an empty list means loaded with no rows. NaplnSeDleId fills it eagerly.
             If _BankovniSpojeni Is Nothing Then
-                Using LocalConnection As New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+                Using LocalConnection As New OleDbConnection(ConnectionKeeper.ConnString)
                     LocalConnection.Open()
                     Using cmd As OleDbCommand = New OleDbCommand("", LocalConnection)
                         _BankovniSpojeni = DejBankovniSpojeni(cmd)
@@ -326,7 +324,7 @@ Imports System.Data.OleDb
     Public ReadOnly Property Adresy() As List(Of Adresa)
         Get
             If _Adresy Is Nothing Then
-                Using LocalConnection As New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+                Using LocalConnection As New OleDbConnection(ConnectionKeeper.ConnString)
                     LocalConnection.Open()
                     Using cmd As OleDbCommand = New OleDbCommand("", LocalConnection)
                         _Adresy = DejAdresy(cmd)
@@ -339,7 +337,7 @@ Imports System.Data.OleDb
     Public ReadOnly Property KontaktniOsoby() As List(Of KontaktniOsoba)
         Get
             If _KontaktniOsoby Is Nothing Then
-                Using LocalConnection As New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+                Using LocalConnection As New OleDbConnection(ConnectionKeeper.ConnString)
                     LocalConnection.Open()
                     Using cmd As OleDbCommand = New OleDbCommand("", LocalConnection)
                         _KontaktniOsoby = DejKontaktniOsoby(cmd)
@@ -434,7 +432,7 @@ Imports System.Data.OleDb
         sql += " ORDER BY naz_org"
 
 
-        Using LocalConnection As New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+        Using LocalConnection As New OleDbConnection(ConnectionKeeper.ConnString)
             LocalConnection.Open()
             Using cmd As OleDbCommand = New OleDbCommand(sql, LocalConnection)
                 Using data As OleDbDataReader = cmd.ExecuteReader()
@@ -567,7 +565,7 @@ Imports System.Data.OleDb
         Dim sql As String = "UPDATE kdf_ekosub SET cislo_subjektu_ext = ? WHERE ek_sub = ?"
 
         Try
-            Using LocalConnection As New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+            Using LocalConnection As New OleDbConnection(ConnectionKeeper.ConnString)
                 LocalConnection.Open()
                 Using cmd As OleDbCommand = New OleDbCommand(sql, LocalConnection)
                     ' OLE DB binds ? placeholders by position, not by name, so parameters must be
@@ -590,7 +588,7 @@ Imports System.Data.OleDb
         Dim ok As Boolean = False
         Dim sql As String = "DELETE heg_dic WHERE id_eksub = ?"
         Try
-            Using pripoj As New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+            Using pripoj As New OleDbConnection(ConnectionKeeper.ConnString)
                 pripoj.Open()
                 Using cmd As OleDbCommand = New OleDbCommand(sql, pripoj)
                     cmd.Parameters.Add(New OleDbParameter("id_ucet", OleDbType.Integer)).Value = Id
@@ -624,7 +622,7 @@ Imports System.Data.OleDb
         Dim sql As String = "UPDATE kdf_ekosub SET nespolehlivy_platce_dph = ?, datum_nespolehlivy_od = ? WHERE ek_sub = ?"
 
         Try
-            Using LocalConnection As New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+            Using LocalConnection As New OleDbConnection(ConnectionKeeper.ConnString)
                 LocalConnection.Open()
                 Using cmd As OleDbCommand = New OleDbCommand(sql, LocalConnection)
                     cmd.Parameters.Add(New OleDbParameter("nespolehlivy_platce_dph", OleDbType.SmallInt)).Value = CShort(stavNespolehlivosti)
@@ -652,7 +650,7 @@ Imports System.Data.OleDb
         Dim sql As String = "SELECT ek_sub FROM kdf_ekosub WHERE cislo_subjektu_ext = ?"
 
         Try
-            Using pripoj As New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+            Using pripoj As New OleDbConnection(ConnectionKeeper.ConnString)
                 pripoj.Open()
                 Using cmd As OleDbCommand = New OleDbCommand(sql, pripoj)
                     cmd.Parameters.Add(New OleDbParameter("cislo_subjektu_ext", OleDbType.Integer)).Value = vCisloSubjektu
@@ -673,7 +671,7 @@ Imports System.Data.OleDb
         'Právnická osoba: IČ
         'Fyzická osoba: RČ
         'Návratové hodnoty: StavVISIR
-        Dim walker As StavKonkursu.EStavIsir = StavKonkursu.EStavIsir.NEZJIŠTĚNO
+        Dim walker As StavKonkursu.EStavIsir = Business.StavKonkursu.EStavIsir.NEZJIŠTĚNO
         ' Cleared first so LastIsirData always reflects this call, even when the lookup is
         ' skipped.
         _lastIsirData = Nothing
@@ -695,7 +693,7 @@ Imports System.Data.OleDb
     End Function
 
     Private Function OveritVIsir_ZpracovatData(ByVal dataIsir As WsIsir2.isirWsCuzkData()) As StavKonkursu.EStavIsir
-        Dim walker As StavKonkursu.EStavIsir = StavKonkursu.EStavIsir.NEZJIŠTĚNO
+        Dim walker As StavKonkursu.EStavIsir = Business.StavKonkursu.EStavIsir.NEZJIŠTĚNO
         Dim iwalker As Integer
         Dim jeShoda As Boolean = False
 
@@ -737,7 +735,7 @@ Imports System.Data.OleDb
             ' An empty reply means the register has no entry, which is saved as NEMÁ_ZÁPIS. When
             ' records exist but none matches, nothing is saved.
             If dataIsir.Length = 0 Then
-                NastavStavDleIsir(StavKonkursu.EStavIsir.NEMÁ_ZÁPIS, Nothing, Now())
+                NastavStavDleIsir(Business.StavKonkursu.EStavIsir.NEMÁ_ZÁPIS, Nothing, Now())
             End If
         End If
 
@@ -771,7 +769,7 @@ Imports System.Data.OleDb
     Friend Sub NastavDbStavDleIsir(ByVal stavKonkursuIsir As StavKonkursu.EStavIsir, ByVal datum As Date)
         Dim sql As String = "UPDATE kdf_ekosub SET insolvencni_rejstrik_stav = ?, insolvencni_rejstrik_datum = ? WHERE ek_sub = ?"
         Try
-            Using LocalConnection As New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+            Using LocalConnection As New OleDbConnection(ConnectionKeeper.ConnString)
                 LocalConnection.Open()
                 Using cmd As OleDbCommand = New OleDbCommand(sql, LocalConnection)
                     cmd.Parameters.Add(New OleDbParameter("insolvencni_rejstrik_stav", OleDbType.Integer)).Value = CInt(stavKonkursuIsir)

@@ -77,10 +77,10 @@ Public Class Nastaveni
             Dim value As String, cn As String = "SELECT hodnota_par " &
                                  "FROM uc_param_ico WHERE nazev_par = ?"
 
-            Using db As New OleDb.OleDbConnection(ConnString)
+            Using db As New OleDbConnection(ConnString)
                 db.Open()
-                Using cmd As New OleDb.OleDbCommand(cn, db)
-                    cmd.Parameters.Add(New OleDb.OleDbParameter("nazev_par", OleDb.OleDbType.VarChar)).Value = "IRE_" & Klic
+                Using cmd As New OleDbCommand(cn, db)
+                    cmd.Parameters.Add(New OleDbParameter("nazev_par", OleDbType.VarChar)).Value = "IRE_" & Klic
                     value = Trim(DbVal.ToStr(cmd.ExecuteScalar))
                 End Using
                 db.Close()
@@ -376,11 +376,11 @@ Public Class Nastaveni
             Dim Aktivovana As Boolean = False
 
 
-            Using db As New OleDb.OleDbConnection(ConnString)
+            Using db As New OleDbConnection(ConnString)
                 db.Open()
-                Using cmd As New OleDb.OleDbCommand(cn, db)
-                    cmd.Parameters.Add(New OleDb.OleDbParameter("login_uziv", OleDb.OleDbType.VarChar)).Value = FxUzivatel
-                    cmd.Parameters.Add(New OleDb.OleDbParameter("kod_fun", OleDb.OleDbType.SmallInt)).Value = KodFunkce
+                Using cmd As New OleDbCommand(cn, db)
+                    cmd.Parameters.Add(New OleDbParameter("login_uziv", OleDbType.VarChar)).Value = FxUzivatel
+                    cmd.Parameters.Add(New OleDbParameter("kod_fun", OleDbType.SmallInt)).Value = KodFunkce
                     Aktivovana = cmd.ExecuteScalar > 0
                 End Using
                 db.Close()

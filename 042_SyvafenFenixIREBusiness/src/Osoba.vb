@@ -115,18 +115,18 @@ Public Class SledovanySubjektList
         End If
         
         sql = (sql & " ORDER BY nazev_subjektu")
-        Using conn As Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+        Using conn As OleDbConnection = New OleDbConnection(ConnectionKeeper.ConnString)
             conn.Open
-            Using comm As Data.OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand(sql, conn)
+            Using comm As OleDbCommand = New OleDbCommand(sql, conn)
                 ' This condition must stay identical to the one that appended the "?". OLE DB
                 ' binds parameters by position, so the placeholders and the parameters must
                 ' match one for one.
                 If (Not (vJakykolivZaznam) AndAlso (vStavKonkursu <> StavKonkursu.EStavIsirFiltr._Všichni_)) Then
-                    comm.Parameters.Add(New Data.OleDb.OleDbParameter("id_stav_konkursu", Data.OleDb.OleDbType.Integer)).Value = CInt(vStavKonkursu)
+                    comm.Parameters.Add(New OleDbParameter("id_stav_konkursu", OleDbType.Integer)).Value = CInt(vStavKonkursu)
                 End If
                 
-                Using myReader As Data.OleDb.OleDbDataReader = comm.ExecuteReader
-                    Dim reader As Data.OleDb.OleDbDataReader = myReader
+                Using myReader As OleDbDataReader = comm.ExecuteReader
+                    Dim reader As OleDbDataReader = myReader
                     Do While reader.Read
                         ' The reader indexes follow the order of the SELECT list. Changing
                         ' that list means renumbering every index here and in the subscriber
@@ -181,18 +181,18 @@ Public Class SledovanySubjektList
         End If
         
         sql = (sql & " ORDER BY nazev_subjektu")
-        Using conn As Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+        Using conn As OleDbConnection = New OleDbConnection(ConnectionKeeper.ConnString)
             conn.Open
-            Using comm As Data.OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand(sql, conn)
+            Using comm As OleDbCommand = New OleDbCommand(sql, conn)
                 ' Added first because the subscriber "?" comes before the state "?" in the SQL
                 ' text.
-                comm.Parameters.Add(New Data.OleDb.OleDbParameter("id_predplatitel", Data.OleDb.OleDbType.Integer)).Value = idPredplatitel
+                comm.Parameters.Add(New OleDbParameter("id_predplatitel", OleDbType.Integer)).Value = idPredplatitel
                 If (Not (jakykolivZaznamVIsir) AndAlso (vStavKonkursu <> StavKonkursu.EStavIsirFiltr._Všichni_)) Then
-                    comm.Parameters.Add(New Data.OleDb.OleDbParameter("id_stav_konkursu", Data.OleDb.OleDbType.Integer)).Value = CInt(vStavKonkursu)
+                    comm.Parameters.Add(New OleDbParameter("id_stav_konkursu", OleDbType.Integer)).Value = CInt(vStavKonkursu)
                 End If
                 
-                Using myReader As Data.OleDb.OleDbDataReader = comm.ExecuteReader
-                    Dim reader As Data.OleDb.OleDbDataReader = myReader
+                Using myReader As OleDbDataReader = comm.ExecuteReader
+                    Dim reader As OleDbDataReader = myReader
                     Do While reader.Read
                         Dim narozeni As Date? = ToNullDate(reader(10))
                         Dim id_stav_konkursu_predchozi As Integer? = ToNullableInteger(reader(11))
@@ -224,12 +224,12 @@ Public Class SledovanySubjektList
         Dim idSledovanehoSubjektu As Integer = 0
         Dim sql As String = "SELECT id_sledovany_subjekt FROM ire_sledovany_subjekt "
         sql = (sql & (" WHERE " & IIf((typKlice = SledovanySubjekt.ETypKlice.ICO), "ico_subjektu", "rc_subjektu").ToString & " =?"))
-        Using conn As Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+        Using conn As OleDbConnection = New OleDbConnection(ConnectionKeeper.ConnString)
             conn.Open
-            Using comm As Data.OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand(sql, conn)
-                comm.Parameters.Add(New Data.OleDb.OleDbParameter("klic", Data.OleDb.OleDbType.VarChar)).Value = klic
-                Using myReader As Data.OleDb.OleDbDataReader = comm.ExecuteReader
-                    Dim reader As Data.OleDb.OleDbDataReader = myReader
+            Using comm As OleDbCommand = New OleDbCommand(sql, conn)
+                comm.Parameters.Add(New OleDbParameter("klic", OleDbType.VarChar)).Value = klic
+                Using myReader As OleDbDataReader = comm.ExecuteReader
+                    Dim reader As OleDbDataReader = myReader
                     Do While reader.Read
                         idSledovanehoSubjektu = ToInt(reader(0))
                     Loop
@@ -248,13 +248,13 @@ Public Class SledovanySubjektList
     Public Shared Function DejIdSledovanehoSubjektuDleIdExtSubj(ByVal idExtSubjektu As Integer, ByVal typExtSubjektu As SledovanySubjekt.ETypExtSubjektu) As Integer
         Dim idSledovanehoSubjektu As Integer = 0
         Dim sql As String = "SELECT id_sledovany_subjekt FROM ire_sledovany_subjekt WHERE id_ext_sub=? AND typ_ext_sub=? "
-        Using conn As Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+        Using conn As OleDbConnection = New OleDbConnection(ConnectionKeeper.ConnString)
             conn.Open
-            Using comm As Data.OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand(sql, conn)
-                comm.Parameters.Add(New Data.OleDb.OleDbParameter("id_ext_sub", Data.OleDb.OleDbType.Integer)).Value = idExtSubjektu
-                comm.Parameters.Add(New Data.OleDb.OleDbParameter("typ_ext_sub", Data.OleDb.OleDbType.SmallInt)).Value = CShort(typExtSubjektu)
-                Using myReader As Data.OleDb.OleDbDataReader = comm.ExecuteReader
-                    Dim reader As Data.OleDb.OleDbDataReader = myReader
+            Using comm As OleDbCommand = New OleDbCommand(sql, conn)
+                comm.Parameters.Add(New OleDbParameter("id_ext_sub", OleDbType.Integer)).Value = idExtSubjektu
+                comm.Parameters.Add(New OleDbParameter("typ_ext_sub", OleDbType.SmallInt)).Value = CShort(typExtSubjektu)
+                Using myReader As OleDbDataReader = comm.ExecuteReader
+                    Dim reader As OleDbDataReader = myReader
                     Do While reader.Read
                         idSledovanehoSubjektu = ToInt(reader(0))
                     Loop
@@ -348,11 +348,11 @@ Public Class Statistika
     ''' </summary>
     Public Sub Refresh()
         Dim sql As String = "SELECT datum_cas,last_id FROM ire_aktualizace"
-        Using conn As Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+        Using conn As OleDbConnection = New OleDbConnection(ConnectionKeeper.ConnString)
             conn.Open
-            Using comm As Data.OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand(sql, conn)
-                Using myReader As Data.OleDb.OleDbDataReader = comm.ExecuteReader
-                    Dim reader As Data.OleDb.OleDbDataReader = myReader
+            Using comm As OleDbCommand = New OleDbCommand(sql, conn)
+                Using myReader As OleDbDataReader = comm.ExecuteReader
+                    Dim reader As OleDbDataReader = myReader
                     Do While reader.Read
                         _DatumPosledniAktualizace = ToDate(reader("datum_cas"))
                         _LastId = ToInt(reader("last_id"))

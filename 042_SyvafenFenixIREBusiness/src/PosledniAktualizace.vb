@@ -47,10 +47,10 @@ Public Class PosledniAktualizace
 
    Public Shared Sub Refresh()
       Dim sql As String = "SELECT datum_cas,last_id FROM ire_aktualizace"
-      Using conn As New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+      Using conn As New OleDbConnection(ConnectionKeeper.ConnString)
          conn.Open()
-         Using cmd As New OleDb.OleDbCommand(sql, conn)
-            Using dr As OleDb.OleDbDataReader = cmd.ExecuteReader()
+         Using cmd As New OleDbCommand(sql, conn)
+            Using dr As OleDbDataReader = cmd.ExecuteReader()
                ' With no rows, the previous values are kept. With several rows, the last one read
                ' wins.
                While dr.Read()
@@ -68,12 +68,12 @@ Public Class PosledniAktualizace
    ''' </summary>
    Friend Shared Sub Nastavit(ByVal vLastId As Long)
       Dim sql As String = "DELETE ire_aktualizace"
-      Using conn As New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+      Using conn As New OleDbConnection(ConnectionKeeper.ConnString)
          conn.Open()
-         Using cmd As New OleDb.OleDbCommand(sql, conn)
+         Using cmd As New OleDbCommand(sql, conn)
             cmd.ExecuteNonQuery()
             cmd.CommandText = "INSERT INTO ire_aktualizace (datum_cas, last_id) VALUES (" & DbFunkce.SQLGetDate() & ",?)"
-            cmd.Parameters.Add(New OleDb.OleDbParameter("last_id", OleDb.OleDbType.Integer)).Value = vLastId
+            cmd.Parameters.Add(New OleDbParameter("last_id", OleDbType.Integer)).Value = vLastId
             cmd.ExecuteNonQuery()
          End Using
          conn.Close()

@@ -125,11 +125,11 @@ Public Class PredplatitelNotifikaci
 		Dim strSQL As String =
 			"SELECT ico, nazev, email, neaktivni, poznamka, typ_reportu, id_uziv, datum_odeslani_emailu FROM ire_predplatitel "
 		strSQL += " WHERE id_predplatitel=?"
-		Using cn = New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+		Using cn = New OleDbConnection(ConnectionKeeper.ConnString)
 			cn.Open()
-			Using cmd = New OleDb.OleDbCommand(strSQL, cn)
-				cmd.Parameters.Add(New OleDb.OleDbParameter("id_predplatitel", OleDb.OleDbType.Integer)).Value = pIdPredplatitelNotifikaci
-				Using rdr As OleDb.OleDbDataReader = cmd.ExecuteReader
+			Using cmd = New OleDbCommand(strSQL, cn)
+				cmd.Parameters.Add(New OleDbParameter("id_predplatitel", OleDbType.Integer)).Value = pIdPredplatitelNotifikaci
+				Using rdr As OleDbDataReader = cmd.ExecuteReader
 					' If no row matches, the object keeps its previous values, including Id. If
 					' several rows match, the last one wins.
 					While rdr.Read()
@@ -177,13 +177,13 @@ Public Class PredplatitelNotifikaci
 		End If
 
 		Dim lngId As Integer = -1
-		Using cn = New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+		Using cn = New OleDbConnection(ConnectionKeeper.ConnString)
 			cn.Open()
 			If Me.Id > 0 Then
 				lngId = Me.Id
 			Else
 				' The next ID is taken on the same connection just before the insert.
-				lngId = CInt(SpojeniDb.GetNextID("ire_predplatitel", "id_predplatitel", CType(cn, OleDb.OleDbConnection), Nothing))
+				lngId = CInt(SpojeniDb.GetNextID("ire_predplatitel", "id_predplatitel", CType(cn, OleDbConnection), Nothing))
 			End If
 
 			Dim dtmOdeslaniEmailu As Object = DBNull.Value
@@ -194,19 +194,19 @@ Public Class PredplatitelNotifikaci
 			' OleDb binds "?" placeholders by position, not by name. id_predplatitel is last in
 			' both the UPDATE and INSERT text, so one parameter list serves both statements. Keep
 			' the order aligned with the SQL.
-			Using cmd As New OleDb.OleDbCommand(strSQL, cn)
+			Using cmd As New OleDbCommand(strSQL, cn)
 				' Goes through the Ico getter, so a zero or blank IČO is stored as 0.
-				cmd.Parameters.Add(New OleDb.OleDbParameter("ico", OleDb.OleDbType.Decimal)).Value = Val(Ico)  'IČO v db definováno jako numeric(12,0)
-				cmd.Parameters.Add(New OleDb.OleDbParameter("nazev", OleDb.OleDbType.VarChar)).Value = Trim(Me.Nazev)
-				cmd.Parameters.Add(New OleDb.OleDbParameter("email", OleDb.OleDbType.VarChar)).Value = Trim(Me.Email) & " " 'Pozor, vypnutý ořez prostoru
-				cmd.Parameters.Add(New OleDb.OleDbParameter("neaktivni", OleDb.OleDbType.SmallInt)).Value = CShort(IIf(Me.Neaktivni, 1, 0))
-				cmd.Parameters.Add(New OleDb.OleDbParameter("poznamka", OleDb.OleDbType.VarChar)).Value = Trim(Me.Poznamka) & " " 'Pozor, vypnutý ořez prostoru
-				cmd.Parameters.Add(New OleDb.OleDbParameter("typ_reportu", OleDb.OleDbType.SmallInt)).Value = CShort(Me.TypReportu)
+				cmd.Parameters.Add(New OleDbParameter("ico", OleDbType.Decimal)).Value = Val(Ico)  'IČO v db definováno jako numeric(12,0)
+				cmd.Parameters.Add(New OleDbParameter("nazev", OleDbType.VarChar)).Value = Trim(Me.Nazev)
+				cmd.Parameters.Add(New OleDbParameter("email", OleDbType.VarChar)).Value = Trim(Me.Email) & " " 'Pozor, vypnutý ořez prostoru
+				cmd.Parameters.Add(New OleDbParameter("neaktivni", OleDbType.SmallInt)).Value = CShort(IIf(Me.Neaktivni, 1, 0))
+				cmd.Parameters.Add(New OleDbParameter("poznamka", OleDbType.VarChar)).Value = Trim(Me.Poznamka) & " " 'Pozor, vypnutý ořez prostoru
+				cmd.Parameters.Add(New OleDbParameter("typ_reportu", OleDbType.SmallInt)).Value = CShort(Me.TypReportu)
 				Dim lngIdUzivFx As Integer = 0
 				If Me.UzivatelFenix IsNot Nothing Then lngIdUzivFx = Me.UzivatelFenix.ID
-				cmd.Parameters.Add(New OleDb.OleDbParameter("id_uziv", OleDb.OleDbType.Integer)).Value = lngIdUzivFx
-				cmd.Parameters.Add(New OleDb.OleDbParameter("datum_odeslani_emailu", OleDb.OleDbType.Date)).Value = dtmOdeslaniEmailu
-				cmd.Parameters.Add(New OleDb.OleDbParameter("id_predplatitel", OleDb.OleDbType.Integer)).Value = lngId
+				cmd.Parameters.Add(New OleDbParameter("id_uziv", OleDbType.Integer)).Value = lngIdUzivFx
+				cmd.Parameters.Add(New OleDbParameter("datum_odeslani_emailu", OleDbType.Date)).Value = dtmOdeslaniEmailu
+				cmd.Parameters.Add(New OleDbParameter("id_predplatitel", OleDbType.Integer)).Value = lngId
 				cmd.ExecuteNonQuery()
 			End Using
 			cn.Close()
@@ -243,12 +243,12 @@ Public Class PredplatitelNotifikaci
 	Public Sub DbVyjmoutSledovanySubjekt(ByVal subj As SledovanySubjekt)
 		Dim strSQL As String = "DELETE ire_subjekty_predplatitele WHERE id_sledovany_subjekt = ? AND id_predplatitel = ?"
 
-		Using cn = New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+		Using cn = New OleDbConnection(ConnectionKeeper.ConnString)
 			cn.Open()
 
-			Using cmd As New OleDb.OleDbCommand(strSQL, cn)
-				cmd.Parameters.Add(New OleDb.OleDbParameter("id_sledovany_subjekt", OleDb.OleDbType.Integer)).Value = subj.Id
-				cmd.Parameters.Add(New OleDb.OleDbParameter("id_predplatitel", OleDb.OleDbType.Integer)).Value = Me.Id
+			Using cmd As New OleDbCommand(strSQL, cn)
+				cmd.Parameters.Add(New OleDbParameter("id_sledovany_subjekt", OleDbType.Integer)).Value = subj.Id
+				cmd.Parameters.Add(New OleDbParameter("id_predplatitel", OleDbType.Integer)).Value = Me.Id
 				cmd.ExecuteNonQuery()
 			End Using
 			cn.Close()
@@ -273,12 +273,12 @@ Public Class PredplatitelNotifikaci
 		If MsgBox("Opravdu chcete " & IIf(reaktivovat, "reaktivovat", "DEAKTIVOVAT").ToString & " předplatitele " & Me.Nazev & "?",
 				  MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, "Pozor") = MsgBoxResult.No Then Return Me
 
-		Using cn = New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+		Using cn = New OleDbConnection(ConnectionKeeper.ConnString)
 			cn.Open()
 			Dim strSQL As String = "UPDATE ire_predplatitel SET neaktivni=? WHERE id_predplatitel=?"
-			Using cmd = New OleDb.OleDbCommand(strSQL, cn)
-				cmd.Parameters.Add(New OleDb.OleDbParameter("neaktivni", OleDb.OleDbType.SmallInt)).Value = IIf(reaktivovat, 0, 1)
-				cmd.Parameters.Add(New OleDb.OleDbParameter("id_predplatitel", OleDb.OleDbType.Integer)).Value = Me.Id
+			Using cmd = New OleDbCommand(strSQL, cn)
+				cmd.Parameters.Add(New OleDbParameter("neaktivni", OleDbType.SmallInt)).Value = IIf(reaktivovat, 0, 1)
+				cmd.Parameters.Add(New OleDbParameter("id_predplatitel", OleDbType.Integer)).Value = Me.Id
 				cmd.ExecuteNonQuery()
 			End Using
 			cn.Close()
@@ -306,11 +306,11 @@ Public Class PredplatitelNotifikaci
 			objDatumOdeslaniEmailu = CDate(Me.DatumOdeslaniEmailu)
 		End If
 
-		Using cn = New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+		Using cn = New OleDbConnection(ConnectionKeeper.ConnString)
 			cn.Open()
-			Using cmd As New OleDb.OleDbCommand(strSQL, cn)
-				cmd.Parameters.Add(New OleDb.OleDbParameter("datum_odeslani_emailu", OleDb.OleDbType.Date)).Value = objDatumOdeslaniEmailu
-				cmd.Parameters.Add(New OleDb.OleDbParameter("id_predplatitel", OleDb.OleDbType.Integer)).Value = Me.Id
+			Using cmd As New OleDbCommand(strSQL, cn)
+				cmd.Parameters.Add(New OleDbParameter("datum_odeslani_emailu", OleDbType.Date)).Value = objDatumOdeslaniEmailu
+				cmd.Parameters.Add(New OleDbParameter("id_predplatitel", OleDbType.Integer)).Value = Me.Id
 				cmd.ExecuteNonQuery()
 			End Using
 			cn.Close()
@@ -418,10 +418,10 @@ Public Class PredplatitelNotifikaci
 
 		Dim strSQL As String = "SELECT login_uziv, id_uziv FROM uzivatel ORDER BY login_uziv"
 
-		Using cn = New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+		Using cn = New OleDbConnection(ConnectionKeeper.ConnString)
 			cn.Open()
-			Using cmd = New OleDb.OleDbCommand(strSQL, cn)
-				Using rdr As OleDb.OleDbDataReader = cmd.ExecuteReader
+			Using cmd = New OleDbCommand(strSQL, cn)
+				Using rdr As OleDbDataReader = cmd.ExecuteReader
 					While rdr.Read()
 						cbo.Items.Add(Trim(rdr(0).ToString))
 					End While

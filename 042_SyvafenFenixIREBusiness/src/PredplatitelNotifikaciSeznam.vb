@@ -21,7 +21,7 @@ Public Class PredplatitelNotifikaciSeznam
       ' Always-true condition so each optional filter below can start with AND, whichever of them
       ' are present.
       sql &= " WHERE 1 = 1"
-      If (stav <> PredplatitelNotifikaci.EStavPredplatitele.Všichni) Then
+      If (stav <> PredplatitelNotifikaci.EStavPredplatitele._Všichni_) Then
          ' Neaktivní selects neaktivni = 1. Any other state except Všichni selects 0.
          sql &= " AND neaktivni = " & IIf(stav = PredplatitelNotifikaci.EStavPredplatitele.Neaktivní, "1", "0").ToString
       End If

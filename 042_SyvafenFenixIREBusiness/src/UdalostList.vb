@@ -14,7 +14,7 @@ Public Class UdalostList
                                    Optional ICO As Decimal = Nothing, Optional LogFenixNezapisovat As Boolean = Nothing)
         Dim transakce As OleDbTransaction = Nothing
 
-        LogFenixNezapisovat = Nastaveni.Globalni.LogFenixNeukladat
+        LogFenixNezapisovat = LogFenixNezapisovat Or Nastaveni.Globalni.LogFenixNeukladat
 
         Using cn As New OleDbConnection(SpolecneKlient.ConnectionKeeper.ConnString)
             Try

@@ -37,18 +37,18 @@ Public Class poznamkaXSDComplexType
         ' count.
         Dim sql As String = "INSERT INTO ire_poznamkaXSD (datumPlatiOd, URI, popisZmeny, Id_Udalost) VALUES (?,?,?,?)"
         Try
-            Using con As New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+            Using con As New OleDbConnection(ConnectionKeeper.ConnString)
                 con.Open()
-                Using com As New OleDb.OleDbCommand(sql, con)
+                Using com As New OleDbCommand(sql, con)
                     With com
                         With .Parameters
                             ' There is no Specified flag or year check for this date. If the
                             ' element is absent from the XML, Date's default 0001-01-01 is
                             ' sent as is.
-                            .Add(New OleDb.OleDbParameter("datumPlatiOd", OleDb.OleDbType.Date)).Value = datumPlatiOd
-                            .Add(New OleDb.OleDbParameter("URI", OleDb.OleDbType.VarChar)).Value = URI
-                            .Add(New OleDb.OleDbParameter("popisZmeny", OleDb.OleDbType.VarChar)).Value = popisZmeny
-                            .Add(New OleDb.OleDbParameter("Id_Udalost", OleDb.OleDbType.Integer)).Value = IdUdalost
+                            .Add(New OleDbParameter("datumPlatiOd", OleDbType.Date)).Value = datumPlatiOd
+                            .Add(New OleDbParameter("URI", OleDbType.VarChar)).Value = URI
+                            .Add(New OleDbParameter("popisZmeny", OleDbType.VarChar)).Value = popisZmeny
+                            .Add(New OleDbParameter("Id_Udalost", OleDbType.Integer)).Value = IdUdalost
                         End With
 
                         com.ExecuteNonQuery()
@@ -126,23 +126,23 @@ Public Class cis_udalostComplexType
         ' its Parameters.Add call at the same position.
         Dim sql As String = "INSERT INTO ire_cis_udalost (idCisUdalostiProWs, popisCisUdalosti, popisZmeny, datumZalozeniCisUdalosti, datumZruseniCisUdalosti, priznakAnInterniCisUdalost, Id_Udalost) VALUES (?,?,?,?, ?,?,?)"
         Try
-            Using con As New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+            Using con As New OleDbConnection(ConnectionKeeper.ConnString)
                 con.Open()
-                Using com As New OleDb.OleDbCommand(sql, con)
+                Using com As New OleDbCommand(sql, con)
                     With com
                         With .Parameters
                             ' This is a value type, so an absent element gives 0, not NULL.
-                            .Add(New OleDb.OleDbParameter("idCisUdalostiProWs", OleDb.OleDbType.Integer)).Value = idCisUdalostiProWs
-                            .Add(New OleDb.OleDbParameter("popisCisUdalosti", OleDb.OleDbType.VarChar)).Value = popisCisUdalosti
-                            .Add(New OleDb.OleDbParameter("popisZmeny", OleDb.OleDbType.VarChar)).Value = popisZmeny
+                            .Add(New OleDbParameter("idCisUdalostiProWs", OleDbType.Integer)).Value = idCisUdalostiProWs
+                            .Add(New OleDbParameter("popisCisUdalosti", OleDbType.VarChar)).Value = popisCisUdalosti
+                            .Add(New OleDbParameter("popisZmeny", OleDbType.VarChar)).Value = popisZmeny
                             ' XmlSerializer sets the Specified flag only when the element was
                             ' present in the XML. When it is False the date holds 0001-01-01,
                             ' and NULL is stored instead. IIf returns Object, which is what
                             ' lets a Date and DBNull share one expression.
-                            .Add(New OleDb.OleDbParameter("datumZalozeniCisUdalosti", OleDb.OleDbType.Date)).Value = IIf(datumZalozeniCisUdalostiSpecified, datumZalozeniCisUdalosti, DBNull.Value)
-                            .Add(New OleDb.OleDbParameter("datumZruseniCisUdalosti", OleDb.OleDbType.Date)).Value = IIf(datumZruseniCisUdalostiSpecified, datumZruseniCisUdalosti, DBNull.Value)
-                            .Add(New OleDb.OleDbParameter("priznakAnInterniCisUdalost", OleDb.OleDbType.VarChar)).Value = priznakAnInterniCisUdalost
-                            .Add(New OleDb.OleDbParameter("Id_Udalost", OleDb.OleDbType.Integer)).Value = IdUdalost
+                            .Add(New OleDbParameter("datumZalozeniCisUdalosti", OleDbType.Date)).Value = IIf(datumZalozeniCisUdalostiSpecified, datumZalozeniCisUdalosti, DBNull.Value)
+                            .Add(New OleDbParameter("datumZruseniCisUdalosti", OleDbType.Date)).Value = IIf(datumZruseniCisUdalostiSpecified, datumZruseniCisUdalosti, DBNull.Value)
+                            .Add(New OleDbParameter("priznakAnInterniCisUdalost", OleDbType.VarChar)).Value = priznakAnInterniCisUdalost
+                            .Add(New OleDbParameter("Id_Udalost", OleDbType.Integer)).Value = IdUdalost
                         End With
 
                         com.ExecuteNonQuery()
@@ -278,35 +278,35 @@ Public Class adresaComplexType
         ' match this list exactly.
         Dim sql As String = "INSERT INTO ire_adresa (idAdresy, druhAdresy, datumPobytOd, datumPobytDo, mesto, ulice, cisloPopisne, okres, zeme, psc, telefon, fax, textAdresy, spisZnacka,Id_Udalost) VALUES (?,?,?,?,?, ?,?,?,?,?, ?,?,?,?,?)"
         Try
-            Using con As New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+            Using con As New OleDbConnection(ConnectionKeeper.ConnString)
                 con.Open()
-                Using com As New OleDb.OleDbCommand(sql, con)
+                Using com As New OleDbCommand(sql, con)
                     With com
 
                         With .Parameters
-                            .Add(New OleDb.OleDbParameter("idAdresy", OleDb.OleDbType.VarChar)).Value = idAdresy
-                            .Add(New OleDb.OleDbParameter("druhAdresy", OleDb.OleDbType.VarChar)).Value = druhAdresy
+                            .Add(New OleDbParameter("idAdresy", OleDbType.VarChar)).Value = idAdresy
+                            .Add(New OleDbParameter("druhAdresy", OleDbType.VarChar)).Value = druhAdresy
                             ' This date has no Specified flag, so the year check alone
                             ' separates a missing value from a real one. For example,
                             ' 0001-01-01 (element absent) becomes NULL, while 1998-04-01 is
                             ' stored. Any real date with a year of 1800 or earlier would also
                             ' become NULL.
-                            .Add(New OleDb.OleDbParameter("datumPobytOd", OleDb.OleDbType.Date)).Value = IIf(datumPobytOd.Year > 1800, datumPobytOd, DBNull.Value)
+                            .Add(New OleDbParameter("datumPobytOd", OleDbType.Date)).Value = IIf(datumPobytOd.Year > 1800, datumPobytOd, DBNull.Value)
                             ' Both conditions must hold. An element marked present but
                             ' carrying a year of 1800 or earlier is still stored as NULL.
-                            .Add(New OleDb.OleDbParameter("datumPobytDo", OleDb.OleDbType.Date)).Value = IIf(datumPobytDoSpecified And datumPobytDo.Year > 1800, datumPobytDo, DBNull.Value)
-                            .Add(New OleDb.OleDbParameter("mesto", OleDb.OleDbType.VarChar)).Value = mesto
-                            .Add(New OleDb.OleDbParameter("ulice", OleDb.OleDbType.VarChar)).Value = ulice
-                            .Add(New OleDb.OleDbParameter("cisloPopisne", OleDb.OleDbType.VarChar)).Value = cisloPopisne
-                            .Add(New OleDb.OleDbParameter("okres", OleDb.OleDbType.VarChar)).Value = okres
-                            .Add(New OleDb.OleDbParameter("zeme", OleDb.OleDbType.VarChar)).Value = zeme
-                            .Add(New OleDb.OleDbParameter("psc", OleDb.OleDbType.VarChar)).Value = psc
-                            .Add(New OleDb.OleDbParameter("telefon", OleDb.OleDbType.VarChar)).Value = telefon
-                            .Add(New OleDb.OleDbParameter("fax", OleDb.OleDbType.VarChar)).Value = fax
-                            .Add(New OleDb.OleDbParameter("textAdresy", OleDb.OleDbType.VarChar)).Value = textAdresy
+                            .Add(New OleDbParameter("datumPobytDo", OleDbType.Date)).Value = IIf(datumPobytDoSpecified And datumPobytDo.Year > 1800, datumPobytDo, DBNull.Value)
+                            .Add(New OleDbParameter("mesto", OleDbType.VarChar)).Value = mesto
+                            .Add(New OleDbParameter("ulice", OleDbType.VarChar)).Value = ulice
+                            .Add(New OleDbParameter("cisloPopisne", OleDbType.VarChar)).Value = cisloPopisne
+                            .Add(New OleDbParameter("okres", OleDbType.VarChar)).Value = okres
+                            .Add(New OleDbParameter("zeme", OleDbType.VarChar)).Value = zeme
+                            .Add(New OleDbParameter("psc", OleDbType.VarChar)).Value = psc
+                            .Add(New OleDbParameter("telefon", OleDbType.VarChar)).Value = telefon
+                            .Add(New OleDbParameter("fax", OleDbType.VarChar)).Value = fax
+                            .Add(New OleDbParameter("textAdresy", OleDbType.VarChar)).Value = textAdresy
                             ' This is the caller's case number, not a property of this object.
-                            .Add(New OleDb.OleDbParameter("spisZnacka", OleDb.OleDbType.VarChar)).Value = spisovaZnacka
-                            .Add(New OleDb.OleDbParameter("Id_Udalost", OleDb.OleDbType.Integer)).Value = IdUdalost
+                            .Add(New OleDbParameter("spisZnacka", OleDbType.VarChar)).Value = spisovaZnacka
+                            .Add(New OleDbParameter("Id_Udalost", OleDbType.Integer)).Value = IdUdalost
                         End With
 
                         com.ExecuteNonQuery()
@@ -513,32 +513,32 @@ Public Class osobaComplexType
         Dim sql As String = "INSERT INTO ire_osoba (idOsoby, druhRoleVRizeni, druhSpravce, nazevOsoby, nazevOsobyObchodni, druhOsoby, druhPravniForma, jmeno, titulPred, titulZa, ic, dic, rc, datumOsobaVeVeciZrusena, datumNarozeni, Id_Udalost) " & _
             " VALUES (?,?,?,?,?,?,?,  ?,?,?,?,?,  ?,?,?,?)"
         Try
-            Using con As New OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+            Using con As New OleDbConnection(ConnectionKeeper.ConnString)
                 con.Open()
-                Using com As New OleDb.OleDbCommand(sql, con)
+                Using com As New OleDbCommand(sql, con)
                     With com
 
                         With .Parameters
-                            .Add(New OleDb.OleDbParameter("idOsoby", OleDb.OleDbType.VarChar)).Value = idOsoby
-                            .Add(New OleDb.OleDbParameter("druhRoleVRizeni", OleDb.OleDbType.VarChar)).Value = druhRoleVRizeni
-                            .Add(New OleDb.OleDbParameter("druhSpravce", OleDb.OleDbType.VarChar)).Value = druhSpravce
-                            .Add(New OleDb.OleDbParameter("nazevOsoby", OleDb.OleDbType.VarChar)).Value = nazevOsoby
-                            .Add(New OleDb.OleDbParameter("nazevOsobyObchodni", OleDb.OleDbType.VarChar)).Value = nazevOsobyObchodni
-                            .Add(New OleDb.OleDbParameter("druhOsoby", OleDb.OleDbType.VarChar)).Value = druhOsoby
-                            .Add(New OleDb.OleDbParameter("druhPravniForma", OleDb.OleDbType.VarChar)).Value = druhPravniForma
-                            .Add(New OleDb.OleDbParameter("jmeno", OleDb.OleDbType.VarChar)).Value = jmeno
-                            .Add(New OleDb.OleDbParameter("titulPred", OleDb.OleDbType.VarChar)).Value = titulPred
-                            .Add(New OleDb.OleDbParameter("titulZa", OleDb.OleDbType.VarChar)).Value = titulZa
-                            .Add(New OleDb.OleDbParameter("ic", OleDb.OleDbType.VarChar)).Value = ic
-                            .Add(New OleDb.OleDbParameter("dic", OleDb.OleDbType.VarChar)).Value = dic
-                            .Add(New OleDb.OleDbParameter("rc", OleDb.OleDbType.VarChar)).Value = rc
+                            .Add(New OleDbParameter("idOsoby", OleDbType.VarChar)).Value = idOsoby
+                            .Add(New OleDbParameter("druhRoleVRizeni", OleDbType.VarChar)).Value = druhRoleVRizeni
+                            .Add(New OleDbParameter("druhSpravce", OleDbType.VarChar)).Value = druhSpravce
+                            .Add(New OleDbParameter("nazevOsoby", OleDbType.VarChar)).Value = nazevOsoby
+                            .Add(New OleDbParameter("nazevOsobyObchodni", OleDbType.VarChar)).Value = nazevOsobyObchodni
+                            .Add(New OleDbParameter("druhOsoby", OleDbType.VarChar)).Value = druhOsoby
+                            .Add(New OleDbParameter("druhPravniForma", OleDbType.VarChar)).Value = druhPravniForma
+                            .Add(New OleDbParameter("jmeno", OleDbType.VarChar)).Value = jmeno
+                            .Add(New OleDbParameter("titulPred", OleDbType.VarChar)).Value = titulPred
+                            .Add(New OleDbParameter("titulZa", OleDbType.VarChar)).Value = titulZa
+                            .Add(New OleDbParameter("ic", OleDbType.VarChar)).Value = ic
+                            .Add(New OleDbParameter("dic", OleDbType.VarChar)).Value = dic
+                            .Add(New OleDbParameter("rc", OleDbType.VarChar)).Value = rc
                             ' The Specified flag and the year check are both required. Absent,
                             ' or present with a year of 1800 or earlier, gives NULL. For
                             ' example, datumNarozeni 1962-07-15 with the flag set is stored
                             ' unchanged.
-                            .Add(New OleDb.OleDbParameter("datumOsobaVeVeciZrusena", OleDb.OleDbType.Date)).Value = IIf(datumOsobaVeVeciZrusenaSpecified And datumOsobaVeVeciZrusena.Year > 1800, datumOsobaVeVeciZrusena, DBNull.Value)
-                            .Add(New OleDb.OleDbParameter("datumNarozeni", OleDb.OleDbType.Date)).Value = IIf(datumNarozeniSpecified And datumNarozeni.Year > 1800, datumNarozeni, DBNull.Value)
-                            .Add(New OleDb.OleDbParameter("Id_Udalost", OleDb.OleDbType.Integer)).Value = IdUdalost
+                            .Add(New OleDbParameter("datumOsobaVeVeciZrusena", OleDbType.Date)).Value = IIf(datumOsobaVeVeciZrusenaSpecified And datumOsobaVeVeciZrusena.Year > 1800, datumOsobaVeVeciZrusena, DBNull.Value)
+                            .Add(New OleDbParameter("datumNarozeni", OleDbType.Date)).Value = IIf(datumNarozeniSpecified And datumNarozeni.Year > 1800, datumNarozeni, DBNull.Value)
+                            .Add(New OleDbParameter("Id_Udalost", OleDbType.Integer)).Value = IdUdalost
                         End With
 
                         com.ExecuteNonQuery()

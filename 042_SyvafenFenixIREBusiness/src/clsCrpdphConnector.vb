@@ -25,7 +25,7 @@ Public Class CRPDPHConnector
         Stav.StavOvereniKod = -1
         Dim CrpDphInfo As New WsCrpDph.rozhraniCRPDPH
         Try
-            CrpDphInfo.Url = "https://adisrws.mfcr.cz/adistc/axis2/services/rozhraniCRPDPH.rozhraniCRPDPHSOAP"
+            CrpDphInfo.Url = My.MySettings.Default.Syvafen_Fenix_IRE_Business_WsCrpDph_rozhraniCRPDPH
             ' The setting is in seconds and Timeout takes milliseconds. For example, 30 becomes
             ' 30000.
             CrpDphInfo.Timeout = Nastaveni.Globalni.WsIsirSendTimeout * 1000

@@ -248,7 +248,7 @@ Public Class FrmPredplatiteleNotifikaciSeznam
             Else
                 ' Sending to all reloads the active subscribers and ignores both the grid's state
                 ' filter and the current selection.
-                seznamPredplatitelu = GetSeznamPredplatitelu(PredplatitelNotifikaci.EStavPredplatitele.Aktivni)
+                seznamPredplatitelu = GetSeznamPredplatitelu(PredplatitelNotifikaci.EStavPredplatitele.Aktivní)
             End If
 
             Dim sHtmlBody As String = ""
@@ -276,7 +276,7 @@ Public Class FrmPredplatiteleNotifikaciSeznam
             For Each predplatitel As PredplatitelNotifikaci In seznamPredplatitelu
                 ' Subscribers with Nenotifikovat are dropped from both lists. Both lists hold the
                 ' same objects, one used for verification and one for sending.
-                If predplatitel.TypReportu <> PredplatitelNotifikaci.ETypReportu.Nenotifikovat Then
+                If predplatitel.TypReportu <> PredplatitelNotifikaci.ETypReportu._Nezasílat Then
                     seznamPodporovanychPredplatitelu_Hlupy.Add(predplatitel)
                     seznamPodporovanychPredplatitelu.Add(predplatitel)
                 End If
@@ -318,7 +318,7 @@ Public Class FrmPredplatiteleNotifikaciSeznam
                     sHtmlBody = p.VytvoritReportSledovanychSubjektuProEmail_PlainText(pocetSubjektu)
                     If pocetSubjektu = 0 AndAlso Nastaveni.Globalni.EmailNeposilatPrazdny Then
                         sZprava = String.Format("Předplatiteli ""{0}"" nemohl být odeslán email s prázdným seznamem subjektů, kvůli zákazu v Nastavení aplikace.", p.Nazev)
-                        UdalostList.ZapisUdalost(sZprava, Udalost.ETypUdalosti.ManualniEmailovyReport, 0, False)
+                        UdalostList.ZapisUdalost(sZprava, Udalost.ETypUdalosti.Ruční_notifikace, 0, False)
 
                         prazdnyReport = True
                         ' Each skipped name is added with a leading comma, so ",A,B" is built here
@@ -335,7 +335,7 @@ Public Class FrmPredplatiteleNotifikaciSeznam
 
                     If pocetSubjektu <= 0 AndAlso Nastaveni.Globalni.EmailNeposilatPrazdny Then
                         sZprava = String.Format("Předplatiteli ""{0}"" nemohl být odeslán email s prázdným seznamem subjektů, kvůli zákazu v Nastavení aplikace.", p.Nazev)
-                        UdalostList.ZapisUdalost(sZprava, Udalost.ETypUdalosti.ManualniEmailovyReport, 0, False)
+                        UdalostList.ZapisUdalost(sZprava, Udalost.ETypUdalosti.Ruční_notifikace, 0, False)
 
                         prazdnyReport = True
                         dotazovaniMailText = dotazovaniMailText & "," & p.Nazev
@@ -345,7 +345,7 @@ Public Class FrmPredplatiteleNotifikaciSeznam
 
                     ' The template is chosen by report type, and the subject line below reports
                     ' changes or subjects by the same rule.
-                    If p.TypReportu = PredplatitelNotifikaci.ETypReportu.NotifikovatJenZmeny Then
+                    If p.TypReportu = PredplatitelNotifikaci.ETypReportu.Jen_změny Then
                         sHtmlBody = BusinessResources.GetResourceIreEmailHtmlSablonaJenZmeny  'tvoreni html mailu
                     Else
                         sHtmlBody = BusinessResources.GetResourceIreEmailHtmlSablonaVsechny
@@ -357,7 +357,7 @@ Public Class FrmPredplatiteleNotifikaciSeznam
 
 
                 Dim mailSubject As String
-                If p.TypReportu = PredplatitelNotifikaci.ETypReportu.NotifikovatJenZmeny Then
+                If p.TypReportu = PredplatitelNotifikaci.ETypReportu.Jen_změny Then
                     mailSubject = String.Format("Helios Fenix - Sledování subjektů v ISIR. Počet změn = {0}", pocetSubjektu.ToString)
                 Else
                     mailSubject = String.Format("Helios Fenix - Sledování subjektů v ISIR. Počet subjektů = {0}", pocetSubjektu.ToString)
@@ -370,10 +370,10 @@ Public Class FrmPredplatiteleNotifikaciSeznam
                     p.DbUpdateDatumOdeslaniEmailu()
 
                     sZprava = String.Format("Úspěšně odeslána ruční emailová notifikace předplatiteli {0}", p.Nazev)
-                    UdalostList.ZapisUdalost(sZprava, Udalost.ETypUdalosti.ManualniEmailovyReport, 0, False)
+                    UdalostList.ZapisUdalost(sZprava, Udalost.ETypUdalosti.Ruční_notifikace, 0, False)
                 Else
                     sZprava = String.Format("Potíže s odesláním ruční emailové notifikace předplatiteli {0}. Komu: {1} Zpráva: {2}", p.Nazev, p.Email, sChyboveZpravy)
-                    UdalostList.ZapisUdalost(sZprava, Udalost.ETypUdalosti.ManualniEmailovyReport, 0, False)
+                    UdalostList.ZapisUdalost(sZprava, Udalost.ETypUdalosti.Ruční_notifikace, 0, False)
 
                     chybaOdesilani = True
                 End If

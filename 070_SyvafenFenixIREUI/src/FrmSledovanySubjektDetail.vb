@@ -43,7 +43,7 @@ Friend Class FrmSledovanySubjektDetail
 
             ' With no type chosen, the detail button would do nothing (see Case Else), so it is
             ' disabled.
-            btnDetailEksub.Enabled = (.TypExtSubjektu () <> SledovanySubjekt.ETypExtSubjektu.Nezvolen)
+            btnDetailEksub.Enabled = (.TypExtSubjektu () <> SledovanySubjekt.ETypExtSubjektu.Neurčeno)
 
         End With
 
@@ -140,7 +140,7 @@ Friend Class FrmSledovanySubjektDetail
     Private Sub btnDetailEksub_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles btnDetailEksub.Click
 
         Select Case _ss.TypExtSubjektu
-            Case SledovanySubjekt.ETypExtSubjektu.Ekonomicky
+            Case SledovanySubjekt.ETypExtSubjektu.Ek_subjekt
                 Dim eksub As EksubFx = New EksubFx(_ss.IdExtSubjektu, False)
 
                 If Not eksub Is Nothing Then
@@ -150,7 +150,7 @@ Friend Class FrmSledovanySubjektDetail
                     MsgBox("Sledovaný subjekt není platný ekonomický subjekt", MsgBoxStyle.Information, "Upozornění")
                     Exit Sub
                 End If
-            Case SledovanySubjekt.ETypExtSubjektu.Insolvencni
+            Case SledovanySubjekt.ETypExtSubjektu.Plátce_poh
                 Dim dluznikSub As Dluznik = New Dluznik(_ss.IdExtSubjektu)
 
                 If Not dluznikSub is Nothing then

@@ -68,7 +68,7 @@ Public Class frmHromadneOverovani
                 ' 375, and the last record always gives 1000.
                 pgbProgress.Value = CInt(pgbProgress.Maximum * (i + 1) / _poleIdSubjektu.Length)
                 lblPocet.Text = (i + 1).ToString & "/" & _poleIdSubjektu.Length.ToString
-                If _typSubjektu = SledovanySubjekt.ETypExtSubjektu.DLUZNIK Then
+                If _typSubjektu = SledovanySubjekt.ETypExtSubjektu.Plátce_poh Then
 
                     oDluznik = New Dluznik(_poleIdSubjektu(i))
                     If Not oDluznik Is Nothing Then
@@ -97,7 +97,7 @@ Public Class frmHromadneOverovani
                             zzPreskoceno += 1
                         End If
                     End If
-                ElseIf _typSubjektu = SledovanySubjekt.ETypExtSubjektu.INSOLV_SPR Then
+                ElseIf _typSubjektu = SledovanySubjekt.ETypExtSubjektu.Ek_subjekt Then
 
                     oEksubFx = New EksubFx(_poleIdSubjektu(i), False)
                     If Not oEksubFx Is Nothing Then

@@ -17,7 +17,7 @@ Public Class frmVyberPredplatitele
 
   Private Sub NaplnitPredplatitele()
     With Me.dgvPredplatitele
-      .DataSource = PredplatitelNotifikaciSeznam.DejSeznam(PredplatitelNotifikaci.EStavPredplatitele.Aktivni, "")
+      .DataSource = PredplatitelNotifikaciSeznam.DejSeznam(PredplatitelNotifikaci.EStavPredplatitele.Aktivní, "")
       .AutoGenerateColumns = False
       ' Clear drops the columns generated when DataSource was assigned, and on a reload the ones
       ' added before; without it columns would duplicate.

@@ -58,7 +58,7 @@ Namespace My
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://adis.mfcr.cz/rozhraniCRPDPH/")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://adisrws.mfcr.cz/adistc/axis2/services/rozhraniCRPDPH.rozhraniCRPDPHSOAP")>  _
         Public Property Syvafen_Fenix_IRE_Business_WsCrpDph_rozhraniCRPDPH() As String
             Get
                 Return CType(Me("Syvafen_Fenix_IRE_Business_WsCrpDph_rozhraniCRPDPH"),String)

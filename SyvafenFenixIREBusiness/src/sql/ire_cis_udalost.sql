@@ -1,0 +1,1 @@
+CREATE TABLE ire_cis_udalost(idCisUdalostiProWs int NULL, popisCisUdalosti varchar(255) NULL, popisZmeny varchar(255) NULL, datumZalozeniCisUdalosti datetime NULL, datumZruseniCisUdalosti datetime NULL, priznakAnInterniCisUdalost varchar(1) NULL, Id_Udalost int NOT NULL)
