@@ -84,9 +84,9 @@ public static class StartupMorpheusIntegration
   {
     // Consumers resolve through regContext, so their dependencies must already be registered in
     // the container.
-    _ = ep.Consumer<DataIntegrationDataRecordCreatedEventConsumer>(regContext);
-    _ = ep.Consumer<DataIntegrationDataRecordUpdatedEventConsumer>(regContext);
-    _ = ep.Consumer<DataIntegrationDataRecordDeletedEventConsumer>(regContext);
+    ep.Consumer<DataIntegrationDataRecordCreatedEventConsumer>(regContext);
+    ep.Consumer<DataIntegrationDataRecordUpdatedEventConsumer>(regContext);
+    ep.Consumer<DataIntegrationDataRecordDeletedEventConsumer>(regContext);
   }
 
   public static IServiceCollection AddMorpheusProcessQueueIntegrationMongoDb<TFacade, TOptions>(this IServiceCollection services, IConfiguration configuration)
@@ -104,21 +104,21 @@ public static class StartupMorpheusIntegration
             SetSerializer(new ObjectSerializer(ObjectSerializer.AllAllowedTypes));
       // Ignoring extra elements lets documents that carry fields this class lacks still
       // deserialize.
-      _ = map.SetIgnoreExtraElements(true);
+      map.SetIgnoreExtraElements(true);
     });
 
     MongoDB.Bson.Serialization.BsonClassMap.RegisterClassMap<IntegrationQueueInfo>(map =>
     {
       map.AutoMap();
-      _ = map.SetIgnoreExtraElements(true);
+      map.SetIgnoreExtraElements(true);
     });
 
     MongoDB.Bson.Serialization.BsonClassMap.RegisterClassMap<IntegrationExecutionResult>(map =>
     {
       map.AutoMap();
       // Exception is not persisted and reads back as its default value.
-      _ = map.UnmapProperty(mmb => mmb.Exception);
-      _ = map.SetIgnoreExtraElements(true);
+      map.UnmapProperty(mmb => mmb.Exception);
+      map.SetIgnoreExtraElements(true);
     });
 
     services.AddRepository<IIntegrationProcessQueueRepository, IIntegrationProcessQueueReadOnlyRepository, IntegrationProcessQueueRepository>();
@@ -151,7 +151,7 @@ public static class StartupMorpheusIntegration
     MongoDB.Bson.Serialization.BsonClassMap.RegisterClassMap<IntegrationProcessQueueDataType>(map =>
     {
       map.AutoMap();
-      _ = map.SetIgnoreExtraElements(true);
+      map.SetIgnoreExtraElements(true);
     });
   }
 
@@ -169,7 +169,7 @@ public static class StartupMorpheusIntegration
     services.ConfigureTelemetryModule<DependencyTrackingTelemetryModule>((module, o) =>
     {
       // Lets dependency tracking collect activities from the diagnostic source with this name.
-      _ = module.IncludeDiagnosticSourceActivities.Add("IntegrationBackgroundService");
+      module.IncludeDiagnosticSourceActivities.Add("IntegrationBackgroundService");
     });
 
     _ = services.Scan(scan =>

@@ -7,6 +7,6 @@ namespace SYTANIA.NEO.CL.Morpheus.Integration.DataModels
         /// <summary>
         /// Each entry pairs an assembly with a string naming a transformation within it.
         /// </summary>
-        IList<(Assembly Assembly, string)> GetDataTransformations();
+        IList<(Assembly assembly, string fileName)> GetDataTransformations();
     }
 }

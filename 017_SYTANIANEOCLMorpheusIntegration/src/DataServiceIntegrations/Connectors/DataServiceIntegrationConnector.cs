@@ -1,5 +1,6 @@
 using ALTEVO.Core.ApiConnector.Connector;
 using ALTEVO.Core.ApiConnector.Contracts;
+using ALTEVO.Core.Paging.Contracts;
 using ALTEVO.Core.Paging.Contracts.Filters;
 using ALTEVO.DataService.Contracts;
 using ALTEVO.DataService.Contracts.Filters;
@@ -178,7 +179,7 @@ public class DataServiceIntegrationConnector<TOptions>(
         return DataServiceEdgeClient.GetEnqueueDataAsync(
             IntegrationOptions.DataSourceId.ToString(),
             queueItemId,
-            detailed: false,
+            acceptNotFound: false,
             ct);
     }
 

@@ -110,7 +110,7 @@ public interface IDataServiceIntegrationConnector
     /// Takes the pairs in the shape ValidateData returns, with T required to derive from
     /// DataServiceQueryExtendedResult.
     /// </summary>
-    Task<bool> SendValidationResultsAsync<T>(IList<(T, IList<ValidationResult>)> validationResults,
+    Task<bool> SendValidationResultsAsync<T>(IList<(T data, IList<ValidationResult> validationResult)> validationResults,
         StatusSeverity severity,
         Guid? operationId = default, CancellationToken ct = default)
         where T : DataServiceQueryExtendedResult;

@@ -121,7 +121,7 @@ namespace SYTANIA.NEO.CL.Morpheus.Integration.DataServiceIntegrations.Facades
 				// call runs with that scope's identity and tenant.
 				IDataServiceIntegrationConnector dataServiceIntegrationConnector = scope.ScopeProvider.GetRequiredService<IDataServiceIntegrationConnector>();
 				return await dataServiceIntegrationConnector.GetStatusesAsync(pagingFilter);
-			}, tenantId: tenantId, traceId: RuntimeContext.Trace.TraceId, ct);
+			}, targetTenantId: tenantId, traceId: RuntimeContext.Trace.TraceId, ct);
 			return result;
 		}
 
@@ -150,7 +150,7 @@ namespace SYTANIA.NEO.CL.Morpheus.Integration.DataServiceIntegrations.Facades
 			{
 				IDataServiceIntegrationConnector dataServiceIntegrationConnector = scope.ScopeProvider.GetRequiredService<IDataServiceIntegrationConnector>();
 				return await dataServiceIntegrationConnector.GetLogsAsync(customFilter, pagingFilter, ct);
-			}, tenantId: tenantId, traceId: RuntimeContext.Trace.TraceId, ct);
+			}, targetTenantId: tenantId, traceId: RuntimeContext.Trace.TraceId, ct);
 			return result;
 		}
 	}

@@ -150,7 +150,7 @@ public class DataServiceConfigurationTenantCache<TOptions> : TenantAwareMemoryCa
         return (changed, dataAgent, dataSource);
     }
 
-    public async Task<(DataAgentDefinition, DataSourceDefinition)> GetConfigurationAsync(CancellationToken ct = default)
+    public async Task<(DataAgentDefinition dataAgent, DataSourceDefinition dataSource)> GetConfigurationAsync(CancellationToken ct = default)
     {
         // Shared level keys the entry by the current tenant, so this throws when the tenant
         // context is invalid.

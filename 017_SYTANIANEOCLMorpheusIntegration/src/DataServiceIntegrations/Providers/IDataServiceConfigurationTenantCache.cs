@@ -10,7 +10,7 @@ public interface IDataServiceConfigurationTenantCache
     /// <summary>
     /// Returns the agent and source definitions together as a single pair.
     /// </summary>
-    Task<(DataAgentDefinition, DataSourceDefinition)> GetConfigurationAsync(CancellationToken ct = default);
+    Task<(DataAgentDefinition dataAgent, DataSourceDefinition dataSource)> GetConfigurationAsync(CancellationToken ct = default);
 
     void ResetConfiguration();
 

@@ -9,6 +9,6 @@ public interface IDataSynchronizationService
     /// <summary>
     /// The event variant returns strings with its flag, while the API variant returns only a flag.
     /// </summary>
-    Task<(bool, IList<string>)> SynchronizeDataByEventAsync(DataRecordEvent dataRecordEvent,
+    Task<(bool Success, IList<string> Schemas)> SynchronizeDataByEventAsync(DataRecordEvent dataRecordEvent,
         CancellationToken ct = default);
 }
