@@ -62,7 +62,7 @@ public class AccountId : IEquatable<AccountId>
     {
         if (!string.IsNullOrEmpty(userName) && !string.IsNullOrEmpty(serviceId))
         {
-            throw new InvalidOperationException("userName and serviceId can't be null both. One of them must be specified.");
+            throw new InvalidOperationException("userName and serviceId can't be specified both. Only one of them may be.");
         }
 
         if (!string.IsNullOrEmpty(userName))
