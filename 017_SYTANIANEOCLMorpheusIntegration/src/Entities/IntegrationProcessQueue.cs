@@ -11,7 +11,7 @@ public class IntegrationProcessQueue : ObservableEntity<string>
 
     public IntegrationProcessQueue(string id, ClaimsPrincipal user) : base(id, user)
     {
-        CreatedOn = DateTime.Now;
+        CreatedOn = DateTime.UtcNow;
     }
 
     public IntegrationContractorInfo ContractorInfo { get; set; }

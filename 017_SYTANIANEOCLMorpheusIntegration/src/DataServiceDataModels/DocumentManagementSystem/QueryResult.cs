@@ -136,7 +136,7 @@ public class DocumentValidationTypeQueryResult : DataServiceQueryExtendedResult
 /*****************************************************/
 /*         DocumentManagementSystem.DocumentApprovalTypeQueryResult       */
 /*****************************************************/
-public class DocumentApprovalTypeQueryResult
+public class DocumentApprovalTypeQueryResult : DataServiceQueryExtendedResult
 {
     public static Guid DataIntegrationModelId = new Guid("f9873593-605a-4e7f-af8b-99150b3ddc37");
     

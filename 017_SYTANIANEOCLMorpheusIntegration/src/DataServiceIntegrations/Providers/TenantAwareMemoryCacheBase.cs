@@ -114,7 +114,7 @@ public abstract class TenantAwareMemoryCacheBase
             });
 
             // Aquire lock.
-            await exclusiveLock.WaitAsync(CacheLockTimeout);
+            var acquired = await exclusiveLock.WaitAsync(CacheLockTimeout);
 
             try
             {
@@ -130,7 +130,7 @@ public abstract class TenantAwareMemoryCacheBase
             finally
             {
                 // Release lock.
-                exclusiveLock.Release();
+                if (acquired) exclusiveLock.Release();
             }
         }
 
@@ -145,7 +145,7 @@ public abstract class TenantAwareMemoryCacheBase
         if (MemoryCache.TryGetValue(lockCacheKey, out SemaphoreSlim exclusiveLock))
         {
             // Aquire lock.
-            exclusiveLock.Wait(CacheLockTimeout);
+            var acquired = exclusiveLock.Wait(CacheLockTimeout);
 
             try
             {
@@ -155,7 +155,7 @@ public abstract class TenantAwareMemoryCacheBase
             finally
             {
                 // Release lock.
-                exclusiveLock.Release();
+                if (acquired) exclusiveLock.Release();
             }
         }
         else
