@@ -7,11 +7,7 @@ using System;
 using System.Collections.Generic;
 using System.IO;
 using System.Security.Cryptography;
-using System.Security.Cryptography.Pkcs;
 using System.Security.Cryptography.X509Certificates;
-using System.Threading.Tasks;
-using PdfSharp.Pdf.IO;
-using PdfSharp.Pdf.Signatures;
 
 namespace SBUtils
 {
@@ -177,52 +173,9 @@ namespace SBPDF
             {
                 var sig = _signatures[_signatures.Count - 1];
                 var cert = sig.Handler.CertStorage.Certificates[0].Certificate;
-                PdfPrinters.SystemFontResolver.Install();
-                var ms = new MemoryStream();
-                _stream.Position = 0;
-                _stream.CopyTo(ms);
-                ms.Position = 0;
-                using (var doc = PdfReader.Open(ms, PdfDocumentOpenMode.Modify))
-                {
-                    var options = new DigitalSignatureOptions
-                    {
-                        ContactInfo = sig.AuthorName, Location = sig.Location, Reason = sig.Reason,
-                        Rectangle = sig.Invisible ? new PdfSharp.Drawing.XRect() : new PdfSharp.Drawing.XRect(36, 36, 200, 50)
-                    };
-                    DigitalSignatureHandler.ForDocument(doc, new CmsSigner(cert, sig.SigningTime), options);
-                    var output = new MemoryStream();
-                    doc.Save(output, false);
-                    _stream.SetLength(0);
-                    output.Position = 0;
-                    output.CopyTo(_stream);
-                    _stream.Flush();
-                }
+                PdfPrinters.CmsPdfSigner.Sign(_stream, cert, sig.AuthorName, sig.Location, sig.Reason, !sig.Invisible, sig.SigningTime);
             }
             _stream = null;
-        }
-
-        // Detached CMS signature (SHA-256) over the byte ranges PDFsharp hands over.
-        class CmsSigner : IDigitalSigner
-        {
-            readonly X509Certificate2 _cert;
-            readonly DateTime _time;
-            public CmsSigner(X509Certificate2 cert, DateTime time) { _cert = cert; _time = time; }
-
-            public string CertificateName => _cert.GetNameInfo(X509NameType.SimpleName, false);
-
-            public Task<int> GetSignatureSizeAsync() => Task.FromResult(8192);
-
-            public Task<byte[]> GetSignatureAsync(Stream stream)
-            {
-                stream.Position = 0;
-                var data = new byte[stream.Length];
-                for (int read = 0, n; read < data.Length && (n = stream.Read(data, read, data.Length - read)) > 0;) read += n;
-                var cms = new SignedCms(new ContentInfo(data), true);
-                var signer = new System.Security.Cryptography.Pkcs.CmsSigner(_cert) { DigestAlgorithm = new Oid("2.16.840.1.101.3.4.2.1") };
-                if (_time != default(DateTime)) signer.SignedAttributes.Add(new Pkcs9SigningTime(_time));
-                cms.ComputeSignature(signer);
-                return Task.FromResult(cms.Encode());
-            }
         }
     }
 }
