@@ -75,7 +75,7 @@ Module Program
         ssl = CreateObject("Syvafen.Fenix.SSL.Wrapper.SslConnector")
         ssl.Konstruktor(Login, GConnect, "FAKTURY")
         Console.WriteLine("Konstruktor (Athena): " & ssl.TypSSL.ToString())
-        Console.WriteLine("TestWS: " & Left(Replace(Replace(ssl.TestWS(), vbCr, ""), vbLf, " "), 160) & "…")
+        Console.WriteLine("TestWS: " & ssl.TestWS())
         For Each d In ssl.DejSeznamDokumentu("", 0, Nothing, Nothing, Syvafen.Fenix.SSL.Wrapper.SslConnector.enPriznakSpisu.Neurceno, 0)
             Console.WriteLine("DejSeznamDokumentu: " & d.IDDokumentu & " " & d.Vec & ", " & d.CJ & ", od " & d.Odesilatel.ObchodniJmeno)
         Next
