@@ -53,6 +53,7 @@ services.AddMultitenancyCore();
 services.AddDefaultTenantDbContext(builder.Configuration.GetSection("MongoDbConnectionOptions"));
 services.AddRepoFactory();
 services.AddHybridRepositoryAccessor<IRepository<Order, string>, MongoRepository<Order, string>>();
+services.AddHybridMongoDbMigration().AddTenantDataSeedMigration<SeedCatalog>();
 services.AddScoped<ICommandHandlerProvider, CommandHandlerProvider>().AddScoped<ICommandProcessor, CommandProcessor>();
 services.AddScoped<ICommandHandler<PlaceOrder, string>, PlaceOrderHandler>();
 services.AddMessaging(x =>
@@ -75,7 +76,12 @@ app.Use(async (context, next) =>
     // The host resolves the tenant: here from the caller's tenant claim.
     var tenantId = context.User.FindFirst(KnownClaimTypes.TenantId)?.Value;
     if (tenantId != null)
+    {
         context.RequestServices.GetRequiredService<ITenantContextHolder>().TenantContext = new TenantContext { Tenant = new TenantInfo(tenantId, tenantId) };
+        // Each tenant's database is migrated once per process, when the tenant is first met.
+        await context.RequestServices.GetRequiredService<ALTEVO.Core.Multitenancy.Persistence.Migrations.ITenantDbMigrationProcessor>().ExecuteTenantMigrationsAsync(
+            context.RequestServices, context.RequestServices.GetRequiredService<ALTEVO.Core.Multitenancy.MongoDb.ITenantDbContext>(), context.User, context.RequestAborted);
+    }
     await next();
 });
 app.UseAuthorization();
@@ -96,12 +102,15 @@ var token = (await tokenResponse.Content.ReadFromJsonAsync<Dictionary<string, ob
 http.DefaultRequestHeaders.Authorization = new AuthenticationHeaderValue("Bearer", token);
 http.DefaultRequestHeaders.Add("X-Organization-Code", "ACME");
 
-foreach (var item in new[] { "paper", "toner" })
+foreach (var item in new[] { "paper", "toner", "piano" })
 {
     var placed = await http.PostAsJsonAsync("api/orders", new PlaceOrder(item));
     Console.WriteLine($"POST api/orders {item}: {(int)placed.StatusCode} {await placed.Content.ReadAsStringAsync()}");
 }
 Console.WriteLine($"GET api/orders: {await http.GetStringAsync("api/orders")}");
+var first = await http.GetFromJsonAsync<System.Text.Json.JsonElement>("api/orders/page");
+Console.WriteLine($"GET api/orders/page: {first}");
+Console.WriteLine($"GET api/orders/page after {first.GetProperty("items")[0].GetProperty("cursor")}: {await http.GetStringAsync("api/orders/page?after=" + first.GetProperty("items")[0].GetProperty("cursor"))}");
 var foreign = new HttpRequestMessage(HttpMethod.Get, "api/orders") { Headers = { { "X-Organization-Code", "INITECH" } } };
 Console.WriteLine($"GET api/orders for an organization not the user's: {(int)(await http.SendAsync(foreign)).StatusCode}");
 
