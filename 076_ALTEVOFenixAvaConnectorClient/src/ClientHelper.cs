@@ -16,14 +16,14 @@ namespace ALTEVO.FenixAvaConnector.Client
         /// </summary>
         public static IRequest WithPagingFilter(this IRequest request, PagingFilter pagingFilter)
         {
-            if (pagingFilter is not null && pagingFilter.Offset is not null)
+            if (pagingFilter is not null)
             {
                 // nameof makes the query argument names exactly "Offset" and "Limit", so renaming
                 // these properties changes the wire names.
                 request = request.WithArgument(nameof(pagingFilter.Offset), pagingFilter.Offset);
             }
 
-            if (pagingFilter is not null && pagingFilter.Limit is not null)
+            if (pagingFilter is not null)
             {
                 request = request.WithArgument(nameof(pagingFilter.Limit), pagingFilter.Limit);
             }

@@ -180,12 +180,11 @@ namespace ALTEVO.FenixAvaConnector.Contracts.AvaModels
                         CountryCode = "CZ"
 
                     };
-                    // This step overwrites the HouseNumber built above with the untrimmed suffix.
-                    // For example, CisOrientacni 12 with suffix "a " gives "12a ", and a suffix of
-                    // "  " gives "12  ".
+                    // The suffix is trimmed here as above: CisOrientacni 12 with suffix "a " gives
+                    // "12a", and a suffix of "  " gives "12".
                     if (adresa.CisOrientacni != null)
                     {
-                        address.HouseNumber = adresa.CisOrientacni + adresa.ZnakCisOrientacni;
+                        address.HouseNumber = adresa.CisOrientacni + adresa.ZnakCisOrientacni.Trim();
                     }
 
 
@@ -383,9 +382,9 @@ namespace ALTEVO.FenixAvaConnector.Contracts.AvaModels
                 if (!string.IsNullOrEmpty(edgeEnqueueDataStatus.QueueItemId)) avaPublishedRecord.QueueItemId = new Guid(edgeEnqueueDataStatus.QueueItemId);
                 if (!string.IsNullOrEmpty(edgeEnqueueDataStatus.FenixTableName)) avaPublishedRecord.TableNameFenix = edgeEnqueueDataStatus.FenixTableName;
                 if (edgeEnqueueDataStatus.FenixRecordId > 0) avaPublishedRecord.RecordIdFenix = edgeEnqueueDataStatus.FenixRecordId;
-                // When a status object is present, this replaces the name taken from the result,
-                // even with null if FileName is null.
-                avaPublishedRecord.Jmeno = edgeEnqueueDataStatus.FileName?.Translate("cs-CZ", null, "en-US");
+                // When a status object with a file name is present, this replaces the name taken
+                // from the result; without a file name the result's name stays.
+                avaPublishedRecord.Jmeno = edgeEnqueueDataStatus.FileName?.Translate("cs-CZ", null, "en-US") ?? avaPublishedRecord.Jmeno;
             }
         }
         
