@@ -126,16 +126,7 @@ namespace ALTEVO.FenixAvaConnector.Client
 
 			IRequest request = (await AddAuthentication(Client.GetAsync(resource), ct)).WithBaseEntityFilter(baseEntityFilter).WithCancellationToken(ct);
 
-			var response = await request.AsResponse();
-			if (!response.IsSuccessStatusCode)
-			{
-				string content = await response.AsString();
-				throw new ApiException(response, content);
-			}
-
-			// The request is re-sent by the single-result helper after the status check above has
-			// already consumed one response, so the GET runs twice; which non-success responses
-			// acceptNotFound tolerates is decided by the helper, not by this method.
+			// The request is sent once, by the single-result helper, which honours acceptNotFound.
 			DocumentModel result = await GetSingleResultAsync<DocumentModel>(request, acceptNotFound, ct);
 
 			return result;
@@ -246,16 +237,7 @@ namespace ALTEVO.FenixAvaConnector.Client
 			// ApiException with the response body.
 			IRequest request = (await AddAuthentication(Client.DeleteAsync(resource), ct)).WithOptions(ignoreHttpErrors: true).WithCancellationToken(ct);
 
-			var response = await request.AsResponse();
-			if (!response.IsSuccessStatusCode)
-			{
-				string content = await response.AsString();
-				throw new ApiException(response, content);
-			}
-
-			// The delete result is read by handing the request to a base helper after its response
-			// was already checked here, so how the boolean is derived rests on that helper
-			// re-reading or re-sending the request.
+			// The request is sent once, by the base helper: 404 gives false, other errors throw.
 			bool result = await GetDeleteResultAsync(request, ct);
 
 			return result;

@@ -235,7 +235,10 @@ public sealed class AltevoServer : IAsyncDisposable
             }
             else if (body != null)
                 target.Data["value"] = body.DeepClone();
-            if (Id(target.Data) == null)
+            // a new item gets a generated id, unless the request already names it by a number (a
+            // record number of the caller's own database in the path or query)
+            bool numbered = values.Concat(query.Values).Any(v => decimal.TryParse(v, System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.InvariantCulture, out _));
+            if (Id(target.Data) == null && !numbered)
                 target.Data[target.Data.Select(p => p.Key).FirstOrDefault(k => k.Equals("id", StringComparison.OrdinalIgnoreCase)) ?? "id"] = Guid.NewGuid().ToString();
             if (content != null) { target.Content = content; target.ContentType = contentType; target.Uploaded = true; target.Data["uploadId"] = Id(target.Data); }
             else if (target.Content == null)
