@@ -6,7 +6,7 @@ sink.Start(port);
 Console.WriteLine($"AppInsightsSink listening on {sink.Url} (IngestionEndpoint {sink.Url}/api/)");
 var done = new ManualResetEventSlim();
 Console.CancelKeyPress += (_, e) => { e.Cancel = true; done.Set(); };
-_ = Task.Run(() => { Console.ReadLine(); done.Set(); });
+_ = Task.Run(() => { if (Console.ReadLine() != null) done.Set(); }); // without a console it runs until stopped
 _ = Task.Run(async () =>
 {
     while (!done.IsSet)

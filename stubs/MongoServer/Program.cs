@@ -6,6 +6,6 @@ server.Start(port);
 Console.WriteLine($"MongoServer listening on 127.0.0.1:{server.Port}");
 var done = new ManualResetEventSlim();
 Console.CancelKeyPress += (_, e) => { e.Cancel = true; done.Set(); };
-_ = Task.Run(() => { Console.ReadLine(); done.Set(); });
+_ = Task.Run(() => { if (Console.ReadLine() != null) done.Set(); }); // without a console it runs until stopped
 done.Wait();
 server.Stop();

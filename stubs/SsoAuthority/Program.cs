@@ -7,6 +7,6 @@ server.Start(port);
 Console.WriteLine($"SsoAuthority listening on {server.Authority}");
 var done = new ManualResetEventSlim();
 Console.CancelKeyPress += (_, e) => { e.Cancel = true; done.Set(); };
-_ = Task.Run(() => { Console.ReadLine(); done.Set(); });
+_ = Task.Run(() => { if (Console.ReadLine() != null) done.Set(); }); // without a console it runs until stopped
 done.Wait();
 server.Stop();
