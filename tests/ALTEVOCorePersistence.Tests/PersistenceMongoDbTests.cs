@@ -198,3 +198,33 @@ public class ApplicationIsolationTests : IClassFixture<MongoHost>
         Assert.Equal(new[] { "Billing" }, db.GetCollectionNamePrefixesOfApplications());
     }
 }
+
+[Table("shapes"), MongoDB.Bson.Serialization.Attributes.BsonDiscriminator(RootClass = true), MongoDB.Bson.Serialization.Attributes.BsonKnownTypes(typeof(Circle), typeof(Square))]
+public class Shape : IPaginable
+{
+    public string Id { get; set; }
+    public object SequenceId { get; set; }
+}
+
+public class Circle : Shape { public double Radius { get; set; } }
+
+public class Square : Shape { public double Side { get; set; } }
+
+public class PolymorphicRepositoryTests : IClassFixture<MongoHost>
+{
+    private readonly MongoHost _mongo;
+    public PolymorphicRepositoryTests(MongoHost mongo) => _mongo = mongo;
+
+    [Fact]
+    public async Task Derived_types_share_the_base_collection_and_come_back_as_themselves()
+    {
+        var shapes = new MongoPolymorphicRepository<Shape>(_mongo.Services("shapes").BuildServiceProvider().GetRequiredService<IDbContext>());
+        await shapes.AddAsync(new Circle { Id = "c", Radius = 2 });
+        shapes.Add(new Square { Id = "s", Side = 3 });
+
+        var all = shapes.GetAll().ToList();
+        Assert.Equal(2.0, Assert.IsType<Circle>(all.Single(x => x.Id == "c")).Radius);
+        Assert.IsType<Square>(all.Single(x => x.Id == "s"));
+        Assert.Equal(2, (await shapes.FindPagedAsync(null, new SequentialPagingFilter { PageSize = 5 })).TotalCount);
+    }
+}
