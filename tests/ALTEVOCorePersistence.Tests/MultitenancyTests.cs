@@ -82,3 +82,37 @@ public class MultitenancyTests : IClassFixture<MongoHost>
         Assert.Throws<ArgumentNullException>(() => new TenantInfo("", "x"));
     }
 }
+
+public class ListTenantStore(params string[] tenants) : ITenantStore
+{
+    public Task<ITenantInfo> TryGetByIdentifierAsync(string tenantIdentifier)
+        => Task.FromResult<ITenantInfo>(tenants.Contains(tenantIdentifier) ? new TenantInfo("id-" + tenantIdentifier, tenantIdentifier) : null);
+    public Task<ITenantInfo> TryGetByIdAsync(string tenantId)
+        => TryGetByIdentifierAsync(tenantId.Replace("id-", ""));
+}
+
+public class HeaderStrategy : ALTEVO.Core.Multitenancy.Strategies.ITenantResolveStrategy
+{
+    public Task<ALTEVO.Core.Multitenancy.Strategies.TenantResolveStrategyResult> ResolveTenantAsync(object context)
+        => Task.FromResult(new ALTEVO.Core.Multitenancy.Strategies.TenantResolveStrategyResult(identifier: (string)context));
+}
+
+public class MultiTenantBuilderTests
+{
+    [Fact]
+    public async Task Strategies_and_stores_registered_by_the_builder_resolve_a_tenant()
+    {
+        var services = new ServiceCollection().AddMultitenancyCore();
+        new ALTEVO.Core.Multitenancy.Dependency.MultiTenantBuilder(services)
+            .AddTenantResolveStrategy<HeaderStrategy>(ServiceLifetime.Singleton)
+            .AddTenantStore<ListTenantStore>(ServiceLifetime.Singleton, new object[] { new[] { "acme" } })
+            .AddTenantStore<ListTenantStore>(ServiceLifetime.Singleton, new object[] { new[] { "other" } });
+        var sp = services.BuildServiceProvider();
+
+        var resolved = await sp.GetRequiredService<ALTEVO.Core.Multitenancy.Strategies.ITenantResolveStrategy>().ResolveTenantAsync("acme");
+        var tenant = await sp.GetRequiredService<ITenantStore>().TryGetByIdentifierAsync(resolved.Identifier);
+        Assert.Equal("id-acme", tenant.Id);
+        Assert.Equal("id-acme", new TenantContext { Tenant = tenant }.TenantId);
+        Assert.Throws<InvalidTenantException>(() => new TenantContext().TenantId);
+    }
+}
