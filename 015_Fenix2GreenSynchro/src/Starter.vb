@@ -37,7 +37,7 @@ Public Class Starter
         _conStrFx = "Provider=SQLOLEDB.1;Persist Security Info=True;Data Source=" & _server & ";Initial Catalog=" & _database & ";User ID=" & _login & ";Password=" & _pwd
         Dim errmsg As String = ""
         If VerifyConnString(_conStrFx, errmsg, False) Then
-            If ExistujeTabulka("sau_uziv_nast", New OleDb.OleDbConnection(_conStrFx)) Then
+            If ExistujeTabulka("sau_uziv_nast", New OleDbConnection(_conStrFx)) Then
                 Return True
             End If
         End If
