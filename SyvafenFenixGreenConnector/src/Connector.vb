@@ -73,6 +73,7 @@ Public Class Connector
         Next
         Dim n As Integer = 0
         For Each p As XElement In _HegConnection.Volej("Predpis").Elements("Zaznam")
+            If Pole(p, "Uhrazeno") = "" Then Continue For
             Dim uhr As Decimal = Castka(p, "Uhrazeno")
             n += Proved("UPDATE oc_platba SET uhrazeno = ?, zuctovano = CASE WHEN ? >= castka THEN 1 ELSE 0 END WHERE cislo_predpisu_heg = ?", uhr, uhr, Cislo(p))
         Next
