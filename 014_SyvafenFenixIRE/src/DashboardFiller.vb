@@ -58,7 +58,7 @@ Public Class DashboardFiller
 
             .Columns.Clear()
 
-            .DataSource = SledovanySubjektList.DejSeznamSledovanychSubjektu(StavKonkursu.EStavIsirFiltr.SeZaznamem, True, False)
+            .DataSource = SledovanySubjektList.DejSeznamSledovanychSubjektu(StavKonkursu.EStavIsirFiltr._Všichni_, True, False)
 
             UiTools.PridejSloupec(dgv, "IČO", "IcoSubjektu", 60, DataGridViewContentAlignment.MiddleCenter, True)
             UiTools.PridejSloupec(dgv, "RČ", "RcSubjektu", 60, DataGridViewContentAlignment.MiddleCenter, True)

@@ -25,7 +25,7 @@ Public Class FrmNastaveni
         chkProxyNTLM.Checked = Business.Nastaveni.Globalni.Proxy.NtlmOvereni
 
         chkNeposilatPrazdnyEmail.Checked = Business.Nastaveni.Globalni.EmailNeposilatPrazdny
-        If Business.Nastaveni.Globalni.EmailDataSeparator = Business.Nastaveni.EEmailDataSeparator.tab Then
+        If Business.Nastaveni.Globalni.EmailDataSeparator = Business.Nastaveni.EEmailDataSeparator.Tabulator Then
             rbEmailSepTab.Checked = True
         Else
             rbEmailSepSemicolon.Checked = True
@@ -54,7 +54,7 @@ Public Class FrmNastaveni
         UlozGlobalni("ProxyPwd", txtProxyPwd.Text)
         UlozGlobalni("ProxyNTLM", IIf(chkProxyNTLM.Checked, "1", "0").ToString)
 
-        Dim Sep As Business.Nastaveni.EEmailDataSeparator = Business.Nastaveni.EEmailDataSeparator.tab
+        Dim Sep As Business.Nastaveni.EEmailDataSeparator = Business.Nastaveni.EEmailDataSeparator.Tabulator
         If rbEmailSepSemicolon.Checked Then Sep = Business.Nastaveni.EEmailDataSeparator.semicolon
         UlozGlobalni("EmailDataSeparator", CInt(Sep).ToString)
         UlozGlobalni("EmailNeposilatPrazdny", IIf(chkNeposilatPrazdnyEmail.Checked, 1, 0).ToString)
@@ -75,7 +75,7 @@ Public Class FrmNastaveni
         Klic = "IRE_" & Klic
         Dim SqlText As String = "SELECT count(*) FROM uc_param_ico WHERE nazev_par=?"
 
-        Using cn As New Data.OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+        Using cn As New OleDbConnection(ConnectionKeeper.ConnString)
             cn.Open()
             Using cmd As New OleDbCommand(SqlText, cn)
                 cmd.Parameters.Add(New OleDbParameter("nazev_par", OleDbType.VarChar)).Value = Klic

@@ -120,7 +120,7 @@ Public Class frmAutoOverovani
         Me.dgvAutoOverovani.DataSource = _
                 UdalostList.DejSeznamUdalosti( _
                     DateAdd(DateInterval.Year, -1, Now), _
-                    Now, -1, Business.Udalost.ETypUdalosti.OvereniKontrolniSumy, _
+                    Now, -1, Business.Udalost.ETypUdalosti.Automatické_ověřování, _
                     "", "", "")
 
         With Me.dgvAutoOverovani

@@ -1,4 +1,3 @@
-Imports Syvafen.Fenix.SpolecneKlient.UiTools
 Imports Syvafen.Fenix.IRE.UI.UiTools
 Imports Syvafen.Fenix.IRE.Business
 Imports Syvafen.Fenix.IRE.Business.WsIsir2

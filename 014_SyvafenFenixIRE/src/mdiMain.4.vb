@@ -21,7 +21,7 @@ Partial Public Class mdiMain
 
         checkIfFrameworkServicePackInstalled()
 
-        ConnInfo = MyBase.pripojit()
+        ConnInfo = pripojit()
 
         ' A missing connection ends the session here. FormClosed still runs afterwards, so it must
         ' cope with nothing set up yet.
@@ -77,7 +77,7 @@ Partial Public Class mdiMain
         ' Toolbar & StatusBar
         Me.tssObdobiUCA.Text = UcetniObdobi.VratUcetniObdobi(Me.ConnInfo.ConnString).ToString()
 
-        UdalostList.ZapisUdalost("Přihlášen uživatel <" + PrihlasenaOsoba.UzivatelFx.Login + "> do IRE verze " + Me.tssVerze.Text)
+        UdalostList.ZapisUdalost("Přihlášen uživatel <" + PrihlasenaOsoba.UzivatelFx.Login + "> do IRE verze " + Me.tssVerze.Text, Business.Udalost.ETypUdalosti.Přihlášení)
 
         ' Values are stored as "1"/"0", and CBool turns them into True/False. Status bar, toolbar
         ' and window list default to shown; the dashboard defaults to hidden.
@@ -164,7 +164,7 @@ Partial Public Class mdiMain
 
         ' Load can close the form before the connection string is set, so the exit is logged only
         ' once ConnectionKeeper holds a connection.
-        If ConnectionKeeper.JeNastaven Then UdalostList.ZapisUdalost("Řádné ukončení programu")
+        If ConnectionKeeper.JeNastaven Then UdalostList.ZapisUdalost("Řádné ukončení programu", Business.Udalost.ETypUdalosti.Přihlášení)
 
         Connector.Disconnect()
 
