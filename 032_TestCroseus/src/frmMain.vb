@@ -75,8 +75,8 @@ Public Class frmMain
         Dim icoMajitele As Double = getIcoMajiteleZTxt("ZobrazNastaveni", True)
         If icoMajitele <> 0 Then
 
-            Dim connection As System.Data.OleDb.OleDbConnection
-            connection = New System.Data.OleDb.OleDbConnection("Provider=SQLOLEDB.1;Persist Security Info=True;Data Source=sql-server.example\SQL2014dev;Initial Catalog=Fenix821;User ID=fenix;Password=<password>")
+            Dim connection As OleDbConnection
+            connection = New OleDbConnection("Provider=SQLOLEDB.1;Persist Security Info=True;Data Source=sql-server.example\SQL2014dev;Initial Catalog=Fenix821;User ID=fenix;Password=<password>")
 
             If Me._cros.PripojitOledb(connection, txtAppName.Text, txtUserName.Text) Then
                 'naplníme do objektu parametr IčO majitele
@@ -178,10 +178,10 @@ Public Class frmMain
         Dim nazev_polozky As String
         lstIcoMajitele.Items.Clear()
 
-        Using oleDbConnection As New System.Data.OleDb.OleDbConnection(ConnectionKeeper.ConnString)
+        Using oleDbConnection As New OleDbConnection(ConnectionKeeper.ConnString)
             oleDbConnection.Open()
-            Using command As New System.Data.OleDb.OleDbCommand(sql, oleDbConnection)
-                Using reader As System.Data.OleDb.OleDbDataReader = command.ExecuteReader()
+            Using command As New OleDbCommand(sql, oleDbConnection)
+                Using reader As OleDbDataReader = command.ExecuteReader()
                     With reader
                         While reader.Read
 
