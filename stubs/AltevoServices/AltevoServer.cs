@@ -9,7 +9,8 @@
 //                   {items,totalCount} of the items that refer to the path values or fit the query
 //                   (Offset/Limit page it; a single item answers as the item and as a one-item page);
 //                   "Is…/Check…/Authorize…" routes answer whether such items exist.
-//                   A version check (If-None-Match) answers 304 when a stored item names that version.
+//                   A version check CheckXImport (If-None-Match) answers 304 when what ImportX stored
+//                   names that version.
 //   DELETE          removes the items the path or query names: 204, or 404 when there is none.
 // The token endpoint (…/connect/token) is a plain stand-in: it hands out a random bearer token; every
 // other route wants an Authorization header.
@@ -34,6 +35,7 @@ public sealed class AltevoServer : IAsyncDisposable
         public byte[] Content;
         public string ContentType;
         public bool Uploaded;
+        public string Route; // the route word it was stored under, e.g. ImportBuiltInRoles
     }
 
     private static readonly HashSet<string> IdentityNames = new(StringComparer.OrdinalIgnoreCase)
@@ -167,7 +169,14 @@ public sealed class AltevoServer : IAsyncDisposable
                 bool authorization = segs[0].Equals("Authorization", StringComparison.OrdinalIgnoreCase);
                 var pool = authorization ? store.Where(s => !s.Key.Equals(segs[0], StringComparison.OrdinalIgnoreCase)).SelectMany(s => s.Value) : items;
                 bool any = pool.Any(i => asked.All(v => Refers(i, v)));
-                if (version.Length > 0) { status = any ? 304 : 200; goto Send; }
+                if (version.Length > 0)
+                {
+                    // CheckXImport compares with what ImportX stored
+                    string subject = Regex.Replace(verb, "^Check|Import$", "", RegexOptions.IgnoreCase);
+                    any = items.Any(i => string.Equals(i.Route, "Import" + subject, StringComparison.OrdinalIgnoreCase) && asked.All(v => Refers(i, v)));
+                    status = any ? 304 : 200;
+                    goto Send;
+                }
                 if (!authorization) { reply = JsonValue.Create(any); goto Send; }
                 status = any || !verb.StartsWith("Authorize", StringComparison.OrdinalIgnoreCase) ? 200 : 403;
                 reply = new JsonObject { ["accessGranted"] = any, ["reason"] = any ? "granted" : "no stored assignment names " + string.Join(", ", asked) };
@@ -219,7 +228,7 @@ public sealed class AltevoServer : IAsyncDisposable
                 target = items.FirstOrDefault(i => Names(i, bid));
             if (target == null)
             {
-                target = new Item();
+                target = new Item { Route = verb };
                 items.Add(target);
                 foreach (var v in values) target.Keys.Add(v);
                 foreach (var q in query) { target.Refs.Add(q.Value); target.Refs.Add(q.Key + "=" + q.Value); }
