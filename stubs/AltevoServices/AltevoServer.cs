@@ -171,9 +171,11 @@ public sealed class AltevoServer : IAsyncDisposable
                 bool any = pool.Any(i => asked.All(v => Refers(i, v)));
                 if (version.Length > 0)
                 {
-                    // CheckXImport compares with what ImportX stored
-                    string subject = Regex.Replace(verb, "^Check|Import$", "", RegexOptions.IgnoreCase);
-                    any = items.Any(i => string.Equals(i.Route, "Import" + subject, StringComparison.OrdinalIgnoreCase) && asked.All(v => Refers(i, v)));
+                    // CheckXImport compares with what ImportX stored (plural forms aside: the routes
+                    // say RightObjects and RightsObjects for the same thing)
+                    static string Subject(string w) => Regex.Replace(Regex.Replace(w ?? "", "^Check|^Import|Import$", "", RegexOptions.IgnoreCase), "s", "", RegexOptions.IgnoreCase);
+                    any = items.Any(i => i.Route != null && i.Route.StartsWith("Import", StringComparison.OrdinalIgnoreCase)
+                        && string.Equals(Subject(i.Route), Subject(verb), StringComparison.OrdinalIgnoreCase) && asked.All(v => Refers(i, v)));
                     status = any ? 304 : 200;
                     goto Send;
                 }
