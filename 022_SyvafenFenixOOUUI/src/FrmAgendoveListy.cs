@@ -47,6 +47,7 @@ namespace Syvafen.Fenix.OOU.UI
             // The designer bound this source to the DataSet type only, so it must point at the
             // live instance before the filter and the load take effect.
             this.agendoveListyBindingSource.DataSource = this.dtsAgendoveListy;
+            this.agendoveListyBindingSource.DataMember = "AgendoveListy";
 
             licensedModules = this.dtmAgendoveListy.GetLicensedModules();
 
