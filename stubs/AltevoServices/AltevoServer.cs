@@ -136,16 +136,23 @@ public sealed class AltevoServer : IAsyncDisposable
             var values = new List<string>();
             var words = new List<string>();
             string lastValue = null;
-            foreach (var s in segs.Skip(1))
+            bool namesNext = false;
+            for (int k = 1; k < segs.Count; k++)
             {
+                string s = segs[k];
                 bool known = Items(coll).Any(i => Refers(i, s));
-                if (Word.IsMatch(s) && !known)
+                bool word = Word.IsMatch(s) && !known && !namesNext;
+                namesNext = false;
+                if (word)
                 {
-                    if (lastValue != null && s.Length > 3 && s.EndsWith("s", StringComparison.OrdinalIgnoreCase))
+                    // "resource/{value}/things" and "resource/{value}/Part/{name}/…" are sub-collections of that item
+                    bool part = k + 1 < segs.Count && Word.IsMatch(segs[k + 1]) && !Items(coll).Any(i => Refers(i, segs[k + 1]));
+                    if (lastValue != null && ((s.Length > 3 && s.EndsWith("s", StringComparison.OrdinalIgnoreCase)) || part))
                     {
                         coll = $"{coll}/{lastValue}/{s}";
                         values.Remove(lastValue);
                         lastValue = null;
+                        namesNext = part;
                     }
                     else words.Add(s);
                 }
