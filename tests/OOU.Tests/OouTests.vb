@@ -3,6 +3,7 @@ Imports System.IO
 Imports System.Reflection
 Imports System.Threading
 Imports System.Windows.Forms
+Imports Syvafen.Fenix.NamedPipesLibrary.Models
 Imports Syvafen.Fenix.OOU
 Imports Syvafen.Fenix.OOU.Business
 Imports Syvafen.Fenix.OOU.Business.DB
@@ -16,9 +17,24 @@ Imports Xunit
 ' Runs against the MariaDB that db/start.sh starts; under a display (xvfb-run). Sheet 4601, owner 46000001 and
 ' legislation 4601 are this file's; the sample register of db/056_oou.sql (users admin/ctenar) is read only.
 Public Class OouTests
+    Implements IDisposable
     Private Const ConnString As String = "Provider=SQLOLEDB.1;Persist Security Info=True;Data Source=(local);Initial Catalog=fenix;User ID=fenix;Password=fenix"
 
     Public Sub New()
+        Uklid()
+        Run("INSERT INTO oou_agendovy_list (id, prefix_aplikace, prefix_modulu, nazev_al, je_ou_z_rozsudku) VALUES (4601, 'VOL', 'T46', 'Test OOU', 0)",
+            "INSERT INTO oou_opravnenost_zpracovani (id, id_agendovy_list, id_cis_pravni_zaklad) VALUES (4601, 4601, 1)",
+            "INSERT INTO oou_archivace (id, id_agendovy_list, doba_archivace, popis, skart_znak, aktivni) VALUES (4601, 4601, 10, 'Test', 'S', 1)",
+            "INSERT INTO majitel (ico, nazev_org, naz_org) VALUES (46000001, 'Testovací majitel', 'Testovací majitel')",
+            "INSERT INTO oou_cis_legislativa (id, kod, nazev) VALUES (4601, '1/2000', 'Testovací zákon')")
+        FenixClient.Instance.StartAsComponent(ConnString, "OOU", "admin")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Uklid()
+    End Sub
+
+    Private Shared Sub Uklid()
         Dim links = {"oou_opravnenost_zpracovani", "oou_pr_ucel_zpracovani", "oou_pr_kategorie_ou_zvlastni", "oou_pr_aglist_ou_atribut",
                      "oou_pr_aglist_su_role", "oou_pr_al_zdroj_dat", "oou_pr_al_prijemce_dat", "oou_archivace", "oou_subjekt_al"}
         For Each t In links
@@ -26,13 +42,8 @@ Public Class OouTests
         Next
         Run("DELETE FROM oou_agendovy_list WHERE id = 4601", "DELETE FROM oou_subjekt WHERE ico_majitel = 46000001",
             "DELETE FROM spolecne.oou_zmena_majitel_subjekt WHERE ico_majitel = 46000001", "DELETE FROM majitel WHERE ico = 46000001",
-            "DELETE FROM oou_cis_legislativa WHERE id = 4601", "UPDATE oou_listinna_podoba_ou SET id_agendovy_list = NULL WHERE id_agendovy_list = 4601",
-            "INSERT INTO oou_agendovy_list (id, prefix_aplikace, prefix_modulu, nazev_al, je_ou_z_rozsudku) VALUES (4601, 'VOL', 'T46', 'Test OOU', 0)",
-            "INSERT INTO oou_opravnenost_zpracovani (id, id_agendovy_list, id_cis_pravni_zaklad) VALUES (4601, 4601, 1)",
-            "INSERT INTO oou_archivace (id, id_agendovy_list, doba_archivace, popis, skart_znak, aktivni) VALUES (4601, 4601, 10, 'Test', 'S', 1)",
-            "INSERT INTO majitel (ico, nazev_org, naz_org) VALUES (46000001, 'Testovací majitel', 'Testovací majitel')",
-            "INSERT INTO oou_cis_legislativa (id, kod, nazev) VALUES (4601, '1/2000', 'Testovací zákon')")
-        FenixClient.Instance.StartAsComponent(ConnString, "OOU", "admin")
+            "DELETE FROM oou_cis_legislativa WHERE id = 4601", "DELETE FROM sau_logfenix WHERE uloha = 'T46'",
+            "UPDATE oou_listinna_podoba_ou SET id_agendovy_list = NULL WHERE id_agendovy_list = 4601")
     End Sub
 
     Private Shared Sub Run(ParamArray prikazy As String())
@@ -85,6 +96,30 @@ Public Class OouTests
                 Dim args = CType(GetType(Starter.CommandLine).GetProperty("Arguments", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), ReadOnlyCollection(Of String))
                 Assert.Equal("-px5000", args(0))
 
+                ' The launcher's side of the pipes: the window reports itself, sends its title and closes on request.
+                Dim heard As New List(Of String)
+                Dim launcherClient As New NamedPipeClient()
+                AddHandler launcherClient.RetrivePipeCommand, Function(text)
+                                                                  SyncLock heard
+                                                                      heard.Add(text)
+                                                                  End SyncLock
+                                                                  Return If(text = "MDIForm_Load", "Success", "OK")
+                                                              End Function
+                launcherClient.CreateClientIn("OOU", "S", -1)
+                Dim launcherServer As New NamedPipeServer()
+                launcherServer.SetName("OOU", "M", -1)
+                Using frm As New FrmMain()
+                    frm.Show()
+                    ' Xvfb has no window manager to activate the window; do what activation does.
+                    GetType(Form).GetMethod("OnActivated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {EventArgs.Empty})
+                    Pumpuj(Function() heard.Contains("MainWindowTitle=Ochrana osobních údajů"))
+                    Dim odpoved = launcherServer.SendWithResponse("MDIForm_Unload")
+                    Pumpuj(Function() odpoved.IsCompleted AndAlso heard.Contains("MDIForm_Unload"))
+                    Assert.False(frm.Visible)
+                End Using
+                launcherClient.CancelClientPipe(True)
+                Assert.Equal({"MDIForm_Load", "MainWindowTitle=Ochrana osobních údajů", "MDIForm_Unload"}, heard.Distinct().ToArray())
+
                 ' A session verified only by password is refused: the program then shows nothing.
                 id = vault.CreateSession(ConnString & ";Fenix User=admin;Fenix Auth=Uspechoren", 60, "")
                 Assert.False(FenixClient.Instance.StartAsApplication_Pripojeni({"-nppx5000", id, "TiskAl", "78000000", "VOL"}))
@@ -93,6 +128,14 @@ Public Class OouTests
                 vault.ShutdownServer()
             End Try
         End Using
+    End Sub
+
+    Private Shared Sub Pumpuj(hotovo As Func(Of Boolean))
+        Dim konec = DateTime.Now.AddSeconds(15)
+        While Not hotovo() AndAlso DateTime.Now < konec
+            Application.DoEvents()
+            Thread.Sleep(50)
+        End While
     End Sub
 
     <Fact>
@@ -136,7 +179,6 @@ Public Class OouTests
         Assert.True(row.je_ou_z_rozsudku)
         Assert.Equal("admin", row.login_uziv)
         Assert.False(row.Isdatumcas_zmenyNull())
-        Run("UPDATE oou_listinna_podoba_ou SET id_agendovy_list = NULL WHERE id = 2")
     End Sub
 
     <Fact>
@@ -243,7 +285,6 @@ Public Class OouTests
         Assert.Equal("admin ", Convert.ToString(Scalar("SELECT login_uziv FROM sau_logfenix WHERE uloha = 'T46' ORDER BY klic DESC LIMIT 1")))
         Dim ex = Assert.ThrowsAny(Of Exception)(Sub() oou.InitializeSql(ConnString.Replace("fenix;User", "neni;User"), "T46", "admin"))
         Assert.Contains("<OouConnector>", ex.Message)
-        Run("DELETE FROM sau_logfenix WHERE uloha = 'T46'")
     End Sub
 
     <Fact(Skip:="041 RtfGenerator under Mono: RichTextBox.Find does not select the match, so an empty merge value loops for ever")>
