@@ -1,4 +1,5 @@
 #!/bin/sh
+# Stand-in for the Active Directory server (LDAP) that 073/046 read: Debian slapd.
 # Starts Debian's slapd (apt: slapd) with a private data dir on 127.0.0.1, port $LDAP_PORT (3890),
 # suffix dc=fenix,dc=example, loaded with the small directory in directory.ldif. Anonymous read.
 # Used by 073 Core / 046 CoreForms (setting DirectoryRoot = LDAP://127.0.0.1:3890/dc=fenix,dc=example).
