@@ -83,6 +83,11 @@ public static class Program
             Console.WriteLine($"Document sent: queue item {queueItemId}, operation {operationId}");
             var status = await client.DataServiceIntegrationConnector.WaitForDataTransformationFinish(queueItemId);
             Console.WriteLine($"Queue item status: {status.Status}");
+            var inputQueue = await dataService.GetInputQueueStatusAsync(MorpheusHost.TenantId, new PagingFilter { Limit = 10 });
+            Console.WriteLine($"Input queue: {string.Join(", ", inputQueue.Select(q => $"{q.QueueItemId} {q.Status} ({q.ItemCount})"))}");
+            Console.WriteLine($"Transformations changed: {await dataService.SetupDataTransformationsAsync()}");
+            dataService.ResetDataServiceConfigurationCache();
+            Console.WriteLine($"Data-service configuration: {System.Text.Json.JsonSerializer.Serialize(await dataService.GetDataServiceConfigurationAsync())}");
             return true;
         });
         await host.PublishAsync(new DataRecordCreatedEvent { DataSourceId = MorpheusHost.DataSourceId, DataModelId = DocumentQueryResult.DataIntegrationModelId, DataRecordId = referenceId });

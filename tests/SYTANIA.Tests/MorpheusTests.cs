@@ -10,6 +10,7 @@ using SYTANIA.NEO.CL.Morpheus.Core.Facades;
 using SYTANIA.NEO.CL.Morpheus.Core.Repositories;
 using SYTANIA.NEO.CL.Morpheus.Integration.DataServiceDataModels.DocumentManagementSystem;
 using SYTANIA.NEO.CL.Morpheus.Integration.DataServiceIntegrations.Clients;
+using SYTANIA.NEO.CL.Morpheus.Integration.DataServiceIntegrations.Exceptions;
 using SYTANIA.NEO.CL.Morpheus.Integration.DataServiceIntegrations.Facades;
 using SYTANIA.NEO.CL.Morpheus.Integration.Entities;
 using SYTANIA.NEO.CL.Morpheus.Integration.Facades;
@@ -94,14 +95,40 @@ public class MorpheusTests(HostFixture fixture)
             {
                 new() { Id = "D-7", OrganizationCode = MorpheusHost.OrganizationCode, ReferenceId = referenceId.ToString(), Version = 2m, Metadata = "m" }
             });
-            return (await client.DataServiceIntegrationConnector.WaitForDataTransformationFinish(queueItemId)).Status;
+            var finished = await client.DataServiceIntegrationConnector.WaitForDataTransformationFinish(queueItemId);
+            var queue = await sp.GetRequiredService<IDataServiceFacade>().GetInputQueueStatusAsync(MorpheusHost.TenantId, new PagingFilter { Limit = 100 });
+            return (finished.Status, queue.Single(q => q.QueueItemId == queueItemId).ItemCount);
         });
-        Assert.Equal(ALTEVO.DataService.Edge.Contracts.EdgeEnqueueDataStatus.Completed, status);
+        Assert.Equal((ALTEVO.DataService.Edge.Contracts.EdgeEnqueueDataStatus.Completed, 1), status);
 
         await Host.PublishAsync(new DataRecordCreatedEvent { DataSourceId = MorpheusHost.DataSourceId, DataModelId = DocumentQueryResult.DataIntegrationModelId, DataRecordId = referenceId });
         await Until(() => DocumentFacade.Documents.ContainsKey(referenceId), 20);
         Assert.Equal($"{MorpheusHost.DataSourceId}:D-7", DocumentFacade.Documents[referenceId].ExternalId);
         Assert.Equal(2m, DocumentFacade.Documents[referenceId].Version);
+    }
+
+    [Fact]
+    public async Task Data_of_a_model_is_read_by_field_and_as_json_and_a_model_not_consumed_is_refused()
+    {
+        var model = DocumentQueryResult.DataIntegrationModelId;
+        string r1 = Guid.NewGuid().ToString(), r2 = Guid.NewGuid().ToString();
+        var (byField, json) = await Host.AsOwnerAsync(async sp =>
+        {
+            var client = sp.GetRequiredService<IIntegrationDocumentClient>();
+            var (queueItemId, _) = await client.SendDocumentsAsync(new List<DocumentSource>
+            {
+                new() { Id = r1, OrganizationCode = "M2", Metadata = "read-me" }, new() { Id = r2, OrganizationCode = "M2", Metadata = "other" }
+            });
+            await client.DataServiceIntegrationConnector.WaitForDataTransformationFinish(queueItemId);
+            var connector = client.DataServiceIntegrationConnector;
+            var paging = new PagingFilter { Limit = 10 };
+            return (await connector.GetDataFilteredByScalarAsync<DocumentQueryResult>(model, new("Metadata", "read-me"), paging, "M2"),
+                    await connector.GetDataItemsAsJsonAsync(model, paging, "M2", $"{MorpheusHost.DataSourceId}:{r2}"));
+        });
+        Assert.Equal($"{MorpheusHost.DataSourceId}:{r1}", Assert.Single(byField).ExternalId);
+        Assert.Equal("other", (string)Assert.Single(json)["Metadata"]);
+        await Assert.ThrowsAsync<DataServiceConfigException>(() => Host.AsOwnerAsync(sp =>
+            sp.GetRequiredService<IIntegrationDocumentClient>().DataServiceIntegrationConnector.GetDataFromDataServiceAsync<DocumentQueryResult>(model, "M2")));
     }
 
     [Fact]
