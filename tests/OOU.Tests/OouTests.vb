@@ -182,6 +182,30 @@ Public Class OouTests
     End Sub
 
     <Fact>
+    Public Sub EditDialogSavesATickedLegalBasisOnOk()
+        Dim dts As New DtsAgendoveListy()
+        Dim row = NactiList(dts)
+        Using dlg As New UI.DlgEditAgendovyListNew()
+            dlg.PriznakyAL.ZobrazitAL = True
+            dlg.PriznakyAL.EditovatAlVse = True
+            dlg.SetData(dts, row)
+            dlg.Show()
+            Application.DoEvents()
+            Dim gc = dlg.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Select(Function(f) f.GetValue(dlg)).OfType(Of DevExpress.XtraGrid.GridControl)().
+                Single(Function(g) g.DataMember = "CisOpravnenostZpracovaniAgenda")
+            Dim grid = gc.Controls.OfType(Of DataGridView)().Single()
+            Dim radek = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = "Souhlas subjektu údajů")
+            grid.Focus()
+            grid.CurrentCell = radek.Cells(0)
+            radek.Cells(0).Value = True
+            dlg.Controls.Find("btnOk", True).Single().Focus()
+            CType(dlg.Controls.Find("btnOk", True).Single(), Button).PerformClick()
+            dlg.Close()
+        End Using
+        Assert.Equal(2L, Convert.ToInt64(Scalar("SELECT COUNT(*) FROM oou_opravnenost_zpracovani WHERE id_agendovy_list = 4601")))
+    End Sub
+
+    <Fact>
     Public Sub AFailedSaveRollsBackTheLinksAlreadyWritten()
         Dim dts As New DtsAgendoveListy()
         Dim row = NactiList(dts)
