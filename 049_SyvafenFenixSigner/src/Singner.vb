@@ -779,7 +779,7 @@ Public Class Singner
                 Try
                     ' The PFX is exported without a password. That is why DejCertifikatZDb can
                     ' load it without one after decryption.
-                    Dim certifikatyBajty As Byte() = Sifrator.EncryptDataBajty(cert.Export(X509ContentType.Pfx))
+                    Dim certifikatyBajty As Byte() = Sifrator.EncryptDataBajty(cert.Export(X509ContentType.Pfx, ""))
 
                     ' The order of the Parameters.Add calls below must follow the order of the ?
                     ' placeholders in this statement.
@@ -856,7 +856,7 @@ Public Class Singner
             Try
                 ' A new key always needs a certificate, because cert.Export is called
                 ' unconditionally in this branch.
-                Dim certifikatyBajty As Byte() = Sifrator.EncryptDataBajty(cert.Export(X509ContentType.Pfx))
+                Dim certifikatyBajty As Byte() = Sifrator.EncryptDataBajty(cert.Export(X509ContentType.Pfx, ""))
 
 
                 SQLPrikaz = "INSERT INTO usp_certifikat (id_certifikat, klic, certifikat, popis, heslo, vyzadovat_heslo) VALUES(?,?,?,?,?,?)"
