@@ -3,6 +3,7 @@ using System.Drawing;
 using System.IO;
 using Velmetia.ELROLIA.AIDCCodes;
 using Velmetia.ELROLIA.AIDCCodes.CodeSettings;
+using Velmetia.ELROLIA.AIDCCodes.Common;
 using Velmetia.ELROLIA.AIDCCodes.QrCode;
 using Xunit;
 using ZXing;
@@ -86,5 +87,29 @@ public class CodeManagerTests
             control.DrawToBitmap(bitmap, new Rectangle(0, 0, 240, 240));
             Assert.Equal("Fenix 2024", Read(bitmap, BarcodeFormat.QR_CODE)?.Text);
         }
+    }
+
+    [Fact]
+    public void CanEncodeKnowsTheEncodersAndTheImageFormats()
+    {
+        Assert.True(CodeManager.CanEncode("QrCode"));
+        Assert.False(CodeManager.CanEncode("Neznamy"));
+        Assert.Contains("png", CodeManager.AvailableImageFormats);
+    }
+
+    // The name of this test assembly holds ".aidccode", so its encoder below is loaded as a plug-in.
+    public class DotEncoder : IEncoderEngine
+    {
+        public System.Collections.Generic.IEnumerable<CodeType> EncoderForTypes => new CodeType[] { "Tecka" };
+        public void Encode(string content, CodeType codeType, object codeSetting, bool? drawLabel) { }
+        public string DefaultCodeSetting => "";
+        public CodeLabel Label => null;
+        public CodeMatrix Matrix => null;
+    }
+
+    [Fact]
+    public void EncoderOfAPluginBesideTheAssemblyIsLoaded()
+    {
+        Assert.True(CodeManager.CanEncode("Tecka"));
     }
 }

@@ -119,4 +119,20 @@ Public Class ConverterTests
         cms.CheckSignature(True)
         Assert.Contains("Zkusebni Podpis", cms.SignerInfos(0).Certificate.Subject)
     End Sub
+
+    <Fact>
+    Public Sub NastavKonfiguraciSavesTheTimeoutSetInTheDialog()
+        Dim timer As New Windows.Forms.Timer With {.Interval = 300}
+        AddHandler timer.Tick,
+            Sub()
+                Dim f = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().FirstOrDefault(Function(x) x.Name = "frmKonfigurace")
+                If f Is Nothing Then Return
+                timer.Stop()
+                CType(f.Controls.Find("nudTimeout", True)(0), Windows.Forms.NumericUpDown).Value = 45
+                CType(f.Controls.Find("btnOK", True)(0), Windows.Forms.Button).PerformClick()
+            End Sub
+        timer.Start()
+        conv.NastavKonfiguraci()
+        Assert.Equal("45", Registry.GetValue(Creator, "Timeout", Nothing))
+    End Sub
 End Class

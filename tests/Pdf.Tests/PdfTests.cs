@@ -104,4 +104,12 @@ public class PdfTests : IDisposable
     {
         Assert.Equal(EnStatus.Error, pdf.ConvertPdfToPdfA(MakePdf("a.pdf"), Path.Combine(dir, "x.pdf"), Compatibility.Pdf).Status);
     }
+
+    [Fact]
+    public void ExportToPdfIsNotImplemented()
+    {
+        var v = pdf.ExportToPdf(MakeFile("dopis.doc", "x"), Path.Combine(dir, "dopis.pdf"));
+        Assert.Equal(EnStatus.Error, v.Status);
+        Assert.Equal("Funkce není implementována.", v.Popis);
+    }
 }
