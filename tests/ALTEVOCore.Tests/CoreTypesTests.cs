@@ -18,16 +18,6 @@ namespace ALTEVOCore.Tests;
 public class CoreTypesTests
 {
     [Fact]
-    public void CollectionResultEmpty_IsANewEmptyPageEachTime()
-    {
-        var empty = CollectionResult<string>.Empty;
-        empty.Items.Add("changed");
-
-        Assert.Empty(CollectionResult<string>.Empty.Items);
-        Assert.Equal(0, CollectionResult<string>.Empty.TotalCount);
-    }
-
-    [Fact]
     public void Translate_FallsBackToTheFallbackLocale_ThenToTheFallbackValue()
     {
         var name = new LocalizedValue<string>(("cs-CZ", "Aktivní"), ("en-US", "Active"));

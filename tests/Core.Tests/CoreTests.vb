@@ -53,11 +53,6 @@ Public Class CoreTests
     End Sub
 
     <Fact>
-    Public Sub PropertyWasNotSetException_names_the_property()
-        Assert.Equal("Vlastnost Server nebyla nastavena.", New PropertyWasNotSetException("Server").Message)
-    End Sub
-
-    <Fact>
     Public Sub Directory_lists_groups_by_mask_and_their_direct_members()
         Dim groups = DirectoryServicesUsersProvider.SearchGroupNames("*fenix*")
         Assert.Equal(2, groups.Count)

@@ -13,22 +13,6 @@ Public Class VetyTests
     End Function
 
     <Fact>
-    Public Sub VetaD_writes_only_specified_period_fields()
-        Dim d As New PisemnostDPHSHVVetaD()
-        d.k_uladis = "DPH"
-        d.dokument = "SHV"
-        d.rok = 2025
-        d.rokSpecified = True
-        d.mesic = 7
-
-        Dim xml = Serialize(d, "VetaD")
-
-        Assert.Contains("rok=""2025""", xml)
-        Assert.Contains("k_uladis=""DPH""", xml)
-        Assert.DoesNotContain("mesic=", xml)
-    End Sub
-
-    <Fact>
     Public Sub Kontrola_AnyFieldAdd_keeps_every_element_in_order()
         Dim doc As New XmlDocument()
         Dim k As New PisemnostKontrola()

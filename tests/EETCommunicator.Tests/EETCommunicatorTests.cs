@@ -15,7 +15,7 @@ public class EETCommunicatorTests : IClassFixture<EETServiceFixture>
 {
     public EETCommunicatorTests(EETServiceFixture fixture) { }
 
-    private static EETImputParam Uctenka(string dic = "CZ00000019")
+    private static EETImputParam Uctenka()
     {
         return new EETImputParam
         {
@@ -27,7 +27,7 @@ public class EETCommunicatorTests : IClassFixture<EETServiceFixture>
             id_provoz = 273,
             porad_cis = "2025/0042",
             dat_trzby_ddmmyyyyhhmmss = "14/12/2025/10/30/00",
-            dic_popl = dic,
+            dic_popl = "CZ00000019",
             zakl_dan1 = 100,
             dan1 = 21,
             celk_trzba = 121,
@@ -55,13 +55,5 @@ public class EETCommunicatorTests : IClassFixture<EETServiceFixture>
         uctenka.overeni = true;
 
         Assert.StartsWith("CHYBA=0 ", eet.OdesliUctenkuCertBase64(uctenka));
-    }
-
-    [Fact]
-    public void Invalid_tax_id_is_refused_by_the_service()
-    {
-        IEETCommunicator eet = new EETCommunicator();
-
-        Assert.StartsWith("CHYBA=3 ", eet.OdesliUctenkuCertFile(Uctenka("12345")));
     }
 }

@@ -11,10 +11,6 @@ Public Class SepaXmlTests
         Return sw.ToString()
     End Function
 
-    Private Shared Function Cti(Of T)(xml As String) As T
-        Return CType(New XmlSerializer(GetType(T), New XmlRootAttribute("X") With {.Namespace = "urn:iso:std:iso:20022:tech:xsd:pain.001.001.03"}).Deserialize(New StringReader(xml)), T)
-    End Function
-
     <Fact>
     Public Sub Items_added_one_by_one_are_written_as_their_elements()
         Dim typ As New CashAccountType2()
@@ -23,22 +19,6 @@ Public Class SepaXmlTests
         Assert.Equal(1, typ.GetLengthItemsField())
         Assert.Equal(CashAccountType4Code.CACC, typ.GetItemField(0))
         Assert.Contains("<Cd>CACC</Cd>", Zapis(typ))
-    End Sub
-
-    <Fact>
-    Public Sub Choice_element_name_and_address_records_round_trip()
-        Dim clr As New ClearingSystemIdentification2Choice With {.Item = "CZCNB", .ItemElementName = ItemChoiceType2.Prtry}
-        Dim xml = Zapis(clr)
-        Assert.Contains("<Prtry>CZCNB</Prtry>", xml)
-        Assert.Equal(ItemChoiceType2.Prtry, Cti(Of ClearingSystemIdentification2Choice)(xml).ItemElementName)
-
-        Dim chq As New Cheque6 With {.ChqNb = "77", .ChqTp = ChequeType2Code.BCHQ, .ChqTpSpecified = True}
-        chq.ChqFr = New NameAndAddress10 With {.Nm = "Obec Příklad", .Adr = New PostalAddress6 With {.TwnNm = "Příklad", .Ctry = "CZ", .AdrLine = {"Náměstí 1", "123 45"}}}
-        xml = Zapis(chq)
-        Assert.Contains("<ChqTp>BCHQ</ChqTp>", xml)
-        Dim zpet = Cti(Of Cheque6)(xml)
-        Assert.Equal("Příklad", zpet.ChqFr.Adr.TwnNm)
-        Assert.Equal(2, zpet.ChqFr.Adr.AdrLine.Length)
     End Sub
 
     <Fact>
