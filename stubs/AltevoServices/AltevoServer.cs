@@ -68,6 +68,9 @@ public sealed class AltevoServer : IAsyncDisposable
         return server;
     }
 
+    /// <summary>Completes when the host is told to stop (SIGTERM, Ctrl+C).</summary>
+    public Task WaitForShutdownAsync() => app.WaitForShutdownAsync();
+
     public async ValueTask DisposeAsync() => await app.DisposeAsync();
 
     private async Task HandleAsync(HttpContext ctx)

@@ -11,6 +11,6 @@ public static class Program
         Console.WriteLine($"ALTEVO services stand-in listening on {server.BaseUrl} (Ctrl+C ends)");
         var done = new TaskCompletionSource();
         Console.CancelKeyPress += (_, e) => { e.Cancel = true; done.TrySetResult(); };
-        await done.Task;
+        await Task.WhenAny(done.Task, server.WaitForShutdownAsync());
     }
 }
