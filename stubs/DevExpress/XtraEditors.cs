@@ -82,7 +82,10 @@ namespace DevExpress.XtraEditors {
         }
     }
 
+    // EditValue is kept apart from the list's selection, so a value bound before the list is filled is shown
+    // once the list arrives, and filling the list does not change the value.
     public class LookUpEdit : ComboBox {
+        private object editValue;
         public LookUpEdit() {
             DropDownStyle = ComboBoxStyle.DropDownList;
             Properties = new RepositoryItemLookUpEdit { Owner = this };
@@ -92,17 +95,27 @@ namespace DevExpress.XtraEditors {
 
         [Bindable(true)]
         public object EditValue {
-            get => SelectedIndex < 0 ? null : SelectedValue;
-            set {
-                if (value == null || value is DBNull) SelectedIndex = -1;
-                else SelectedValue = value;
-            }
+            get => editValue;
+            set { editValue = value; ShowValue(); EditValueChanged?.Invoke(this, EventArgs.Empty); }
         }
 
-        protected override void OnSelectedValueChanged(EventArgs e) {
-            base.OnSelectedValueChanged(e);
-            EditValueChanged?.Invoke(this, EventArgs.Empty);
+        private void ShowValue() {
+            if (editValue == null || editValue is DBNull || DataSource == null) SelectedIndex = -1;
+            else SelectedValue = editValue;
         }
+
+        protected override void OnSelectionChangeCommitted(EventArgs e) {
+            base.OnSelectionChangeCommitted(e);
+            EditValue = SelectedIndex < 0 ? null : SelectedValue;
+        }
+
+        protected override void OnDataSourceChanged(EventArgs e) {
+            base.OnDataSourceChanged(e);
+            if (DataSource is IBindingList list) list.ListChanged += (s, a) => ShowValue();
+            ShowValue();
+        }
+        protected override void OnValueMemberChanged(EventArgs e) { base.OnValueMemberChanged(e); ShowValue(); }
+        protected override void OnBindingContextChanged(EventArgs e) { base.OnBindingContextChanged(e); ShowValue(); }
 
         protected override void OnDropDown(EventArgs e) {
             if (Properties.PopupWidth > DropDownWidth) DropDownWidth = Properties.PopupWidth;
