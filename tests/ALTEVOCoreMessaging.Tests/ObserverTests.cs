@@ -1,4 +1,3 @@
-using System.Collections.Concurrent;
 using ALTEVO.Core.Messaging.Extensions;
 using MassTransit;
 using Microsoft.ApplicationInsights;
@@ -15,17 +14,6 @@ public record Boom(string Reason);
 public class BoomConsumer : IConsumer<Boom>
 {
     public Task Consume(ConsumeContext<Boom> context) => throw new InvalidOperationException(context.Message.Reason);
-}
-
-/// <summary>Keeps what the telemetry client sends.</summary>
-public class CapturingChannel : ITelemetryChannel
-{
-    public readonly ConcurrentQueue<ITelemetry> Items = new();
-    public bool? DeveloperMode { get; set; }
-    public string EndpointAddress { get; set; }
-    public void Send(ITelemetry item) => Items.Enqueue(item);
-    public void Flush() { }
-    public void Dispose() { }
 }
 
 public class ObserverTests

@@ -1,4 +1,3 @@
-using System.Collections.Concurrent;
 using System.Diagnostics;
 using ALTEVO.Core.Telemetry.Client;
 using ALTEVO.Core.Telemetry.Client.DataContracts;
@@ -13,17 +12,6 @@ using Microsoft.Extensions.Hosting;
 using Microsoft.Extensions.Logging;
 using Xunit;
 using AI = Microsoft.ApplicationInsights.DataContracts;
-
-/// <summary>Keeps what the telemetry client sends.</summary>
-public class CapturingChannel : ITelemetryChannel
-{
-    public readonly ConcurrentQueue<ITelemetry> Items = new();
-    public bool? DeveloperMode { get; set; }
-    public string EndpointAddress { get; set; }
-    public void Send(ITelemetry item) => Items.Enqueue(item);
-    public void Flush() { }
-    public void Dispose() { }
-}
 
 public class TelemetryTests
 {
