@@ -141,7 +141,7 @@ Public Class frmMainKonfig
             ZapisParametrSsl("TypSsl", "eObec")
             ZapisParametrSsl("eObecUrl", txtWsUrlEobec.Text)
             ZapisParametrSsl("eObecKodApl", txtKodExtAplEobec.Text)
-            ZapisParametrSsl("eObecCert", txtCertEobec.Tag)
+            ZapisParametrSsl("eObecCert", If(txtCertEobec.Tag, ""))
 
             'Spisová služba Ginis
         ElseIf rbtTypSslGinis.Checked Then

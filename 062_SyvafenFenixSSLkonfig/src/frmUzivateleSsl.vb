@@ -48,8 +48,8 @@ Public Class frmUzivateleSsl
                 Sloupec.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             End If
 
-            If Sloupec.Index = 3 Then
-                Sloupec.Width = 0
+            If Sloupec.Index = 0 Then
+                Sloupec.Visible = False
             End If
 
             Sloupec.SortMode = DataGridViewColumnSortMode.Programmatic

@@ -43,6 +43,7 @@ Public Class SignerTests
         Dim info As String = Nothing
         Okna(Sub() info = F.Signer.VyberAUlozCertifikatDoDb("TEST049"),
              Function(frm)
+                 If frm.GetType().Name <> "frmUlozeniCertSigner" Then Return False
                  Pole(Of Button)(frm, "btnVybratCert").PerformClick()
                  Pole(Of TextBox)(frm, "txtPopis").Text = "Podpis faktur"
                  Pole(Of CheckBox)(frm, "chkVyzadovatHeslo").Checked = True

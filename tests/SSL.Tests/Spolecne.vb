@@ -66,7 +66,9 @@ Public Module Spolecne
 
     ''' <summary>A field (control) of a form, found by name.</summary>
     Public Function Pole(Of T)(f As Object, nazev As String) As T
-        Return CType(f.GetType().GetProperty(nazev, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Public).GetValue(f), T)
+        Dim vazby = BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Public
+        Dim p = f.GetType().GetProperty(nazev, vazby)
+        Return CType(If(p IsNot Nothing, p.GetValue(f), f.GetType().GetField(nazev, vazby).GetValue(f)), T)
     End Function
 
 End Module
