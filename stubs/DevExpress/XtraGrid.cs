@@ -42,13 +42,13 @@ namespace DevExpress.XtraGrid {
         private void Rebind() {
             if (initializing || !(mainView is GridView master)) return;
             Controls.Clear();
-            if (dataSource == null) { Controls.Add(master.Grid); master.Bind(null); return; }
+            if (dataSource == null) { master.AddTo(Controls); master.Bind(null); return; }
             var masterSource = dataSource is BindingSource bs && dataMember.Length == 0 ? bs : new BindingSource(dataSource, dataMember);
             master.Bind(masterSource);
             var detail = LevelTree.Nodes.FirstOrDefault(n => n.LevelTemplate is GridView && !string.IsNullOrEmpty(n.RelationName));
-            if (detail == null) { Controls.Add(master.Grid); return; }
+            if (detail == null) { master.AddTo(Controls); return; }
             var split = new SplitContainer { Dock = DockStyle.Fill, Orientation = Orientation.Horizontal };
-            split.Panel1.Controls.Add(master.Grid);
+            master.AddTo(split.Panel1.Controls);
             var detailView = (GridView)detail.LevelTemplate;
             detailView.GridControl = this;
             split.Panel2.Controls.Add(detailView.Grid);
@@ -183,6 +183,24 @@ namespace DevExpress.XtraGrid.Views.Grid {
                 Grid.Columns.Add(col);
             }
             Grid.DataSource = source;
+        }
+
+        // The auto-filter row: a box above the grid; only rows with its text in a shown column stay listed (the
+        // filter is added to the list's own filter).
+        internal void AddTo(Control.ControlCollection controls) {
+            controls.Add(Grid);
+            if (!OptionsView.ShowAutoFilterRow) return;
+            var filter = new TextBox { Dock = DockStyle.Top };
+            string baseFilter = null;
+            filter.TextChanged += (s, e) => {
+                if (!(Grid.DataSource is BindingSource bs)) return;
+                if (baseFilter == null) baseFilter = bs.Filter ?? "";
+                string text = filter.Text.Trim().Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("*", "[*]");
+                string mine = string.Join(" OR ", Grid.Columns.Cast<DataGridViewColumn>().Where(c => c.Visible && c.DataPropertyName.Length > 0)
+                    .Select(c => "Convert([" + c.DataPropertyName + "], 'System.String') LIKE '%" + text + "%'"));
+                bs.Filter = text.Length == 0 || mine.Length == 0 ? baseFilter : baseFilter.Length == 0 ? mine : "(" + baseFilter + ") AND (" + mine + ")";
+            };
+            controls.Add(filter);
         }
 
         internal void PostEditor() {
