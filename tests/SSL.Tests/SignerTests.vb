@@ -121,4 +121,18 @@ Public Class SignerTests
         Assert.Equal("", F.Signer.DejCertifikatDbInfo("TEST049"))
     End Sub
 
+    <Fact>
+    Public Sub ZobrazCertifikatPodpisu_shows_the_signers_certificate()
+        Dim soubor = F.Soubor("Faktura 46"), nazev As String = "", slozka As String = "", detail As String = Nothing
+        F.Signer.PodepsatSoubor(soubor, "SHA256", True, True, nazev, slozka)
+        Okna(Sub() F.Signer.ZobrazCertifikatPodpisu(Path.Combine(slozka, nazev)),
+             Function(dlg)
+                 If dlg.Text <> "Certifikát" Then Return False
+                 detail = dlg.Controls.Find("txtDetail", False)(0).Text
+                 dlg.Close()
+                 Return True
+             End Function)
+        Assert.StartsWith("Vydáno pro: CN=Fenix test podpisu", detail)
+    End Sub
+
 End Class
