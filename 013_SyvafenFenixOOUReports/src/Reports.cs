@@ -115,7 +115,7 @@ namespace Syvafen.Fenix.OOU.Reports
 			}
             catch (Exception e)
             {
-                throw (e);
+                throw;
             }
         }
 

@@ -63,7 +63,7 @@ namespace Syvafen.Fenix.OOU.Connector
             dvAgendoveListy.Table = dtsAgendoveListy.AgendoveListy;
             // The prefix is placed inside single quotes, so a prefix that contains a quote changes
             // the filter expression.
-            dvAgendoveListy.RowFilter = "prefix_aplikace = '" + prefixAplikace + "'";
+            dvAgendoveListy.RowFilter = "prefix_aplikace = '" + prefixAplikace.Replace("'", "''") + "'";
             if (dvAgendoveListy.Count == 1)
             {
                 agendovyListRow = (DtsAgendoveListy.AgendoveListyRow)dvAgendoveListy[0].Row;
@@ -97,7 +97,7 @@ namespace Syvafen.Fenix.OOU.Connector
 
             dtmAgendoveListy.NactiAgendoveListy(dtsAgendoveListy);
             dvAgendoveListy.Table = dtsAgendoveListy.AgendoveListy;
-            dvAgendoveListy.RowFilter = "prefix_aplikace = '" + prefixAplikace + "'";
+            dvAgendoveListy.RowFilter = "prefix_aplikace = '" + prefixAplikace.Replace("'", "''") + "'";
             if (dvAgendoveListy.Count > 0)
             {
                 if (dvAgendoveListy.Count == 1)
