@@ -97,9 +97,9 @@ public partial class FenixAvaConnectorClient : SecuredApiClientBase<FenixAvaConn
 
         ct.ThrowIfCancellationRequested();
 
-        // Unlike the other two calls, fenixIco goes into the path here, unescaped and formatted
-        // with the current culture, not as an escaped query argument.
-        string resource = $"{ApiVersionPrefix}/Folders/{fenixIco}";
+        // Unlike the other two calls, fenixIco goes into the path here, escaped and formatted
+        // with the invariant culture.
+        string resource = $"{ApiVersionPrefix}/Folders/{Uri.EscapeDataString(fenixIco.ToString(System.Globalization.CultureInfo.InvariantCulture))}";
         Logger.LogInformation($"Retrieving folders from {CombineUri(resource)}");
 
         // A null filter or null pagingFilter is passed through as-is; the paging extension

@@ -338,11 +338,11 @@ namespace ALTEVO.FenixAvaConnector.Client
 
 			Logger.LogInformation($"Retrieving organization from {CombineUri(resource)}");
 
-			IRequest request = (await AddAuthentication(Client.GetAsync(resource), ct)).WithCancellationToken(ct);
+			IRequest request = (await AddAuthentication(Client.GetAsync(resource), ct)).WithArgument("fenixIco", fenixIco).WithCancellationToken(ct);
 
 			// Unlike the document lookup, no status check or ignoreHttpErrors precedes the helper
 			// call, so error and not-found handling rest entirely on GetSingleResultAsync and
-			// acceptNotFound. The fenixIco argument is not added to this resource.
+			// acceptNotFound. fenixIco goes as a query argument, as in the other lookups.
 			OrganizationModel result = await GetSingleResultAsync<OrganizationModel>(request, acceptNotFound, ct);
 
 			return result;
