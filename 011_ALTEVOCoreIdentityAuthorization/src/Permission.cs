@@ -10,6 +10,7 @@ namespace ALTEVO.Core.Identity.Authorization
         Read = 0x0002,
         Update = 0x0004,
         Delete = 0x0008,
-        Execute = 0x0010
+        Execute = 0x0010,
+        APICall = 0x0020
     }
 }

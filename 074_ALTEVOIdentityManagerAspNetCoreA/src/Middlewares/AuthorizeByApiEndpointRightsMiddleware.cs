@@ -209,7 +209,7 @@ public class AuthorizeByApiEndpointRightsMiddleware
         RightObjectAuthorizationRequirement requirement = new RightObjectAuthorizationRequirement()
         {
             ApplicationCode = applicationCode,
-            Permission = Permission.Execute,
+            Permission = Permission.APICall,
             RightObjectCode = endpointCacheItem.ExpectedRightsObjectCode,
         };
         try
