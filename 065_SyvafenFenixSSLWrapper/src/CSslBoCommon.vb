@@ -108,7 +108,7 @@ Friend Class CSslBoCommon
     ''' </summary>
     Friend Shared Sub ClearOldLogfiles(filename As String)
         Dim logfile = New FileInfo(filename)
-        For Each Logfilename In My.Computer.FileSystem.GetFiles(logfile.DirectoryName, FileIO.SearchOption.SearchTopLevelOnly, "fx-*.response.log", "fx-*.request.log", "fx-*.error.log")
+        For Each Logfilename In My.Computer.FileSystem.GetFiles(logfile.DirectoryName, FileIO.SearchOption.SearchTopLevelOnly, "Fx-*.response.log", "Fx-*.request.log", "Fx-*.error.log")
             Dim log = New FileInfo(Logfilename)
             If log.LastWriteTime.AddDays(10).CompareTo(Now) < 0 Then
                 log.Delete()

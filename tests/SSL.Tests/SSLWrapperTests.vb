@@ -160,4 +160,13 @@ Public Class SSLWrapperTests
         Assert.Equal("verze 2", Text.Encoding.UTF8.GetString(F.Athena.FileContent(p.IdPisemnost, ssl.NajdiNeboZalozPisemnost(ident, "x").IdSouboru)))
     End Sub
 
+    <Fact>
+    Public Sub A_ginis_call_clears_its_log_files_older_than_ten_days()
+        Dim stary = Path.Combine(Path.GetTempPath(), "Fx-1.request.log"), novy = Path.Combine(Path.GetTempPath(), "Fx-2.request.log")
+        File.WriteAllText(stary, "") : File.WriteAllText(novy, "")
+        File.SetLastWriteTime(stary, Date.Now.AddDays(-11))
+        F.Konektor("Ginis").TestWS()
+        Assert.Equal({False, True}, {File.Exists(stary), File.Exists(novy)})
+    End Sub
+
 End Class
