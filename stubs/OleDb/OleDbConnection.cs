@@ -95,6 +95,7 @@ public sealed class OleDbConnection : DbConnection {
             AllowUserVariables = true,
             TreatTinyAsBoolean = false,
             ConvertZeroDateTime = true,
+            NoBackslashEscapes = true,
         };
         return builder.ConnectionString;
     }

@@ -92,7 +92,7 @@ Public Class SignerTests
         Assert.Equal(Singner.EStavOvereniPodpisu.Podpis_NOT_OK, F.Signer.OveritPodpisSouboru(soubor, Path.Combine(slozka, nazev), Zprava))
     End Sub
 
-    <Fact(Skip:="The OleDb stand-in corrupts binary values with bytes 0x5C/0x00 (server sql_mode NO_BACKSLASH_ESCAPES without MySqlConnector's NoBackslashEscapes); they pass once it sets NoBackslashEscapes = true")>
+    <Fact>
     Public Sub A_certificate_stored_in_the_DB_signs_after_its_password_is_given()
         UlozCertifikat("tajne")
         Dim soubor = F.Soubor("Faktura 44"), nazev As String = "", slozka As String = "", vysledek As Boolean
@@ -102,7 +102,7 @@ Public Class SignerTests
         Assert.NotEqual(Singner.EStavOvereniPodpisu.Podpis_NOT_OK, F.Signer.OveritPodpisSouboru(soubor, Path.Combine(slozka, nazev), Zprava))
     End Sub
 
-    <Fact(Skip:="The OleDb stand-in corrupts binary values with bytes 0x5C/0x00 (server sql_mode NO_BACKSLASH_ESCAPES without MySqlConnector's NoBackslashEscapes); they pass once it sets NoBackslashEscapes = true")>
+    <Fact>
     Public Sub A_wrong_password_refuses_signing_with_the_stored_certificate()
         UlozCertifikat("tajne")
         Dim soubor = F.Soubor("Faktura 45"), vysledek As Boolean = True
@@ -112,7 +112,7 @@ Public Class SignerTests
         Assert.False(File.Exists(Path.ChangeExtension(soubor, ".p7s")))
     End Sub
 
-    <Fact(Skip:="The OleDb stand-in corrupts binary values with bytes 0x5C/0x00 (server sql_mode NO_BACKSLASH_ESCAPES without MySqlConnector's NoBackslashEscapes); they pass once it sets NoBackslashEscapes = true")>
+    <Fact>
     Public Sub VymazCertifikatZDb_deletes_the_stored_certificate()
         UlozCertifikat("tajne")
         Dim smazano As Integer
