@@ -58,30 +58,6 @@ public class JobFacade : IBaseIntegrationProcessFacade
     }
 }
 
-/// <summary>
-/// Read side of the two job-queue repositories, filtered in memory: the queue's selections test
-/// their running-job lists with expressions ($map, $anyElementTrue, $arrayElemAt) that the MongoDB
-/// stand-in does not evaluate, so the host reads the collection and filters here.
-/// </summary>
-public class InMemoryFilteredRepository<T>(ALTEVO.Core.Persistence.IReadOnlyRepository<T, string> inner) : ALTEVO.Core.Persistence.IReadOnlyRepository<T, string>
-    where T : class, ALTEVO.Core.Domain.IEntity<string>
-{
-    public IQueryable<T> Get(System.Linq.Expressions.Expression<Func<T, bool>> expression) => inner.GetAll().ToList().AsQueryable().Where(expression);
-    public IQueryable<T> GetAll() => inner.GetAll().ToList().AsQueryable();
-    public T Single(System.Linq.Expressions.Expression<Func<T, bool>> expression) => Get(expression).Single();
-    public T SingleOrDefault(System.Linq.Expressions.Expression<Func<T, bool>> expression) => Get(expression).SingleOrDefault();
-    public bool CollectionExists() => inner.CollectionExists();
-    [Obsolete("Prefer use Get(expression).Any() or GetAll().Any(expression) methods instead.", true)]
-    public bool CheckRecordExists(System.Linq.Expressions.Expression<Func<T, bool>> expression) => Get(expression).Any();
-    public T GetById(string id) => inner.GetById(id);
-}
-
-public class InMemoryFilteredQueueInfoRepository(SYTANIA.NEO.CL.Morpheus.Integration.Repositories.IIntegrationQueueInfoRepository inner)
-    : InMemoryFilteredRepository<IntegrationQueueInfo>(inner), SYTANIA.NEO.CL.Morpheus.Integration.Repositories.IIntegrationQueueInfoReadOnlyRepository;
-
-public class InMemoryFilteredProcessQueueRepository(SYTANIA.NEO.CL.Morpheus.Integration.Repositories.IIntegrationProcessQueueRepository inner)
-    : InMemoryFilteredRepository<IntegrationProcessQueue>(inner), SYTANIA.NEO.CL.Morpheus.Integration.Repositories.IIntegrationProcessQueueReadOnlyRepository;
-
 /// <summary>Sets the tenant of a consumed message's scope from the identity it carries (after UseIdentity).</summary>
 public class TenantConsumeFilter : MassTransit.IFilter<MassTransit.ConsumeContext>
 {

@@ -29,7 +29,6 @@ using SYTANIA.NEO.CL.Morpheus.Integration;
 using SYTANIA.NEO.CL.Morpheus.Integration.BackgroundServices;
 using SYTANIA.NEO.CL.Morpheus.Integration.DataServiceIntegrations.Consumers;
 using SYTANIA.NEO.CL.Morpheus.Integration.Facades;
-using SYTANIA.NEO.CL.Morpheus.Integration.Repositories;
 using SYTANIA.NEO.CL.Morpheus.Integration.Services;
 using SYTANIA.NEO.CL.Morpheus.SequenceNumbers;
 
@@ -122,8 +121,6 @@ public sealed class MorpheusHost : IAsyncDisposable
             new List<(Assembly, string)> { (typeof(MorpheusHost).Assembly, "Transformations/documents.json") }, "Morpheus");
         services.AddMorpheusIntegrationDocument<DocumentFacade, DocumentClient>();
         services.AddMorpheusProcessQueueIntegrationMongoDb<JobFacade, HostOptions>(configuration);
-        services.AddTransient<IIntegrationQueueInfoReadOnlyRepository>(sp => new InMemoryFilteredQueueInfoRepository(sp.GetRequiredService<IIntegrationQueueInfoRepository>()));
-        services.AddTransient<IIntegrationProcessQueueReadOnlyRepository>(sp => new InMemoryFilteredProcessQueueRepository(sp.GetRequiredService<IIntegrationProcessQueueRepository>()));
 
         // What the Add methods leave to the host.
         services.AddSingleton<LookupServiceCacheProvider>();

@@ -157,18 +157,20 @@ public partial class InMemoryMongoServer
 
     private static bool Truthy(BsonValue v) => !(v.IsBsonNull || v.IsBsonUndefined || (v.IsBoolean && !v.AsBoolean) || (IsNumber(v) && v.ToDouble() == 0));
 
-    private static BsonValue Eval(BsonDocument doc, BsonValue expr)
+    private static BsonValue Eval(BsonDocument doc, BsonValue expr, Dictionary<string, BsonValue> vars = null)
     {
         if (expr.IsString && expr.AsString.StartsWith("$$ROOT")) return expr.AsString.Length == 6 ? doc : First(doc, expr.AsString[7..]);
+        if (expr.IsString && expr.AsString.StartsWith("$$")) { var parts = expr.AsString[2..].Split('.', 2); return parts.Length == 1 ? vars[parts[0]] : First(vars[parts[0]], parts[1]); }
         if (expr.IsString && expr.AsString.StartsWith("$")) return First(doc, expr.AsString[1..]);
-        if (expr is BsonArray list) return new BsonArray(list.Select(x => Eval(doc, x)));
+        if (expr is BsonArray list) return new BsonArray(list.Select(x => Eval(doc, x, vars)));
         if (expr is not BsonDocument d) return expr;
         if (d.ElementCount == 1 && d.GetElement(0).Name.StartsWith("$"))
         {
             var op = d.GetElement(0).Name;
             var raw = d[0];
             if (op == "$literal") return raw;
-            var args = raw is BsonArray a ? a.Select(x => Eval(doc, x)).ToList() : new List<BsonValue> { Eval(doc, raw) };
+            if (op == "$map") return new BsonArray(Eval(doc, raw["input"], vars).AsBsonArray.Select(x => Eval(doc, raw["in"], new Dictionary<string, BsonValue>(vars ?? new()) { [raw.AsBsonDocument.GetValue("as", "this").AsString] = x })));
+            var args = raw is BsonArray a ? a.Select(x => Eval(doc, x, vars)).ToList() : new List<BsonValue> { Eval(doc, raw, vars) };
             switch (op)
             {
                 case "$eq": return Same(args[0], args[1]);
@@ -185,12 +187,14 @@ public partial class InMemoryMongoServer
                 case "$toUpper": return args[0].IsString ? args[0].AsString.ToUpperInvariant() : "";
                 case "$ifNull": return args.FirstOrDefault(x => !x.IsBsonNull) ?? BsonNull.Value;
                 case "$size": return args[0].AsBsonArray.Count;
+                case "$anyElementTrue": return args[0].AsBsonArray.Any(Truthy);
+                case "$arrayElemAt": return args[0].AsBsonArray.ElementAtOrDefault(args[1].ToInt32() < 0 ? args[0].AsBsonArray.Count + args[1].ToInt32() : args[1].ToInt32()) ?? BsonNull.Value;
                 case "$concat": return string.Concat(args.Select(x => x.AsString));
                 default: throw new NotSupportedException($"expression {op}");
             }
         }
         var result = new BsonDocument();
-        foreach (var e in d) result[e.Name] = Eval(doc, e.Value);
+        foreach (var e in d) result[e.Name] = Eval(doc, e.Value, vars);
         return result;
     }
 
