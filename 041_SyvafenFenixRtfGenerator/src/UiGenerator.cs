@@ -233,6 +233,7 @@ namespace Syvafen.Fenix.RtfGenerator {
                     int startIndex = myRTB.Find(stNazevPoleHledani);
 
                     if (startIndex > -1) {
+                        myRTB.Select(startIndex, stNazevPoleHledani.Length);
                         fontOld = myRTB.SelectionFont;
                         colorOld = myRTB.SelectionColor;                        
 

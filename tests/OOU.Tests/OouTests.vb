@@ -12,7 +12,6 @@ Imports Syvafen.Fenix.SpolecneKlient
 Imports Syvafen.Fenix.VaultClient
 Imports Xunit
 
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ' Runs against the MariaDB that db/start.sh starts; under a display (xvfb-run). Sheet 4601, owner 46000001 and
 ' legislation 4601 are this file's; the sample register of db/056_oou.sql (users admin/ctenar) is read only.
@@ -311,12 +310,13 @@ Public Class OouTests
         Assert.Contains("<OouConnector>", ex.Message)
     End Sub
 
-    <Fact(Skip:="041 RtfGenerator under Mono: RichTextBox.Find does not select the match, so an empty merge value loops for ever")>
+    <Fact>
     Public Sub ReportOfASheetFillsItsFields()
         Dim majitele As New DtsMajitelKonfig()
         Call New DtmMajitelKonfig().NactiPrehledMajiteluSubjektu(majitele)
         Dim dts As New DtsAgendoveListy()
-        Reports.Reports.UkazAgendovyListRTF(majitele.MajitelSubjektZmena.FindByico(78000000D), NactiList(dts), "VOL")
+        ' Mono's shell has no "Open" verb for an RTF file: the viewer's refusal comes back in the code's own message box.
+        Okna(Sub() Reports.Reports.UkazAgendovyListRTF(majitele.MajitelSubjektZmena.FindByico(78000000D), NactiList(dts), "VOL"))
         Assert.Contains("Test OOU", File.ReadAllText(Path.Combine(Path.GetTempPath(), "AgendovyList_vysl.rtf")))
     End Sub
 End Class
