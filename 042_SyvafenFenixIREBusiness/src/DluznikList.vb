@@ -106,7 +106,7 @@ Public Class DluznikList
 
             sqlComm &= " AND d.cis_dluz NOT IN ("
             sqlComm &= " SELECT rc_subjektu FROM ire_sledovany_subjekt ss JOIN ire_subjekty_predplatitele sp ON (ss.id_sledovany_subjekt=sp.id_sledovany_subjekt)"
-            sqlComm &= " WHERE typ_ext_sub = " & 1
+            sqlComm &= " WHERE typ_ext_sub = " & 2
             sqlComm &= " AND sp.id_predplatitel=" & jenNeprirazenePredplatiteliId.ToString & ")"
         End If
 

@@ -24,8 +24,8 @@ Public Class SledovanySubjekt
 
         _id = id
         _idExtSubjektu = idExtSubjektu
-        _icoSubjektu = icoSubjektu
-        _rcSubjektu = rcSubjektu
+        _icoSubjektu = Trim(icoSubjektu)
+        _rcSubjektu = Trim(rcSubjektu)
         _nazevSubjektu = nazevSubjektu
         _jmeno = jmeno
         _sledovanOd = sledovanOd
@@ -145,8 +145,8 @@ Public Class SledovanySubjekt
                 While .Read
                     _id = DbVal.ToInt(.Item("id_sledovany_subjekt"))
                     _idExtSubjektu = DbVal.ToInt(.Item("id_ext_sub"))
-                    _icoSubjektu = DbVal.ToStr(.Item("ico_subjektu"))
-                    _rcSubjektu = DbVal.ToStr(.Item("rc_subjektu"))
+                    _icoSubjektu = Trim(DbVal.ToStr(.Item("ico_subjektu")))
+                    _rcSubjektu = Trim(DbVal.ToStr(.Item("rc_subjektu")))
                     _nazevSubjektu = DbVal.ToStr(.Item("nazev_subjektu"))
                     _jmeno = DbVal.ToStr(.Item("jmeno"))
                     _sledovanOd = DbVal.ToDate(.Item("sledovan_od"))

@@ -35,9 +35,12 @@ Public Class FrmDluznikSeznam
         pnlDole.Controls.AddRange(New Control() {lblPocet, chkJakykolivZaznam, txtHledat})
         Me.Controls.AddRange(New Control() {dgvDluznici, pnlDole, tspToolbar})
 
-        tscboTypDluznika.ComboBox.DataSource = System.Enum.GetValues(GetType(Dluznik.ETypDluznika))
-        tscboStavDluznika.ComboBox.DataSource = System.Enum.GetValues(GetType(Dluznik.EFiltrStav))
-        tscboStavIsir.ComboBox.DataSource = System.Enum.GetValues(GetType(StavKonkursu.EStavIsirFiltr))
+        For Each typ In System.Enum.GetValues(GetType(Dluznik.ETypDluznika)) : tscboTypDluznika.Items.Add(typ) : Next
+        For Each stav In System.Enum.GetValues(GetType(Dluznik.EFiltrStav)) : tscboStavDluznika.Items.Add(stav) : Next
+        For Each stav In System.Enum.GetValues(GetType(StavKonkursu.EStavIsirFiltr)) : tscboStavIsir.Items.Add(stav) : Next
+        tscboTypDluznika.SelectedItem = Dluznik.ETypDluznika._Všechny
+        tscboStavDluznika.SelectedItem = Dluznik.EFiltrStav._Všechny
+        tscboStavIsir.SelectedItem = StavKonkursu.EStavIsirFiltr._Všichni_
     End Sub
 
     Private Sub NaplnSeznam()

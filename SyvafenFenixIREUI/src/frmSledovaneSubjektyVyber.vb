@@ -24,7 +24,7 @@ Public Class frmSledovaneSubjektyVyber
         pnlTlacitka.Controls.AddRange(New Control() {lblPocet, btnPridat, btnZavrit})
         Me.Controls.AddRange(New Control() {dgvSubjekty, cboTypSubjektu, pnlTlacitka})
         Me.CancelButton = btnZavrit
-        cboTypSubjektu.Items.AddRange(New Object() {SledovanySubjekt.ETypExtSubjektu.Ek_subjekt, SledovanySubjekt.ETypExtSubjektu.Plátce_poh})
+        cboTypSubjektu.Items.AddRange(New Object() {SledovanySubjekt.ETypExtSubjektu.Plátce_poh, SledovanySubjekt.ETypExtSubjektu.Ek_subjekt})
         cboTypSubjektu.SelectedIndex = 0
     End Sub
 

@@ -28,6 +28,7 @@ internal static class SqlServerDialect {
         text = Regex.Replace(text, @"\b(NON)?CLUSTERED\s+", "", Options);
         text = Regex.Replace(text, @"\bIDENTITY\s*\(\s*\d+\s*,\s*\d+\s*\)", "AUTO_INCREMENT UNIQUE", Options);
         text = Regex.Replace(text, @"^(\s*ALTER\s+TABLE\s+\S+\s+)ALTER\s+COLUMN\b", "$1MODIFY", Options);
+        text = Regex.Replace(text, @"^\s*IF\s+(NOT\s+)?EXISTS\s*(\(.*\))\s*BEGIN\s+(.*?);?\s*END\s*;?\s*$", "BEGIN NOT ATOMIC IF $1EXISTS $2 THEN $3; END IF; END", Options | RegexOptions.Singleline);
         if (Regex.IsMatch(text, @"^\s*ALTER\s+TABLE\s+\S+\s+ADD\s+[^(\s]", Options))
             text = TopLevelComma.Replace(text, ", ADD ");
         for (string before = null; before != text;) {
