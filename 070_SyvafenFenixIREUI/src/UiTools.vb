@@ -52,7 +52,7 @@ Public Class UiTools
             .DefaultCellStyle.ForeColor = Drawing.Color.Blue
             ' InheritedStyle is read after the column joins the grid, so family and size come from
             ' the grid. The style becomes plain underline, replacing bold or italic.
-            .DefaultCellStyle.Font = New Drawing.Font(.InheritedStyle.Font.FontFamily, .InheritedStyle.Font.Size, FontStyle.Underline)
+            .DefaultCellStyle.Font = New Drawing.Font(If(.InheritedStyle.Font, dgv.Font).FontFamily, If(.InheritedStyle.Font, dgv.Font).Size, FontStyle.Underline)
         End With
     End Sub
 

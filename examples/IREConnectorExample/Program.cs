@@ -24,7 +24,7 @@ static class Program
         }
     }
 
-    // a dialog the host opens is closed after a second; its title is printed
+    // each dialog the job opens is closed after a second; its title is printed
     static void Dialog(string job, Action action)
     {
         var timer = new Timer { Interval = 1000 };
@@ -32,7 +32,6 @@ static class Program
         {
             var okno = Application.OpenForms.Cast<Form>().LastOrDefault(f => f.Modal);
             if (okno == null) return;
-            timer.Stop();
             Console.WriteLine(job + ": dialog \"" + okno.Text + "\"");
             okno.Close();
         };

@@ -11,8 +11,8 @@ Imports Syvafen.Fenix.SpolecneKlient
 Imports Syvafen.Fenix.VaultClient
 Imports Xunit
 
-' The IRE module against the MariaDB of db/start.sh and the register stand-ins (ISIR on 18741, CRPDPH on
-' 18742, SMTP sink on 18725) this file starts. Rows 4200-4299 of the base tables are this file's.
+' The IRE module against the MariaDB of db/start.sh and the register stand-ins (ISIR on 8741, CRPDPH on
+' 8742, SMTP sink on 18725) this file starts. Rows 4200-4299 of the base tables are this file's.
 ' Windows are made: run under xvfb-run; the licence test also needs xdotool.
 Public Class IreTests
     Private Const ConnString As String = "Provider=SQLOLEDB.1;Persist Security Info=True;Data Source=(local);Initial Catalog=fenix;User ID=fenix;Password=fenix"
@@ -25,12 +25,15 @@ Public Class IreTests
         _pripraveno = True
         ConnectionKeeper.SetConnStringIfEmpty(ConnString, SpojeniDb.ESupportedProviders.Klient_SQLServer)
         DatabaseChecker.OveritUpravitStruktury(New SpojeniDb.ConnectionInfo With {.ConnString = ConnString})
-        Dim isir As New IsirService.IsirServer(18741, Path.Combine(Dir, "isir-data.xml"))
-        Dim crp As New CrpDphService.CrpDphServer(18742, Path.Combine(Dir, "crpdph-data.xml"))
+        Try ' the stand-ins on the ports the program's settings name; one started by hand serves as well
+            Dim isir As New IsirService.IsirServer(8741, Path.Combine(Dir, "isir-data.xml"))
+            Dim crp As New CrpDphService.CrpDphServer(8742, Path.Combine(Dir, "crpdph-data.xml"))
+        Catch ex As Net.HttpListenerException
+        End Try
         _smtp = New SmtpSink.SmtpServer(18725, Path.Combine(Path.GetTempPath(), "ire-tests-mail"))
         Run("DELETE FROM uc_param_ico WHERE id_par BETWEEN 4200 AND 4299",
             "INSERT INTO uc_param_ico (id_par, ico, rok_od, rok_do, nazev_par, hodnota_par) VALUES " &
-            "(4200, 0, 0, 9999, 'IRE_UrlWsIsir', 'http://127.0.0.1:18741/isir_cuzk_ws/IsirWsCuzkService'), (4201, 0, 0, 9999, 'IRE_WsSleep', '0'), " &
+            "(4200, 0, 0, 9999, 'IRE_UrlWsIsir', 'http://127.0.0.1:8741/isir_cuzk_ws/IsirWsCuzkService'), (4201, 0, 0, 9999, 'IRE_WsSleep', '0'), " &
             "(4202, 0, 0, 9999, 'IRE_WsBatchExclude', '0'), (4203, 0, 0, 9999, 'IRE_WsBatchPause', '0')",
             "DELETE FROM kdf_ekosub WHERE ek_sub BETWEEN 4200 AND 4299", "DELETE FROM poh_dluznik WHERE dluznik BETWEEN 4200 AND 4299",
             "DELETE FROM poh_dluznik_ire WHERE id_dluznik BETWEEN 4200 AND 4299",
@@ -42,8 +45,8 @@ Public Class IreTests
         ' the two URLs the program takes from its .config (My.Settings of 042), pointed at the stand-ins
         Dim typ As Type = GetType(Nastaveni).Assembly.GetType("Syvafen.Fenix.IRE.Business.My.MySettings")
         Dim hodnoty As Object = typ.GetProperty("Default").GetValue(Nothing, Nothing)
-        typ.GetProperty("Syvafen_Fenix_IRE_Business_WsIsir_IsirPub001").SetValue(hodnoty, "http://127.0.0.1:18741/isir_ws/services/IsirPub001", Nothing)
-        typ.GetProperty("Syvafen_Fenix_IRE_Business_WsCrpDph_rozhraniCRPDPH").SetValue(hodnoty, "http://127.0.0.1:18742/adistc/axis2/services/rozhraniCRPDPH.rozhraniCRPDPHSOAP", Nothing)
+        typ.GetProperty("Syvafen_Fenix_IRE_Business_WsIsir_IsirPub001").SetValue(hodnoty, "http://127.0.0.1:8741/isir_ws/services/IsirPub001", Nothing)
+        typ.GetProperty("Syvafen_Fenix_IRE_Business_WsCrpDph_rozhraniCRPDPH").SetValue(hodnoty, "http://127.0.0.1:8742/adistc/axis2/services/rozhraniCRPDPH.rozhraniCRPDPHSOAP", Nothing)
     End Sub
 
     Private Shared Sub Run(ParamArray prikazy As String())
