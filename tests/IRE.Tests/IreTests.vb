@@ -31,11 +31,8 @@ Public Class IreTests
         Catch ex As Net.HttpListenerException
         End Try
         _smtp = New SmtpSink.SmtpServer(18725, Path.Combine(Path.GetTempPath(), "ire-tests-mail"))
-        Run("DELETE FROM uc_param_ico WHERE id_par BETWEEN 4200 AND 4299",
-            "INSERT INTO uc_param_ico (id_par, ico, rok_od, rok_do, nazev_par, hodnota_par) VALUES " &
-            "(4200, 0, 0, 9999, 'IRE_UrlWsIsir', 'http://127.0.0.1:8741/isir_cuzk_ws/IsirWsCuzkService'), (4201, 0, 0, 9999, 'IRE_WsSleep', '0'), " &
-            "(4202, 0, 0, 9999, 'IRE_WsBatchExclude', '0'), (4203, 0, 0, 9999, 'IRE_WsBatchPause', '0')",
-            "DELETE FROM kdf_ekosub WHERE ek_sub BETWEEN 4200 AND 4299", "DELETE FROM poh_dluznik WHERE dluznik BETWEEN 4200 AND 4299",
+        NastavParametry()
+        Run("DELETE FROM kdf_ekosub WHERE ek_sub BETWEEN 4200 AND 4299", "DELETE FROM poh_dluznik WHERE dluznik BETWEEN 4200 AND 4299",
             "DELETE FROM poh_dluznik_ire WHERE id_dluznik BETWEEN 4200 AND 4299",
             "INSERT INTO kdf_ekosub (ek_sub, naz_org, ico, typ_os, pldph, stav, typ_cinnosti) VALUES (4201, 'STAVBY MORAVA s.r.o.', '25596641', 'P', 'A', 1, 0)",
             "INSERT INTO poh_dluznik (dluznik, cis_dluz, jmeno, prijmeni, narozeni, akt_dluznik, typ_dluz) VALUES " &
@@ -47,6 +44,15 @@ Public Class IreTests
         Dim hodnoty As Object = typ.GetProperty("Default").GetValue(Nothing, Nothing)
         typ.GetProperty("Syvafen_Fenix_IRE_Business_WsIsir_IsirPub001").SetValue(hodnoty, "http://127.0.0.1:8741/isir_ws/services/IsirPub001", Nothing)
         typ.GetProperty("Syvafen_Fenix_IRE_Business_WsCrpDph_rozhraniCRPDPH").SetValue(hodnoty, "http://127.0.0.1:8742/adistc/axis2/services/rozhraniCRPDPH.rozhraniCRPDPHSOAP", Nothing)
+    End Sub
+
+    ''' <summary>The module's settings (uc_param_ico, IRE_*) the tests run with: no pauses, no exclusion window.</summary>
+    Private Shared Sub NastavParametry()
+        Run("DELETE FROM uc_param_ico WHERE id_par BETWEEN 4200 AND 4299 OR nazev_par LIKE 'IRE_%'",
+            "INSERT INTO uc_param_ico (id_par, ico, rok_od, rok_do, nazev_par, hodnota_par) VALUES " &
+            "(4200, 0, 0, 9999, 'IRE_UrlWsIsir', 'http://127.0.0.1:8741/isir_cuzk_ws/IsirWsCuzkService'), (4201, 0, 0, 9999, 'IRE_WsSleep', '0'), " &
+            "(4202, 0, 0, 9999, 'IRE_WsBatchExclude', '0'), (4203, 0, 0, 9999, 'IRE_WsBatchPause', '0')")
+        Nastaveni.Globalni.ResetCache()
     End Sub
 
     Private Shared Sub Run(ParamArray prikazy As String())
@@ -256,6 +262,37 @@ Public Class IreTests
                 launcher.CancelClientPipe(True)
                 If Not p.HasExited Then p.Kill()
             End Try
+        End Using
+    End Sub
+    <Fact>
+    Public Sub SettingsFormStoresTheGlobalSettings()
+        Using frm As New Syvafen.Fenix.IRE.FrmNastaveni()
+            frm.Show()
+            frm.nudSendTimeout.Value = 45
+            frm.btnPouzit.PerformClick()
+        End Using
+        Assert.Equal(45, CInt(Nastaveni.Globalni.WsIsirSendTimeout))
+        Assert.Equal("http://127.0.0.1:8741/isir_cuzk_ws/IsirWsCuzkService", Nastaveni.Globalni.WsIsirUrl)
+        NastavParametry()
+    End Sub
+
+    <Fact>
+    Public Sub IsirSearchFormListsTheProceedingsOfACompany()
+        Using frm As New Syvafen.Fenix.IRE.frmNajdiSubjektyIsir("")
+            frm.Show()
+            frm.txtIco.Text = "25596641"
+            frm.btnSearch.PerformClick()
+            Assert.Equal(1, frm.dgvData.Rows.Count)
+            Assert.Equal("KONKURS", CType(frm.dgvData.Rows(0).DataBoundItem, WsIsir2.isirWsCuzkData).druhStavKonkursu)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EventLogFormListsTheLoggedEvents()
+        UdalostList.ZapisUdalost("Zkouška evidence událostí IRE", Udalost.ETypUdalosti.Konfigurace, 0, True)
+        Using frm As New Syvafen.Fenix.IRE.frmUdalostiSeznam()
+            frm.Show()
+            Assert.Contains(frm.dgvUdalosti.Rows.Cast(Of DataGridViewRow)(), Function(r) CType(r.DataBoundItem, Udalost).Popis.StartsWith("Zkouška evidence událostí IRE"))
         End Using
     End Sub
 End Class
