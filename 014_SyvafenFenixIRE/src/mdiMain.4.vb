@@ -563,7 +563,7 @@ Partial Public Class mdiMain
 
             Connector.InitializeSql(ConnectionKeeper.ConnString, "IRE", ConnInfo.FxUzivatel)
 
-            Connector.ZobrazFormularAgendovehoListu()
+            Connector.ZobrazFormularAgendovehoListu(0, True)
 
         Catch ex As Exception
             Dim pom As String = ex.Message

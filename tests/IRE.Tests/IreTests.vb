@@ -28,7 +28,7 @@ Public Class IreTests
         Try ' the stand-ins on the ports the program's settings name; one started by hand serves as well
             Dim isir As New IsirService.IsirServer(8741, Path.Combine(Dir, "isir-data.xml"))
             Dim crp As New CrpDphService.CrpDphServer(8742, Path.Combine(Dir, "crpdph-data.xml"))
-        Catch ex As Net.HttpListenerException
+        Catch ex As Exception
         End Try
         _smtp = New SmtpSink.SmtpServer(18725, Path.Combine(Path.GetTempPath(), "ire-tests-mail"))
         NastavParametry()
@@ -165,13 +165,12 @@ Public Class IreTests
         Assert.False(IsDBNull(Scalar("SELECT datum_odeslani_emailu FROM ire_predplatitel")))
     End Sub
 
-    ''' <summary>Runs the action; a timer hands the next modal window to inspect before closing it.</summary>
+    ''' <summary>Runs the action; a timer hands each modal window it opens to inspect before closing it.</summary>
     Private Shared Sub SDialogem(akce As Action, prohlidka As Action(Of Form))
         Dim tmr As New System.Windows.Forms.Timer With {.Interval = 300}
         AddHandler tmr.Tick, Sub()
                                  Dim okno = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal)
                                  If okno Is Nothing Then Return
-                                 tmr.Stop()
                                  prohlidka(okno)
                                  okno.Close()
                              End Sub
@@ -185,7 +184,7 @@ Public Class IreTests
         PredplatitelSeSubjektem()
         Dim radky As Integer = -1
         SDialogem(Sub() SledovaneSubjektyTools.Tisk(SledovanySubjektList.DejSeznamSledovanychSubjektu(StavKonkursu.EStavIsirFiltr._Všichni_, False, False)),
-                  Sub(okno) radky = CType(okno, frmReport).rptViewer.RenderedTable.Rows.Count)
+                  Sub(okno) radky = If(TypeOf okno Is frmReport, CType(okno, frmReport).rptViewer.RenderedTable.Rows.Count, radky))
         Assert.Equal(1, radky)
     End Sub
 
@@ -294,5 +293,19 @@ Public Class IreTests
             frm.Show()
             Assert.Contains(frm.dgvUdalosti.Rows.Cast(Of DataGridViewRow)(), Function(r) CType(r.DataBoundItem, Udalost).Popis.StartsWith("Zkouška evidence událostí IRE"))
         End Using
+    End Sub
+    <Fact>
+    Public Sub SubscriberListSendsTheNotificationsByHand()
+        PredplatitelSeSubjektem()
+        SauUzivNastaveni.SetGlobal(ConnString, "SMTP_Server", "127.0.0.1")
+        SauUzivNastaveni.SetGlobal(ConnString, "SMTP_Port", "18725")
+        SauUzivNastaveni.SetGlobal(ConnString, "SMTP_Odesilatel", "ire@ire.test")
+        Dim pred As Integer = _smtp.Messages.Count
+        Using frm As New FrmPredplatiteleNotifikaciSeznam()
+            frm.Show()
+            SDialogem(Sub() frm.tsbRozeslatVse.PerformClick(), Sub(okno) Return)
+        End Using
+        Assert.Contains(_smtp.Messages.Skip(pred), Function(m) m.To.Contains("odberatel@ire.test"))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM ire_log WHERE typ = 5 AND datumcas > NOW() - INTERVAL 1 MINUTE")))
     End Sub
 End Class
