@@ -301,11 +301,28 @@ Public Class IreTests
         SauUzivNastaveni.SetGlobal(ConnString, "SMTP_Port", "18725")
         SauUzivNastaveni.SetGlobal(ConnString, "SMTP_Odesilatel", "ire@ire.test")
         Dim pred As Integer = _smtp.Messages.Count
+        Dim zaznamu As Integer = CInt(Scalar("SELECT COUNT(*) FROM ire_log WHERE typ = 5"))
         Using frm As New FrmPredplatiteleNotifikaciSeznam()
             frm.Show()
             SDialogem(Sub() frm.tsbRozeslatVse.PerformClick(), Sub(okno) Return)
         End Using
         Assert.Contains(_smtp.Messages.Skip(pred), Function(m) m.To.Contains("odberatel@ire.test"))
-        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM ire_log WHERE typ = 5 AND datumcas > NOW() - INTERVAL 1 MINUTE")))
+        Assert.Equal(zaznamu + 1, CInt(Scalar("SELECT COUNT(*) FROM ire_log WHERE typ = 5")))
+    End Sub
+    <Fact>
+    Public Sub AutomaticCheckSetupStoresTheConnectionTheUnattendedRunsUse()
+        Try
+            Using frm As New Syvafen.Fenix.IRE.frmAutoOverovani()
+                frm.Show()
+                frm.txtServer.Text = "(local)"
+                frm.txtDatabase.Text = "fenix"
+                frm.txtDbLogin.Text = "fenix"
+                frm.txtDbHeslo.Text = "fenix"
+                SDialogem(Sub() frm.cmuiUlozitIni.PerformClick(), Sub(okno) Return)
+            End Using
+            Assert.Equal(ConnString, SpojeniDb.GetAutoConnString("IRE"))
+        Finally
+            File.Delete(SpojeniDb.IniFileName)
+        End Try
     End Sub
 End Class
