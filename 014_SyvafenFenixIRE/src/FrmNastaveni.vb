@@ -51,7 +51,7 @@ Public Class FrmNastaveni
         UlozGlobalni("PouzitProxy", IIf(chkPouzitProxy.Checked, "1", "0").ToString)
         UlozGlobalni("ProxyAdresa", txtProxyAdresa.Text)
         UlozGlobalni("ProxyLogin", txtProxyLogin.Text)
-        UlozGlobalni("ProxyPwd", txtProxyPwd.Text)
+        UlozGlobalni("ProxyPwd", Business.Sifrator.EncryptData(txtProxyPwd.Text))
         UlozGlobalni("ProxyNTLM", IIf(chkProxyNTLM.Checked, "1", "0").ToString)
 
         Dim Sep As Business.Nastaveni.EEmailDataSeparator = Business.Nastaveni.EEmailDataSeparator.Tabulator

@@ -88,7 +88,7 @@ Public Class FrmEkSubDetail
             UiTools.PridejSloupec(dgvBankSpojeni, "Měna", "KodMenyUctu", 400, DataGridViewContentAlignment.MiddleCenter, Nothing, True)
             UiTools.PridejSloupec(dgvBankSpojeni, "IBAN", "IBAN", 60, DataGridViewContentAlignment.MiddleCenter, Nothing, True)
             UiTools.PridejSloupec(dgvBankSpojeni, "Aktivní", "JeAktivniStr", 60, DataGridViewContentAlignment.MiddleLeft, Nothing, True)
-            UiTools.PridejSloupec(dgvBankSpojeni, "Zahr.", "JeJeZahranicniStr", 60, DataGridViewContentAlignment.MiddleLeft, "Je zahraniční", True)
+            UiTools.PridejSloupec(dgvBankSpojeni, "Zahr.", "JeZahranicniStr", 60, DataGridViewContentAlignment.MiddleLeft, "Je zahraniční", True)
             UiTools.PridejSloupec(dgvBankSpojeni, "Spec.sym.", "SpecSymbol", 60, DataGridViewContentAlignment.MiddleLeft, Nothing, True)
             UiTools.PridejSloupec(dgvBankSpojeni, "BIC", "BIC", 60, DataGridViewContentAlignment.MiddleLeft, Nothing, True)
 

@@ -268,9 +268,11 @@ Public Class IreTests
         Using frm As New Syvafen.Fenix.IRE.FrmNastaveni()
             frm.Show()
             frm.nudSendTimeout.Value = 45
+            frm.txtProxyPwd.Text = "Tajne-heslo"
             frm.btnPouzit.PerformClick()
         End Using
         Assert.Equal(45, CInt(Nastaveni.Globalni.WsIsirSendTimeout))
+        Assert.Equal("Tajne-heslo", Nastaveni.Globalni.Proxy.Password)
         Assert.Equal("http://127.0.0.1:8741/isir_cuzk_ws/IsirWsCuzkService", Nastaveni.Globalni.WsIsirUrl)
         NastavParametry()
     End Sub
