@@ -17,7 +17,7 @@ fi
 if ! mariadb-admin --no-defaults --socket="$sock" -uroot ping >/dev/null 2>&1; then
     nohup mariadbd --no-defaults --datadir="$data/db" --socket="$sock" --pid-file="$data/mariadbd.pid" \
         --port="$port" --bind-address=127.0.0.1 --skip-name-resolve --user=root --lower-case-table-names=1 \
-        --character-set-server=utf8mb4 --collation-server=utf8mb4_czech_ci \
+        --character-set-server=utf8mb4 --collation-server=utf8mb4_czech_ci --skip-character-set-client-handshake \
         --sql-mode=STRICT_TRANS_TABLES,NO_BACKSLASH_ESCAPES,NO_ENGINE_SUBSTITUTION \
         >"$data/mariadbd.log" 2>&1 </dev/null &
     for _ in $(seq 1 60); do
