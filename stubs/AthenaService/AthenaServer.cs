@@ -9,7 +9,6 @@ using System.Collections.Generic;
 using System.IO;
 using System.Linq;
 using System.Net;
-using System.Threading;
 using System.Xml;
 using System.Xml.Serialization;
 using A = Syvafen.Fenix.SSL.Wrapper.AthenaSimpleConnector;
@@ -36,21 +35,7 @@ namespace AthenaService
             var u = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
             for (int i = 0; i + 1 < userPasswordPairs.Length; i += 2) u[userPasswordPairs[i]] = userPasswordPairs[i + 1];
             var server = new AthenaServer(u);
-            var listener = new HttpListener();
-            listener.Prefixes.Add("http://127.0.0.1:" + port + "/");
-            listener.Start();
-            server.Listener = listener;
-            new Thread(() =>
-            {
-                while (listener.IsListening)
-                {
-                    HttpListenerContext context;
-                    try { context = listener.GetContext(); }
-                    catch (HttpListenerException) { break; }
-                    catch (ObjectDisposedException) { break; }
-                    lock (server) server.Answer(context);
-                }
-            }) { IsBackground = true }.Start();
+            server.Listener = HttpStubServer.Listen("http://127.0.0.1:" + port + "/", server, server.Answer);
             return server;
         }
 

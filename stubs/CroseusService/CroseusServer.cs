@@ -14,7 +14,6 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Net;
 using System.Text;
-using System.Threading;
 using System.Xml.Linq;
 
 namespace CroseusService
@@ -28,21 +27,7 @@ namespace CroseusService
         public static CroseusServer Start(int port, string login, string password)
         {
             var server = new CroseusServer { login = login, password = password };
-            var listener = new HttpListener();
-            listener.Prefixes.Add("http://127.0.0.1:" + port + "/");
-            listener.Start();
-            server.Listener = listener;
-            new Thread(() =>
-            {
-                while (listener.IsListening)
-                {
-                    HttpListenerContext context;
-                    try { context = listener.GetContext(); }
-                    catch (HttpListenerException) { break; }
-                    catch (ObjectDisposedException) { break; }
-                    lock (server) server.Answer(context);
-                }
-            }) { IsBackground = true }.Start();
+            server.Listener = HttpStubServer.Listen("http://127.0.0.1:" + port + "/", server, server.Answer);
             return server;
         }
 

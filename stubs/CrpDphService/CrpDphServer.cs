@@ -16,51 +16,44 @@ namespace CrpDphService
     {
         private static readonly XNamespace Soap = "http://schemas.xmlsoap.org/soap/envelope/";
         private static readonly XNamespace Crp = "http://adis.mfcr.cz/rozhraniCRPDPH/";
-        private readonly HttpListener listener = new HttpListener();
+        private readonly HttpListener listener;
         private readonly XElement data;
 
         public CrpDphServer(int port, string dataFile)
         {
             data = XElement.Load(dataFile);
-            listener.Prefixes.Add("http://127.0.0.1:" + port + "/");
-            listener.Start();
-            new Thread(Accept) { IsBackground = true }.Start();
+            listener = HttpStubServer.Listen("http://127.0.0.1:" + port + "/", this, Answer);
         }
 
         public void Stop() => listener.Close();
 
-        private void Accept()
+        private void Answer(HttpListenerContext ctx)
         {
-            while (listener.IsListening)
+            XElement request;
+            using (var r = new StreamReader(ctx.Request.InputStream, Encoding.UTF8)) request = XElement.Parse(r.ReadToEnd());
+            var odpoved = new XElement(Crp + "StatusNespolehlivyPlatceResponse", new XAttribute("xmlns", Crp.NamespaceName),
+                new XElement(Crp + "status", new XAttribute("odpovedGenerovana", DateTime.Today.ToString("yyyy-MM-dd")),
+                    new XAttribute("statusCode", 0), new XAttribute("statusText", "OK")));
+            foreach (var dic in request.Descendants(Crp + "dic").Select(d => d.Value.Trim()))
             {
-                HttpListenerContext ctx;
-                try { ctx = listener.GetContext(); } catch { return; }
-                XElement request;
-                using (var r = new StreamReader(ctx.Request.InputStream, Encoding.UTF8)) request = XElement.Parse(r.ReadToEnd());
-                var odpoved = new XElement(Crp + "StatusNespolehlivyPlatceResponse", new XAttribute("xmlns", Crp.NamespaceName),
-                    new XElement(Crp + "status", new XAttribute("odpovedGenerovana", DateTime.Today.ToString("yyyy-MM-dd")),
-                        new XAttribute("statusCode", 0), new XAttribute("statusText", "OK")));
-                foreach (var dic in request.Descendants(Crp + "dic").Select(d => d.Value.Trim()))
+                var platce = data.Elements("platce").FirstOrDefault(p => (string)p.Attribute("dic") == dic);
+                var info = new XElement(Crp + "statusPlatceDPH", new XAttribute("dic", dic),
+                    new XAttribute("nespolehlivyPlatce", platce == null ? "NENALEZEN" : (string)platce.Attribute("nespolehlivyPlatce")));
+                if (platce != null)
                 {
-                    var platce = data.Elements("platce").FirstOrDefault(p => (string)p.Attribute("dic") == dic);
-                    var info = new XElement(Crp + "statusPlatceDPH", new XAttribute("dic", dic),
-                        new XAttribute("nespolehlivyPlatce", platce == null ? "NENALEZEN" : (string)platce.Attribute("nespolehlivyPlatce")));
-                    if (platce != null)
-                    {
-                        if (platce.Attribute("datumZverejneniNespolehlivosti") != null) info.Add(new XAttribute("datumZverejneniNespolehlivosti", (string)platce.Attribute("datumZverejneniNespolehlivosti")));
-                        info.Add(new XAttribute("cisloFu", (string)platce.Attribute("cisloFu")));
-                        info.Add(new XElement(Crp + "zverejneneUcty", platce.Elements("ucet").Select(u => new XElement(Crp + "ucet",
-                            new XAttribute("datumZverejneni", (string)u.Attribute("datumZverejneni")),
-                            new XElement(Crp + "standardniUcet", u.Attributes().Where(a => a.Name != "datumZverejneni").Select(a => new XAttribute(a.Name, a.Value)))))));
-                    }
-                    odpoved.Add(info);
+                    if (platce.Attribute("datumZverejneniNespolehlivosti") != null) info.Add(new XAttribute("datumZverejneniNespolehlivosti", (string)platce.Attribute("datumZverejneniNespolehlivosti")));
+                    info.Add(new XAttribute("cisloFu", (string)platce.Attribute("cisloFu")));
+                    info.Add(new XElement(Crp + "zverejneneUcty", platce.Elements("ucet").Select(u => new XElement(Crp + "ucet",
+                        new XAttribute("datumZverejneni", (string)u.Attribute("datumZverejneni")),
+                        new XElement(Crp + "standardniUcet", u.Attributes().Where(a => a.Name != "datumZverejneni").Select(a => new XAttribute(a.Name, a.Value)))))));
                 }
-                var envelope = new XElement(Soap + "Envelope", new XAttribute(XNamespace.Xmlns + "soap", Soap), new XElement(Soap + "Body", odpoved));
-                var bytes = Encoding.UTF8.GetBytes(envelope.ToString(SaveOptions.DisableFormatting));
-                ctx.Response.ContentType = "text/xml; charset=utf-8";
-                ctx.Response.OutputStream.Write(bytes, 0, bytes.Length);
-                ctx.Response.Close();
+                odpoved.Add(info);
             }
+            var envelope = new XElement(Soap + "Envelope", new XAttribute(XNamespace.Xmlns + "soap", Soap), new XElement(Soap + "Body", odpoved));
+            var bytes = Encoding.UTF8.GetBytes(envelope.ToString(SaveOptions.DisableFormatting));
+            ctx.Response.ContentType = "text/xml; charset=utf-8";
+            ctx.Response.OutputStream.Write(bytes, 0, bytes.Length);
+            ctx.Response.Close();
         }
 
         public static void Main(string[] args)

@@ -13,7 +13,6 @@ using System.IO;
 using System.Linq;
 using System.Net;
 using System.Reflection;
-using System.Threading;
 using System.Xml;
 using System.Xml.Serialization;
 using E = Syvafen.Fenix.SSL.eObec.wsEobec4Fx;
@@ -70,21 +69,7 @@ namespace EObecService
         public static EObecServer Start(int port, string appCode, params string[] users)
         {
             var server = new EObecServer(appCode, users);
-            var listener = new HttpListener();
-            listener.Prefixes.Add("https://127.0.0.1:" + port + "/");
-            listener.Start();
-            server.Listener = listener;
-            new Thread(() =>
-            {
-                while (listener.IsListening)
-                {
-                    HttpListenerContext context;
-                    try { context = listener.GetContext(); }
-                    catch (HttpListenerException) { break; }
-                    catch (ObjectDisposedException) { break; }
-                    lock (server) server.Answer(context);
-                }
-            }) { IsBackground = true }.Start();
+            server.Listener = HttpStubServer.Listen("https://127.0.0.1:" + port + "/", server, server.Answer);
             return server;
         }
 

@@ -14,7 +14,6 @@ using System.Linq;
 using System.Net;
 using System.Security.Cryptography;
 using System.Text;
-using System.Threading;
 using System.Xml;
 using System.Xml.Serialization;
 using W = Syvafen.Fenix.SSL.Wrapper;
@@ -43,21 +42,7 @@ namespace GinisService
         {
             var server = new GinisServer();
             for (int i = 0; i + 1 < userPasswordPairs.Length; i += 2) server.users[userPasswordPairs[i]] = userPasswordPairs[i + 1];
-            var listener = new HttpListener();
-            listener.Prefixes.Add("http://127.0.0.1:" + port + "/");
-            listener.Start();
-            server.Listener = listener;
-            new Thread(() =>
-            {
-                while (listener.IsListening)
-                {
-                    HttpListenerContext context;
-                    try { context = listener.GetContext(); }
-                    catch (HttpListenerException) { break; }
-                    catch (ObjectDisposedException) { break; }
-                    lock (server) server.Answer(context);
-                }
-            }) { IsBackground = true }.Start();
+            server.Listener = HttpStubServer.Listen("http://127.0.0.1:" + port + "/", server, server.Answer);
             return server;
         }
 

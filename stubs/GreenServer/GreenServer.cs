@@ -12,7 +12,6 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Net;
 using System.Text;
-using System.Threading;
 using System.Xml.Linq;
 
 namespace GreenServer
@@ -26,21 +25,7 @@ namespace GreenServer
         public static GreenServer Start(int port, string login, string password, string profile)
         {
             var server = new GreenServer { auth = "Basic " + Convert.ToBase64String(Encoding.UTF8.GetBytes(login + ":" + password)), profile = profile };
-            var listener = new HttpListener();
-            listener.Prefixes.Add("http://127.0.0.1:" + port + "/");
-            listener.Start();
-            server.Listener = listener;
-            new Thread(() =>
-            {
-                while (listener.IsListening)
-                {
-                    HttpListenerContext context;
-                    try { context = listener.GetContext(); }
-                    catch (HttpListenerException) { break; }
-                    catch (ObjectDisposedException) { break; }
-                    lock (server) server.Answer(context);
-                }
-            }) { IsBackground = true }.Start();
+            server.Listener = HttpStubServer.Listen("http://127.0.0.1:" + port + "/", server, server.Answer);
             return server;
         }
 

@@ -20,44 +20,37 @@ namespace IsirService
         private static readonly XNamespace Cuzk = "http://isirws.cca.cz/types/";
         private static readonly XNamespace Pub = "urn:IsirPub001/types";
         private const int DavkaUdalosti = 100;
-        private readonly HttpListener listener = new HttpListener();
+        private readonly HttpListener listener;
         private readonly XElement data;
 
         public IsirServer(int port, string dataFile)
         {
             data = XElement.Load(dataFile);
-            listener.Prefixes.Add("http://127.0.0.1:" + port + "/");
-            listener.Start();
-            new Thread(Accept) { IsBackground = true }.Start();
+            listener = HttpStubServer.Listen("http://127.0.0.1:" + port + "/", this, Answer);
         }
 
         public void Stop() => listener.Close();
 
-        private void Accept()
+        private void Answer(HttpListenerContext ctx)
         {
-            while (listener.IsListening)
+            try
             {
-                HttpListenerContext ctx;
-                try { ctx = listener.GetContext(); } catch { return; }
-                try
-                {
-                    XElement request;
-                    using (var r = new StreamReader(ctx.Request.InputStream, Encoding.UTF8)) request = XElement.Parse(r.ReadToEnd());
-                    var operation = request.Element(Soap + "Body").Elements().First();
-                    var body = operation.Name.LocalName == "getIsirPub0012" ? Udalosti(operation) : Rizeni(operation);
-                    var envelope = new XElement(Soap + "Envelope", new XAttribute(XNamespace.Xmlns + "soap", Soap), new XElement(Soap + "Body", body));
-                    var bytes = Encoding.UTF8.GetBytes(envelope.ToString(SaveOptions.DisableFormatting));
-                    ctx.Response.ContentType = "text/xml; charset=utf-8";
-                    ctx.Response.OutputStream.Write(bytes, 0, bytes.Length);
-                }
-                catch (Exception ex)
-                {
-                    ctx.Response.StatusCode = 500;
-                    var bytes = Encoding.UTF8.GetBytes(ex.Message);
-                    ctx.Response.OutputStream.Write(bytes, 0, bytes.Length);
-                }
-                ctx.Response.Close();
+                XElement request;
+                using (var r = new StreamReader(ctx.Request.InputStream, Encoding.UTF8)) request = XElement.Parse(r.ReadToEnd());
+                var operation = request.Element(Soap + "Body").Elements().First();
+                var body = operation.Name.LocalName == "getIsirPub0012" ? Udalosti(operation) : Rizeni(operation);
+                var envelope = new XElement(Soap + "Envelope", new XAttribute(XNamespace.Xmlns + "soap", Soap), new XElement(Soap + "Body", body));
+                var bytes = Encoding.UTF8.GetBytes(envelope.ToString(SaveOptions.DisableFormatting));
+                ctx.Response.ContentType = "text/xml; charset=utf-8";
+                ctx.Response.OutputStream.Write(bytes, 0, bytes.Length);
             }
+            catch (Exception ex)
+            {
+                ctx.Response.StatusCode = 500;
+                var bytes = Encoding.UTF8.GetBytes(ex.Message);
+                ctx.Response.OutputStream.Write(bytes, 0, bytes.Length);
+            }
+            ctx.Response.Close();
         }
 
         private static string Hodnota(XElement e, string name) => ((string)e.Elements().FirstOrDefault(x => x.Name.LocalName == name) ?? "").Trim();
