@@ -5,7 +5,7 @@ using System.Threading;
 
 static class HttpStubServer
 {
-    /// <summary>Starts listening at the prefix; each request is answered on a background thread under a lock on the server.</summary>
+    /// <summary>Starts listening at the prefix; each request is answered on a background thread under a lock on the server, and its connection closed.</summary>
     public static HttpListener Listen(string prefix, object server, Action<HttpListenerContext> answer)
     {
         var listener = new HttpListener();
@@ -19,6 +19,8 @@ static class HttpStubServer
                 try { context = listener.GetContext(); }
                 catch (HttpListenerException) { break; }
                 catch (ObjectDisposedException) { break; }
+                // no connection outlives its request, so a client never reuses one from a stopped server
+                context.Response.KeepAlive = false;
                 lock (server) answer(context);
             }
         }) { IsBackground = true }.Start();
