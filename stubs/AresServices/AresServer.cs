@@ -30,20 +30,7 @@ namespace AresServices
         public static HttpListener Start(int port, string dataFile)
         {
             var subjects = XDocument.Load(dataFile).Root.Elements("Subjekt").ToList();
-            var listener = new HttpListener();
-            listener.Prefixes.Add("http://127.0.0.1:" + port + "/ares/");
-            listener.Start();
-            new Thread(() =>
-            {
-                while (listener.IsListening)
-                {
-                    HttpListenerContext context;
-                    try { context = listener.GetContext(); }
-                    catch (HttpListenerException) { break; }
-                    catch (ObjectDisposedException) { break; }
-                    Answer(context, subjects);
-                }
-            }) { IsBackground = true }.Start();
+            var listener = HttpStubServer.Listen("http://127.0.0.1:" + port + "/ares/", subjects, context => Answer(context, subjects));
             return listener;
         }
 
