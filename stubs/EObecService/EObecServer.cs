@@ -58,11 +58,31 @@ namespace EObecService
             Directory.CreateDirectory(dir);
             var key = Path.Combine(dir, port + ".pem");
             var pem = Path.Combine(dir, port + ".crt.pem");
-            Run("openssl", $"req -x509 -newkey rsa:2048 -nodes -keyout \"{key}\" -out \"{pem}\" -days 2 -subj \"/CN=127.0.0.1\"");
-            Run("openssl", $"rsa -in \"{key}\" -outform PVK -pvk-none -out \"{Path.Combine(dir, port + ".pvk")}\"");
+            var pvk = Path.Combine(dir, port + ".pvk");
+            do
+            {
+                Run("openssl", $"req -x509 -newkey rsa:2048 -nodes -keyout \"{key}\" -out \"{pem}\" -days 2 -subj \"/CN=127.0.0.1\"");
+                Run("openssl", $"rsa -in \"{key}\" -outform PVK -pvk-none -out \"{pvk}\"");
+            } while (!FullLengthKey(File.ReadAllBytes(pvk)));
             Run("openssl", $"x509 -in \"{pem}\" -outform DER -out \"{Path.Combine(dir, port + ".cer")}\"");
             File.Delete(key);
             File.Delete(pem);
+        }
+
+        /// <summary>
+        /// Whether every private part of the PVK's RSA key fills its field. Mono hands the fields, leading
+        /// zero bytes and all, to its TLS library, which refuses such a key: the server then drops each
+        /// handshake (a few keys in a hundred, mostly a private exponent a byte short).
+        /// </summary>
+        static bool FullLengthKey(byte[] pvk)
+        {
+            int half = BitConverter.ToInt32(pvk, 24 + 12) / 16, at = 24 + 20 + 2 * half;   // PVK header, blob header, modulus
+            foreach (var length in new[] { half, half, half, half, half, 2 * half })      // P, Q, DP, DQ, InverseQ, D (little-endian)
+            {
+                at += length;
+                if (pvk[at - 1] == 0) return false;
+            }
+            return true;
         }
 
         /// <summary>Starts answering at https://127.0.0.1:port/ for the given application code and service users.</summary>
