@@ -84,34 +84,12 @@ namespace AthenaService
                 catch (Exception ex) { fault = ex.Message; }
             }
 
-            using (var ms = new MemoryStream())
+            HttpStubServer.AnswerSoap(context, fault, w =>
             {
-                var w = XmlWriter.Create(ms, new XmlWriterSettings { Encoding = new System.Text.UTF8Encoding(false) });
-                w.WriteStartElement("s", "Envelope", SoapNs);
-                w.WriteStartElement("s", "Body", SoapNs);
-                if (fault != null)
-                {
-                    w.WriteStartElement("s", "Fault", SoapNs);
-                    w.WriteElementString("faultcode", "s:Client");
-                    w.WriteElementString("faultstring", fault);
-                    w.WriteEndElement();
-                    context.Response.StatusCode = 500;
-                }
-                else
-                {
-                    w.WriteStartElement(op.LocalName + "Response", Ns);
-                    new XmlSerializer(output.GetType(), new XmlRootAttribute(op.LocalName + "Result") { Namespace = Ns }).Serialize(w, output);
-                    w.WriteEndElement();
-                }
+                w.WriteStartElement(op.LocalName + "Response", Ns);
+                new XmlSerializer(output.GetType(), new XmlRootAttribute(op.LocalName + "Result") { Namespace = Ns }).Serialize(w, output);
                 w.WriteEndElement();
-                w.WriteEndElement();
-                w.Flush();
-                context.Response.ContentType = "text/xml; charset=utf-8";
-                context.Response.ContentLength64 = ms.Length;
-                ms.Position = 0;
-                ms.CopyTo(context.Response.OutputStream);
-            }
-            context.Response.Close();
+            });
         }
 
         static T Read<T>(XmlElement input) =>

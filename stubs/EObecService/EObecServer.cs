@@ -113,21 +113,8 @@ namespace EObecService
             // the answer's body element takes the namespace the request's had (Mono's WCF client writes
             // and reads it unqualified, the message contract names the service's)
             var rns = body.NamespaceURI == "" ? "" : rtype.GetCustomAttribute<XmlTypeAttribute>().Namespace;
-            using (var ms = new MemoryStream())
-            {
-                var w = XmlWriter.Create(ms, new XmlWriterSettings { Encoding = new System.Text.UTF8Encoding(false) });
-                w.WriteStartElement("s", "Envelope", SoapNs);
-                w.WriteStartElement("s", "Body", SoapNs);
-                new XmlSerializer(rtype, new XmlRootAttribute(rtype.Name) { Namespace = rns }).Serialize(w, output);
-                w.WriteEndElement();
-                w.WriteEndElement();
-                w.Flush();
-                context.Response.ContentType = "text/xml; charset=utf-8";
-                context.Response.ContentLength64 = ms.Length;
-                ms.Position = 0;
-                ms.CopyTo(context.Response.OutputStream);
-            }
-            context.Response.Close();
+            HttpStubServer.AnswerSoap(context, null, w =>
+                new XmlSerializer(rtype, new XmlRootAttribute(rtype.Name) { Namespace = rns }).Serialize(w, output));
         }
 
         string Check(object rq)

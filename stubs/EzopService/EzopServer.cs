@@ -44,60 +44,39 @@ namespace EzopService
             var op = (XmlElement)request.SelectSingleNode("/s:Envelope/s:Body/*", ns);
             string Arg(string name) => op.SelectSingleNode("e:" + name, ns)?.InnerText ?? "";
 
-            using (var ms = new MemoryStream())
+            string fault = op.LocalName != "Logon" && !sessions.Contains(Arg("session")) ? "Neplatná relace " + Arg("session") : null;
+            HttpStubServer.AnswerSoap(context, fault, w =>
             {
-                var w = XmlWriter.Create(ms, new XmlWriterSettings { Encoding = new UTF8Encoding(false) });
-                w.WriteStartElement("s", "Envelope", SoapNs);
-                w.WriteStartElement("s", "Body", SoapNs);
-                if (op.LocalName != "Logon" && !sessions.Contains(Arg("session")))
+                w.WriteStartElement(op.LocalName + "Response", Ns);
+                switch (op.LocalName)
                 {
-                    w.WriteStartElement("s", "Fault", SoapNs);
-                    w.WriteElementString("faultcode", "s:Client");
-                    w.WriteElementString("faultstring", "Neplatná relace " + Arg("session"));
-                    w.WriteEndElement();
-                    context.Response.StatusCode = 500;
-                }
-                else
-                {
-                    w.WriteStartElement(op.LocalName + "Response", Ns);
-                    switch (op.LocalName)
-                    {
-                        case "Logon":
-                            string why = !users.TryGetValue(Arg("login"), out var u) ? "Neznámý uživatel " + Arg("login")
-                                : u[0] != Arg("heslo") ? "Chybné heslo"
-                                : !string.Equals(u[1], Arg("agenda"), StringComparison.OrdinalIgnoreCase) ? "Uživatel nemá přístup k agendě " + Arg("agenda")
-                                : !string.Equals(u[2], Arg("utvar"), StringComparison.OrdinalIgnoreCase) ? "Uživatel nepatří do útvaru " + Arg("utvar") : null;
-                            var id = why == null ? Guid.NewGuid().ToString("N") : "";
-                            if (why == null) sessions.Add(id);
-                            w.WriteElementString("LogonResult", Ns, id);
-                            w.WriteElementString("popis", Ns, why ?? "");
-                            break;
-                        case "SezZpusobDoruceni":
-                            w.WriteStartElement("SezZpusobDoruceniResult", Ns);
-                            foreach (var z in Ways)
-                            {
-                                w.WriteStartElement("ZpusobDoruceni", Ns);
-                                w.WriteElementString("Kod", Ns, z[0]);
-                                w.WriteElementString("Nazev", Ns, z[1]);
-                                w.WriteEndElement();
-                            }
+                    case "Logon":
+                        string why = !users.TryGetValue(Arg("login"), out var u) ? "Neznámý uživatel " + Arg("login")
+                            : u[0] != Arg("heslo") ? "Chybné heslo"
+                            : !string.Equals(u[1], Arg("agenda"), StringComparison.OrdinalIgnoreCase) ? "Uživatel nemá přístup k agendě " + Arg("agenda")
+                            : !string.Equals(u[2], Arg("utvar"), StringComparison.OrdinalIgnoreCase) ? "Uživatel nepatří do útvaru " + Arg("utvar") : null;
+                        var id = why == null ? Guid.NewGuid().ToString("N") : "";
+                        if (why == null) sessions.Add(id);
+                        w.WriteElementString("LogonResult", Ns, id);
+                        w.WriteElementString("popis", Ns, why ?? "");
+                        break;
+                    case "SezZpusobDoruceni":
+                        w.WriteStartElement("SezZpusobDoruceniResult", Ns);
+                        foreach (var z in Ways)
+                        {
+                            w.WriteStartElement("ZpusobDoruceni", Ns);
+                            w.WriteElementString("Kod", Ns, z[0]);
+                            w.WriteElementString("Nazev", Ns, z[1]);
                             w.WriteEndElement();
-                            break;
-                        case "Logout":
-                            sessions.Remove(Arg("session"));
-                            break;
-                    }
-                    w.WriteEndElement();
+                        }
+                        w.WriteEndElement();
+                        break;
+                    case "Logout":
+                        sessions.Remove(Arg("session"));
+                        break;
                 }
                 w.WriteEndElement();
-                w.WriteEndElement();
-                w.Flush();
-                context.Response.ContentType = "text/xml; charset=utf-8";
-                context.Response.ContentLength64 = ms.Length;
-                ms.Position = 0;
-                ms.CopyTo(context.Response.OutputStream);
-            }
-            context.Response.Close();
+            });
         }
     }
 }

@@ -92,29 +92,7 @@ namespace GinisService
             }
             catch (Exception ex) { fault = ex.Message; }
 
-            using (var ms = new MemoryStream())
-            {
-                var w = XmlWriter.Create(ms, new XmlWriterSettings { Encoding = new UTF8Encoding(false) });
-                w.WriteStartElement("s", "Envelope", SoapNs);
-                w.WriteStartElement("s", "Body", SoapNs);
-                if (fault != null)
-                {
-                    w.WriteStartElement("s", "Fault", SoapNs);
-                    w.WriteElementString("faultcode", "s:Client");
-                    w.WriteElementString("faultstring", fault);
-                    w.WriteEndElement();
-                    context.Response.StatusCode = 500;
-                }
-                else new XmlSerializer(output.GetType()).Serialize(w, output);
-                w.WriteEndElement();
-                w.WriteEndElement();
-                w.Flush();
-                context.Response.ContentType = "text/xml; charset=utf-8";
-                context.Response.ContentLength64 = ms.Length;
-                ms.Position = 0;
-                ms.CopyTo(context.Response.OutputStream);
-            }
-            context.Response.Close();
+            HttpStubServer.AnswerSoap(context, fault, w => new XmlSerializer(output.GetType()).Serialize(w, output));
         }
 
         string Login(XmlNode token, XmlNamespaceManager ns)
