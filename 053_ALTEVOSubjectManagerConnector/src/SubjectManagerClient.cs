@@ -373,9 +373,9 @@ namespace ALTEVO.SubjectManager.Connector
             Logger.LogInformation($"Retrieving Currency from {CombineUri(resource)}");
             var request = (await AddAuthenticationAndHeaders(Client.GetAsync(resource), ct))
                           .WithArgument("accessLevel", accessLevel)
-                          .WithOptions(ignoreHttpErrors: false)
+                          .WithOptions(acceptNotFound)
                           .WithCancellationToken(ct);
-            var result = await request.As<CurrencyModel>();
+            var result = await GetSingleResultAsync<CurrencyModel>(request, acceptNotFound, ct);
             return result;
         }
 
@@ -411,9 +411,9 @@ namespace ALTEVO.SubjectManager.Connector
             Logger.LogInformation($"Retrieving Currency from {CombineUri(resource)}");
             var request = (await AddAuthenticationAndHeaders(Client.GetAsync(resource), ct))
                           .WithArgument("accessLevel", accessLevel)
-                          .WithOptions(ignoreHttpErrors: false)
+                          .WithOptions(acceptNotFound)
                           .WithCancellationToken(ct);
-            var result = await request.As<CurrencyModel>();
+            var result = await GetSingleResultAsync<CurrencyModel>(request, acceptNotFound, ct);
             return result;
         }
 

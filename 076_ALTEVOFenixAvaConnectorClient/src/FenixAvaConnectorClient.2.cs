@@ -197,14 +197,7 @@ public partial class FenixAvaConnectorClient
 
 		var request = (await AddAuthentication(Client.GetAsync(resource), ct)).WithCancellationToken(ct);
 
-		var response = await request.AsResponse();
-		if (!response.IsSuccessStatusCode)
-		{
-			string content = await response.AsString();
-			throw new ApiException(response, content);
-		}
-		// The response was already confirmed successful above. acceptNotFound is forwarded for
-		// GetSingleResultAsync to apply.
+		// The request is sent once, by the single-result helper, which honours acceptNotFound.
 		var result = await GetSingleResultAsync<FileModel>(request, acceptNotFound, ct);
 
 		return result;

@@ -1,7 +1,7 @@
 // Example host of the Content-Manager client (012 with 063's upload and 035's permissions): it
-// signs in at the token endpoint, makes a folder, uploads a file into it, downloads it, sets the
-// folder's permissions and cleans up. Base URL of the services: first argument, else the stand-in
-// (stubs/AltevoServices) is started here on 127.0.0.1.
+// signs in at the token endpoint, makes a folder, uploads a file into it, downloads it, lists the
+// folder's files, sets and checks the folder's permissions and cleans up. Base URL of the services:
+// first argument, else the stand-in (stubs/AltevoServices) is started here on 127.0.0.1.
 using System.Text;
 using ALTEVO.ContentManager.Connector;
 using ALTEVO.ContentManager.Connector.Options;
@@ -11,6 +11,7 @@ using ALTEVO.Core.ApiConnector.TokenProviders;
 using ALTEVO.Core.Identity.Authorization;
 using ALTEVO.Core.Identity.Options;
 using ALTEVO.Core.Multitenancy.Contracts;
+using ALTEVO.Core.Paging.Contracts.Filters;
 using ALTEVO.IdentityManager.Primitives.Authorization;
 using AltevoServices;
 using Microsoft.Extensions.Logging.Abstractions;
@@ -29,7 +30,9 @@ var file = await client.CreateFileAsync(DataAccessLevel.Write, new FileModelCrea
 Console.WriteLine($"file created from upload {upload.UploadId}: {file.Id}");
 var content = await client.FileDownloadAsync(DataAccessLevel.Write, file.Id);
 Console.WriteLine($"downloaded ({content.ContentType}): {await new StreamReader(await content.ReadContentAsStreamAsync()).ReadToEndAsync()}");
+Console.WriteLine($"files in the folder: {string.Join(", ", (await client.GetFilesAsync(DataAccessLevel.Write, new PagingFilter(), folder.Id)).Select(f => f.Id))}");
 await client.FolderPermissions.CreateDocumentPermissionsAsync(DataAccessLevel.Write, folder.Id,
     new DocumentPermissionModelSet { RoleCodesWithPermissions = { ["Accountant"] = new List<Permission> { Permission.Read } } });
 Console.WriteLine($"folder permission sets: {(await client.FolderPermissions.GetDocumentPermissionsAsync(DataAccessLevel.Write, folder.Id)).Count}");
+Console.WriteLine($"folder readable: {await client.FolderPermissions.CheckDocumentPermissionsAsync(DataAccessLevel.Write, folder.Id, Permission.Read)}");
 Console.WriteLine($"file deleted: {await client.DeleteFileAsync(DataAccessLevel.Write, file.Id)}, folder deleted: {await client.DeleteFolderAsync(DataAccessLevel.Write, folder.Id)}");

@@ -31,6 +31,7 @@ var person = await client.CreatePersonAsync(new PersonModelCreate { Code = "P-1"
 Console.WriteLine($"persons with that e-mail: {(await client.GetPersonsAsync(new PersonFilter { Email = "jana@alfa.example" })).Items.Count}");
 var czk = await client.Currencies.CreateNewAsync(DataAccessLevel.Default, new CurrencyModelCreate { Code = "CZK", Number = 203 });
 Console.WriteLine($"currency 203: {(await client.Currencies.GetByNumberAsync(DataAccessLevel.Default, 203)).Code}");
+Console.WriteLine($"currency XXX (null if not found): {(await client.Currencies.GetByCodeAsync(DataAccessLevel.Default, "XXX", acceptNotFound: true))?.Code ?? "null"}");
 var rel = await client.OrganizationRelationships.CreateOrganizationRelationshipAsync(DataAccessLevel.Default, new OrganizationRelationshipModelCreate { ParentOrganizationId = org.Id, ChildOrganizationId = "org-2", RelationTypeCode = "Supplier", ValidFrom = DateTime.Today });
 Console.WriteLine($"relationship: {rel.Id} {rel.RelationTypeCode}");
 Console.WriteLine($"person deleted: {await client.DeletePersonByIdAsync(person.Id)}, organization deleted: {await client.DeleteOrganizationByIdAsync(org.Id)}");

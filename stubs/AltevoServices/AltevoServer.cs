@@ -4,11 +4,15 @@
 // resource (the first path segment after api/vN, or a sub-collection "resource/{id}/things"), and
 // gives it back on the routes they call:
 //   POST/PUT/PATCH  store the JSON body (a new item gets an id; path values become its keys) or merge it
-//                   into the item the path names; a multipart upload keeps the file's bytes.
-//   GET             the item whose id, code, name, number or path key the path names; a list
-//                   {items,totalCount} of the items that refer to the path values or fit the query
-//                   (Offset/Limit page it; a single item answers as the item and as a one-item page);
-//                   "Is…/Check…/Authorize…" routes answer whether such items exist.
+//                   into the item the path names, field names matched ignoring case; a multipart
+//                   upload keeps the file's bytes. The Dispatches routes answer true.
+//   GET             the item whose id, code, name, number or path key the path names (a segment next
+//                   to a "by…/Of…" word is such a value, letters or not); a list {items,totalCount} of
+//                   the items that refer to the path values or fit the query (Offset/Limit page it; a
+//                   single item answers as the item and as a one-item page; an empty sub-collection
+//                   "resource/{value}/Things" lists the Things that refer to the value); numbers
+//                   compare by value. "Is…/Check…/Authorize…" routes answer whether such items
+//                   exist (a Check… with 404 when not).
 //                   A version check CheckXImport (If-None-Match) answers 304 when what ImportX stored
 //                   names that version.
 //   DELETE          removes the items the path or query names: 204, or 404 when there is none.
@@ -42,6 +46,7 @@ public sealed class AltevoServer : IAsyncDisposable
         { "id", "code", "number", "name", "userName", "clientId", "path", "externalId", "identifier", "token" };
     private static readonly Regex Word = new("^[A-Za-z][A-Za-z_-]*$");
     private static readonly Regex Version = new("^v[0-9]+$", RegexOptions.IgnoreCase);
+    private static readonly Regex Key = new("^([Bb]y|Of)[A-Z]");
 
     private readonly Dictionary<string, List<Item>> store = new(StringComparer.OrdinalIgnoreCase);
     private readonly WebApplication app;
@@ -138,24 +143,29 @@ public sealed class AltevoServer : IAsyncDisposable
             string coll = segs[0];
             var values = new List<string>();
             var words = new List<string>();
-            string lastValue = null;
+            string lastValue = null, parent = null, child = null;
             bool namesNext = false;
             for (int k = 1; k < segs.Count; k++)
             {
                 string s = segs[k];
                 bool known = Items(coll).Any(i => Refers(i, s));
-                bool word = Word.IsMatch(s) && !known && !namesNext;
+                // "byCode/XXX", "{code}/byCode", "OfFile/{id}": the segment names a value, whatever its letters
+                bool keyed = Key.IsMatch(segs[k - 1]) || (k + 2 == segs.Count && Key.IsMatch(segs[k + 1]));
+                bool word = Word.IsMatch(s) && !known && !namesNext && !keyed;
                 namesNext = false;
                 if (word)
                 {
                     // "resource/{value}/things" and "resource/{value}/Part/{name}/…" are sub-collections of that item
-                    bool part = k + 1 < segs.Count && Word.IsMatch(segs[k + 1]) && !Items(coll).Any(i => Refers(i, segs[k + 1]));
-                    if (lastValue != null && ((s.Length > 3 && s.EndsWith("s", StringComparison.OrdinalIgnoreCase)) || part))
+                    // ("…/Things/Verb" ends in a route word; "Address", "PublishEss" are no plurals)
+                    bool part = k + 1 < segs.Count && Word.IsMatch(segs[k + 1]) && !Items(coll).Any(i => Refers(i, segs[k + 1])) && !Key.IsMatch(s);
+                    bool plural = s.Length > 3 && s.EndsWith("s", StringComparison.OrdinalIgnoreCase) && !s.EndsWith("ss", StringComparison.OrdinalIgnoreCase);
+                    if (lastValue != null && (plural || part))
                     {
                         coll = $"{coll}/{lastValue}/{s}";
                         values.Remove(lastValue);
+                        (parent, child) = (lastValue, s);
                         lastValue = null;
-                        namesNext = part;
+                        namesNext = part && !plural;
                     }
                     else words.Add(s);
                 }
@@ -189,7 +199,14 @@ public sealed class AltevoServer : IAsyncDisposable
                     status = any ? 304 : 200;
                     goto Send;
                 }
-                if (!authorization) { reply = JsonValue.Create(any); goto Send; }
+                if (!authorization)
+                {
+                    // a check of the path's items ("Folders/{id}/DocumentPermissions/CheckPermission"): the query narrows as in a list
+                    any = items.Any(i => values.All(v => Refers(i, v)) && query.All(q => Fits(i, q.Key, q.Value)));
+                    status = any ? 200 : 404;
+                    reply = JsonValue.Create(any);
+                    goto Send;
+                }
                 status = any || !verb.StartsWith("Authorize", StringComparison.OrdinalIgnoreCase) ? 200 : 403;
                 reply = new JsonObject { ["accessGranted"] = any, ["reason"] = any ? "granted" : "no stored assignment names " + string.Join(", ", asked) };
                 goto Send;
@@ -211,7 +228,8 @@ public sealed class AltevoServer : IAsyncDisposable
                     status = 200; reply = Both(it);
                     goto Send;
                 }
-                var list = items.Where(i => values.All(v => Refers(i, v)) && query.All(q => Fits(i, q.Key, q.Value))).ToList();
+                var source = items.Count == 0 && parent != null ? Items(child).Where(i => Refers(i, parent)).ToList() : items;
+                var list = source.Where(i => values.All(v => Refers(i, v)) && query.All(q => Fits(i, q.Key, q.Value))).ToList();
                 if (values.Count > 0 && list.Count == 0 && !verb.StartsWith("Get", StringComparison.OrdinalIgnoreCase))
                 {
                     status = 404;
@@ -251,16 +269,19 @@ public sealed class AltevoServer : IAsyncDisposable
                 {
                     if (p.Key.Equals("id", StringComparison.OrdinalIgnoreCase) && Id(obj) == null && Id(target.Data) != null)
                         continue; // an update without an id keeps the item's id
-                    target.Data[p.Key] = p.Value?.DeepClone();
+                    target.Data[KeyOf(target.Data, p.Key)] = p.Value?.DeepClone();
                 }
             }
             else if (body != null)
                 target.Data["value"] = body.DeepClone();
-            // a new item gets a generated id, unless the request already names it by a number (a
-            // record number of the caller's own database in the path or query)
-            bool numbered = values.Concat(query.Values).Any(v => decimal.TryParse(v, System.Globalization.NumberStyles.Number, System.Globalization.CultureInfo.InvariantCulture, out _));
-            if (Id(target.Data) == null && !numbered)
-                target.Data[target.Data.Select(p => p.Key).FirstOrDefault(k => k.Equals("id", StringComparison.OrdinalIgnoreCase)) ?? "id"] = Guid.NewGuid().ToString();
+            // a new item gets a generated id; one the request names by a number (a record number of
+            // the caller's own database in the path or query, published into a data model) gets a
+            // data-service id {modelId, recordId}, the model's id made from the resource name
+            bool numbered = values.Concat(query.Values).Any(v => Number(v, out _));
+            if (Id(target.Data) == null)
+                target.Data[KeyOf(target.Data, "id")] = numbered
+                    ? new JsonObject { ["modelId"] = new Guid(System.Security.Cryptography.MD5.HashData(System.Text.Encoding.UTF8.GetBytes(segs[0].ToLowerInvariant()))).ToString(), ["recordId"] = Guid.NewGuid().ToString() }
+                    : Guid.NewGuid().ToString();
             if (content != null) { target.Content = content; target.ContentType = contentType; target.Uploaded = true; target.Data["uploadId"] = Id(target.Data); }
             else if (target.Content == null)
             {
@@ -268,7 +289,7 @@ public sealed class AltevoServer : IAsyncDisposable
                 var from = store.Values.SelectMany(l => l).FirstOrDefault(i => i.Content != null && Id(i.Data) is string uid && (target.Keys.Contains(uid) || target.Data.Any(p => p.Value is JsonValue && Same(p.Value, uid))));
                 if (from != null) { target.Content = from.Content; target.ContentType = from.ContentType; }
             }
-            reply = target.Data.DeepClone();
+            reply = segs[0].Equals("Dispatches", StringComparison.OrdinalIgnoreCase) ? JsonValue.Create(true) : target.Data.DeepClone();
         }
     Send:
         ctx.Response.StatusCode = status;
@@ -305,11 +326,17 @@ public sealed class AltevoServer : IAsyncDisposable
         return list;
     }
 
+    /// <summary>The object's own spelling of a field name (JSON binding matches names ignoring case), else the name.</summary>
+    private static string KeyOf(JsonObject o, string name) =>
+        o.Select(p => p.Key).FirstOrDefault(k => k.Equals(name, StringComparison.OrdinalIgnoreCase)) ?? name;
+
     private static string Id(JsonObject o)
     {
         foreach (var p in o.Where(x => x.Key.Equals("id", StringComparison.OrdinalIgnoreCase)))
         {
-            string s = p.Value is JsonValue v ? v.ToString() : null;
+            // a data-service id {modelId, recordId} is named by its record id
+            var n = p.Value is JsonObject c ? c[KeyOf(c, "recordId")] : p.Value;
+            string s = n is JsonValue v ? v.ToString() : null;
             if (!(string.IsNullOrEmpty(s) || s == Guid.Empty.ToString() || s == "0")) return s;
         }
         return null;
@@ -317,7 +344,7 @@ public sealed class AltevoServer : IAsyncDisposable
 
     /// <summary>The item is the one this value names: its id, code, name, number … or a path key it was stored under.</summary>
     private static bool Names(Item i, string v) =>
-        i.Keys.Contains(v) || i.Data.Any(p => IdentityNames.Contains(p.Key) && Same(p.Value, v));
+        i.Keys.Contains(v) || i.Data.Any(p => IdentityNames.Contains(p.Key) && Same(p.Value, v)) || string.Equals(Id(i.Data), v, StringComparison.OrdinalIgnoreCase);
 
     /// <summary>The item names or refers to this value anywhere in its top-level fields or nested objects.</summary>
     private static bool Refers(Item i, string v) =>
@@ -341,7 +368,11 @@ public sealed class AltevoServer : IAsyncDisposable
     };
 
     private static bool Same(JsonNode n, string v) =>
-        n is JsonValue && string.Equals(n.ToString(), v, StringComparison.OrdinalIgnoreCase);
+        n is JsonValue && (string.Equals(n.ToString(), v, StringComparison.OrdinalIgnoreCase)
+            || (n.GetValueKind() == JsonValueKind.Number && Number(n.ToString(), out var a) && Number(v, out var b) && a == b));
+
+    private static bool Number(string s, out decimal d) =>
+        decimal.TryParse(s, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, out d);
 
 
     private static Task Json(HttpContext ctx, int status, JsonNode node)

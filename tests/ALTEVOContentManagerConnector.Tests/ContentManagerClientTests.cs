@@ -59,6 +59,16 @@ public class ContentManagerClientTests : IAsyncLifetime
     }
 
     [Fact]
+    public async Task Files_of_a_folder_are_listed()
+    {
+        var folder = await client.CreateFolderAsync(DataAccessLevel.Write, new FolderModelCreate { Name = "Smlouvy" });
+        var upload = await client.FileUploadAsync(DataAccessLevel.Write, "a.txt", new MemoryStream(Encoding.UTF8.GetBytes("obsah")), "text/plain");
+        var file = await client.CreateFileAsync(DataAccessLevel.Write, new FileModelCreate { Name = "a.txt", FolderId = folder.Id }, upload.UploadId.ToString());
+        Assert.Equal(file.Id, Assert.Single(await client.GetFilesAsync(DataAccessLevel.Write, new PagingFilter(), folder.Id)).Id);
+        Assert.Empty(await client.GetFilesAsync(DataAccessLevel.Write, new PagingFilter(), Guid.NewGuid().ToString()));
+    }
+
+    [Fact]
     public async Task File_attribute_is_created_and_read_by_code()
     {
         IContentManagerClientFileAttributeEndpoint attributes = client;
@@ -75,11 +85,13 @@ public class ContentManagerClientTests : IAsyncLifetime
     }
 
     [Fact]
-    public async Task Folder_permissions_are_set_read_and_deleted()
+    public async Task Folder_permissions_are_set_read_checked_and_deleted()
     {
         var set = new DocumentPermissionModelSet { RoleCodesWithPermissions = { ["Accountant"] = new List<Permission> { Permission.Read } } };
         await client.FolderPermissions.CreateDocumentPermissionsAsync(DataAccessLevel.Write, "folder-1", set);
         Assert.NotEmpty(await client.FolderPermissions.GetDocumentPermissionsAsync(DataAccessLevel.Write, "folder-1"));
+        Assert.True(await client.FolderPermissions.CheckDocumentPermissionsAsync(DataAccessLevel.Write, "folder-1", Permission.Read));
         Assert.True(await client.FolderPermissions.DeleteDocumentPermissionsAsync(DataAccessLevel.Write, "folder-1"));
+        Assert.False(await client.FolderPermissions.CheckDocumentPermissionsAsync(DataAccessLevel.Write, "folder-1", Permission.Read));
     }
 }

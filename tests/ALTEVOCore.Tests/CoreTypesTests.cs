@@ -5,6 +5,7 @@ using ALTEVO.Core.HealthChecks.Helpers;
 using ALTEVO.Core.Localization;
 using ALTEVO.Core.Paging.Contracts;
 using ALTEVO.Core.Serialization;
+using ALTEVO.Core.Serialization.Configuration;
 using Microsoft.Extensions.DependencyInjection;
 using Microsoft.Extensions.Diagnostics.HealthChecks;
 using Microsoft.Extensions.Logging;
@@ -55,6 +56,15 @@ public class CoreTypesTests
         Assert.Equal("/a", Assert.IsType<NavigationOptionsModel>(items[0]).Url);
         Assert.Equal(3, Assert.IsType<WidgetOptionsModel>(items[1]).Size);
         Assert.Throws<JsonSerializationException>(() => JsonConvert.DeserializeObject<OptionsModel>("{\"$type\":\"Unknown\"}"));
+    }
+
+    [Fact]
+    public void NewtonsoftSettings_KeepDictionaryKeysAsGiven()
+    {
+        var settings = new JsonSerializationConfiguration().GetDefaultJsonSerializerSettings();
+        var json = JsonConvert.SerializeObject(new { RoleCodes = new Dictionary<string, int> { ["Editors"] = 2 } }, settings);
+
+        Assert.Equal("{\"roleCodes\":{\"Editors\":2}}", json);
     }
 
     public class ProbeOptions : IPlatformHealthCheckableOptions<ProbeCheck>

@@ -1,6 +1,7 @@
 using ALTEVO.Core.ApiConnector;
 using ALTEVO.Core.ApiConnector.TokenProviders;
 using ALTEVO.Core.Identity.Options;
+using ALTEVO.Core.Paging.Contracts.Filters;
 using ALTEVO.FenixAvaConnector.Client;
 using ALTEVO.FenixAvaConnector.Client.Options;
 using ALTEVO.FenixAvaConnector.Contracts.FenixModels;
@@ -42,5 +43,30 @@ public class FenixAvaConnectorClientTests : IAsyncLifetime
         Assert.NotNull(await client.PublishDocumentDataAsync(11, new FenixDocumentPublishRequestModel { FenixIco = FenixIco, withReferenceNumber = true }));
         Assert.True(await client.DeleteDocumentAsync(11, FenixIco));
         Assert.False(await client.DeleteDocumentAsync(12, FenixIco));
+    }
+
+    [Fact]
+    public async Task Published_document_is_read_by_its_record_id_and_listed_by_the_company()
+    {
+        var published = await client.PublishDocumentDataAsync(11, new FenixDocumentPublishRequestModel { FenixIco = FenixIco });
+        Assert.Equal(published.Id.RecordId, (await client.GetDocumentByIdAsync(published.Id.RecordId, null, FenixIco)).Id.RecordId);
+        Assert.Single(await client.GetDocumentsAsync(FenixIco, new PagingFilter()));
+        Assert.Empty(await client.GetDocumentsAsync(87654321m, new PagingFilter()));
+    }
+
+    [Fact]
+    public async Task Published_file_is_read_by_its_external_id_and_an_unknown_one_is_null()
+    {
+        var published = await client.PublishEssFileDataAsync(5, new FenixSouborPublishRequestModel { FenixIco = FenixIco });
+        Assert.Equal(published.Id.RecordId, (await client.GetFileByExternalIdAsync("5", FenixIco)).Id.RecordId);
+        Assert.Null(await client.GetFileByExternalIdAsync("nope", FenixIco, acceptNotFound: true));
+    }
+
+    [Fact]
+    public async Task Dispatch_is_created_for_a_published_document_and_published()
+    {
+        var document = await client.PublishDocumentDataAsync(11, new FenixDocumentPublishRequestModel { FenixIco = FenixIco });
+        Assert.True(await client.CreateDispatchAsync(document.Id.RecordId.ToString(), new FenixDispatchCreateRequestModel { FenixIco = FenixIco, IdEssZasilka = 4 }));
+        Assert.True(await client.PublishDispatchAsync(FenixIco, 11));
     }
 }

@@ -70,6 +70,13 @@ public class SubjectManagerClientTests : IAsyncLifetime
     }
 
     [Fact]
+    public async Task Unknown_currency_is_null_when_not_found_is_accepted()
+    {
+        Assert.Null(await client.Currencies.GetByCodeAsync(DataAccessLevel.Default, "XXX", acceptNotFound: true));
+        Assert.Null(await client.Currencies.GetByNumberAsync(DataAccessLevel.Default, 999, acceptNotFound: true));
+    }
+
+    [Fact]
     public async Task Exchange_rate_is_created_updated_and_deleted()
     {
         var rate = await client.CurrencyExchangeRates.CreateNewAsync(DataAccessLevel.Default, new CurrencyModelCreate { Code = "EUR", Number = 978 });

@@ -8,7 +8,8 @@ namespace ALTEVO.Core.Serialization.Configuration;
 
 /// <summary>
 /// The platform's JSON settings, for System.Text.Json and for Newtonsoft.Json alike:
-/// camelCase names, names read case-insensitively, enums as their names, nulls left out.
+/// camelCase names, names read case-insensitively, enums as their names, nulls left out;
+/// dictionary keys stay as given.
 /// </summary>
 public class JsonSerializationConfiguration
 {
@@ -26,7 +27,7 @@ public class JsonSerializationConfiguration
     {
         var settings = new JsonSerializerSettings
         {
-            ContractResolver = new CamelCasePropertyNamesContractResolver(),
+            ContractResolver = new DefaultContractResolver { NamingStrategy = new CamelCaseNamingStrategy(processDictionaryKeys: false, overrideSpecifiedNames: true) },
             NullValueHandling = NullValueHandling.Ignore
         };
         settings.Converters.Add(new StringEnumConverter());
