@@ -137,8 +137,7 @@ namespace Syvafen.Fenix.Charts
 
             // The primary Y array is inserted at index 0 so it pairs with series[0], and earlier
             // AddNextYDataToColumnChart arrays pair with series[1], series[2] and so on. The list
-            // is never cleared, so a second call on the same instance shifts the previous arrays
-            // along and leaks them into the next chart.
+            // is cleared once the chart is drawn.
             _dataYlist.Insert(0, dataY);
 
             try
@@ -218,6 +217,7 @@ namespace Syvafen.Fenix.Charts
                 {
                     chart1.SaveImage(OutputFile, ChartImageFormat.Jpeg);
                 }
+                _dataYlist.Clear();
             }
             catch (Exception ex)
             {

@@ -283,9 +283,10 @@ namespace Syvafen.Fenix.RtfGenerator {
 
             while (true) {
                 try {
-                    if (txtBl.Find(hledanyRetezec, RichTextBoxFinds.None) > -1) {
+                    zacatek = txtBl.Find(hledanyRetezec, RichTextBoxFinds.None);
+                    if (zacatek > -1) {
 
-                        zacatek = txtBl.SelectionStart;
+                        txtBl.Select(zacatek, hledanyRetezec.Length);
                         dlzkaVyrazu = txtBl.SelectionStart + txtBl.SelectionLength;
                         pocatekPrepinace = txtBl.Find(chrZacatekPodminky.ToString(), dlzkaVyrazu, RichTextBoxFinds.None); //index počátku přepínače
                         // Looks for the closing bracket followed by a separator, which marks the
@@ -423,12 +424,12 @@ namespace Syvafen.Fenix.RtfGenerator {
                 //číslování v bloku
                 while (true) {
                     iPozCR = myRTB.SelectionStart;
-                    var n = myRTB.Find(Constants.vbCr, iPozCR, RichTextBoxFinds.None); //index dalšího nálezu na konec bloku
+                    var n = myRTB.Find(Constants.vbLf, iPozCR, RichTextBoxFinds.None); //index dalšího nálezu na konec bloku
                     var n2 = myRTB.Find(chrOddelovac.ToString(), iPozCR, RichTextBoxFinds.None);
                     iPozKonceBloku = n2;
                     // Stops when the next separator comes before the next line break, which means
                     // the block end has been reached.
-                    if (n < n2) {
+                    if (n > -1 && n < n2) {
                         myRTB.Select(n + 1, 1);
                         if (myRTB.SelectedText != Constants.vbLf) {
                             myRTB.Select(n + 1, 2);

@@ -3,6 +3,7 @@
 using System;
 using System.Collections.Generic;
 using System.IO;
+using System.Text;
 using PdfSharp.Drawing;
 using PdfSharp.Pdf;
 using PdfSharp.Pdf.Advanced;
@@ -170,6 +171,16 @@ namespace DevExpress.Pdf
             {
                 Document.Inner.SetPdfA();
                 Document.Inner.Version = _compatibility == PdfCompatibility.PdfA1b ? 14 : 17;
+                var saved = new MemoryStream();
+                Document.Inner.Save(saved, false);
+                // PDFsharp's XMP always says PDF/A-1A; the part and conformance asked for are written
+                // over it in place (same length, so the cross-reference offsets stay right).
+                var latin1 = Encoding.GetEncoding(28591);
+                byte[] bytes = latin1.GetBytes(latin1.GetString(saved.ToArray())
+                    .Replace("<pdfaid:part>1<", "<pdfaid:part>" + (int)_compatibility + "<")
+                    .Replace("<pdfaid:conformance>A<", "<pdfaid:conformance>B<"));
+                stream.Write(bytes, 0, bytes.Length);
+                return;
             }
             Document.Inner.Save(stream, false);
         }

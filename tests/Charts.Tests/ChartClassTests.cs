@@ -44,6 +44,33 @@ public class ChartClassTests
     }
 
     [Fact]
+    public void ColumnChart_second_call_on_the_same_object_draws_its_own_data()
+    {
+        var chart = NewChart("charts-test-second.jpg");
+        int[] palette = { 0x0000FF, 0xFF0000 };   // COLORREF red, blue
+        chart.SetColorPalette(ref palette);
+        string[] x = { "2025" };
+        string[] series = { "Příjmy", "Výdaje" };
+        int[] y = { 10 }, y2 = { 10 }, y3 = { 2 };
+        chart.AddNextYDataToColumnChart(ref y2);
+        chart.ColumnChart(ref x, ref y, ref series);
+
+        chart.AddNextYDataToColumnChart(ref y3);
+        Assert.Equal("", chart.ColumnChart(ref x, ref y, ref series));
+
+        int red = 0, blue = 0;
+        using (var image = new Bitmap(chart.OutputFile))
+            for (int i = 0; i < image.Width; i++)
+                for (int j = 0; j < image.Height; j++)
+                {
+                    Color c = image.GetPixel(i, j);
+                    if (c.R > 200 && c.G < 60 && c.B < 60) red++;
+                    if (c.B > 200 && c.R < 60 && c.G < 60) blue++;
+                }
+        Assert.True(blue * 3 < red, "red " + red + ", blue " + blue);
+    }
+
+    [Fact]
     public void ColumnChart_reports_series_without_data_as_message()
     {
         var chart = NewChart("charts-test-missing.jpg");

@@ -100,6 +100,16 @@ public class PdfTests : IDisposable
     }
 
     [Fact]
+    public void ConvertPdfToPdfADeclaresTheLevelAskedFor()
+    {
+        string outPdf = Path.Combine(dir, "a3.pdf");
+        Assert.Equal(EnStatus.OK, pdf.ConvertPdfToPdfA(MakePdf("a.pdf"), outPdf, Compatibility.PdfA3b).Status);
+        string text = System.Text.Encoding.GetEncoding(28591).GetString(File.ReadAllBytes(outPdf));
+        Assert.Contains("<pdfaid:part>3</pdfaid:part>", text);
+        Assert.Contains("<pdfaid:conformance>B</pdfaid:conformance>", text);
+    }
+
+    [Fact]
     public void ConvertPdfToPdfARefusesPlainCompatibility()
     {
         Assert.Equal(EnStatus.Error, pdf.ConvertPdfToPdfA(MakePdf("a.pdf"), Path.Combine(dir, "x.pdf"), Compatibility.Pdf).Status);
