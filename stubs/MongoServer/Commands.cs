@@ -187,7 +187,7 @@ public partial class InMemoryMongoServer
             case "aggregate":
             {
                 var c = Coll(db, cmd[0].IsString ? cmd[0].AsString : "", false);
-                var docs = Aggregate(c?.Docs.Select(d => d.DeepClone().AsBsonDocument) ?? Enumerable.Empty<BsonDocument>(), cmd["pipeline"].AsBsonArray);
+                var docs = Aggregate(db, c?.Docs.Select(d => d.DeepClone().AsBsonDocument) ?? Enumerable.Empty<BsonDocument>(), cmd["pipeline"].AsBsonArray);
                 return CursorReply($"{db}.{cmd[0]}", docs.ToList(), cmd.GetValue("cursor", new BsonDocument()).AsBsonDocument, "firstBatch");
             }
             default:

@@ -1,5 +1,5 @@
 // Part of the MongoDB stand-in: query filters, update operators, projections and the
-// aggregation stages the driver's LINQ and count calls send.
+// aggregation stages the driver's LINQ and count calls and 060's lookup joins send.
 using System.Text.RegularExpressions;
 using MongoDB.Bson;
 
@@ -80,16 +80,16 @@ public partial class InMemoryMongoServer
 
     // ---------- filters ----------
 
-    private static bool Matches(BsonDocument doc, BsonDocument filter)
+    private static bool Matches(BsonDocument doc, BsonDocument filter, Dictionary<string, BsonValue> vars = null)
     {
         foreach (var e in filter)
         {
             var ok = e.Name switch
             {
-                "$and" => e.Value.AsBsonArray.All(f => Matches(doc, f.AsBsonDocument)),
-                "$or" => e.Value.AsBsonArray.Any(f => Matches(doc, f.AsBsonDocument)),
-                "$nor" => !e.Value.AsBsonArray.Any(f => Matches(doc, f.AsBsonDocument)),
-                "$expr" => Truthy(Eval(doc, e.Value)),
+                "$and" => e.Value.AsBsonArray.All(f => Matches(doc, f.AsBsonDocument, vars)),
+                "$or" => e.Value.AsBsonArray.Any(f => Matches(doc, f.AsBsonDocument, vars)),
+                "$nor" => !e.Value.AsBsonArray.Any(f => Matches(doc, f.AsBsonDocument, vars)),
+                "$expr" => Truthy(Eval(doc, e.Value, vars)),
                 "$comment" => true,
                 _ => MatchField(doc, e.Name, e.Value)
             };
@@ -169,7 +169,9 @@ public partial class InMemoryMongoServer
             var op = d.GetElement(0).Name;
             var raw = d[0];
             if (op == "$literal") return raw;
-            if (op == "$map") return new BsonArray(Eval(doc, raw["input"], vars).AsBsonArray.Select(x => Eval(doc, raw["in"], new Dictionary<string, BsonValue>(vars ?? new()) { [raw.AsBsonDocument.GetValue("as", "this").AsString] = x })));
+            Dictionary<string, BsonValue> With(BsonValue x) => new(vars ?? new()) { [raw.AsBsonDocument.GetValue("as", "this").AsString] = x };
+            if (op == "$map") return new BsonArray(Eval(doc, raw["input"], vars).AsBsonArray.Select(x => Eval(doc, raw["in"], With(x))));
+            if (op == "$filter") return new BsonArray(Eval(doc, raw["input"], vars).AsBsonArray.Where(x => Truthy(Eval(doc, raw["cond"], With(x)))));
             var args = raw is BsonArray a ? a.Select(x => Eval(doc, x, vars)).ToList() : new List<BsonValue> { Eval(doc, raw, vars) };
             switch (op)
             {
@@ -188,6 +190,7 @@ public partial class InMemoryMongoServer
                 case "$ifNull": return args.FirstOrDefault(x => !x.IsBsonNull) ?? BsonNull.Value;
                 case "$size": return args[0].AsBsonArray.Count;
                 case "$anyElementTrue": return args[0].AsBsonArray.Any(Truthy);
+                case "$cond": { var c = args[0] is BsonDocument cd ? new List<BsonValue> { cd["if"], cd["then"], cd["else"] } : args; return Truthy(c[0]) ? c[1] : c[2]; }
                 case "$arrayElemAt": return args[0].AsBsonArray.ElementAtOrDefault(args[1].ToInt32() < 0 ? args[0].AsBsonArray.Count + args[1].ToInt32() : args[1].ToInt32()) ?? BsonNull.Value;
                 case "$concat": return string.Concat(args.Select(x => x.AsString));
                 default: throw new NotSupportedException($"expression {op}");
@@ -276,7 +279,7 @@ public partial class InMemoryMongoServer
 
     // ---------- aggregation ----------
 
-    private static IEnumerable<BsonDocument> Aggregate(IEnumerable<BsonDocument> docs, BsonArray pipeline)
+    private IEnumerable<BsonDocument> Aggregate(string db, IEnumerable<BsonDocument> docs, BsonArray pipeline, Dictionary<string, BsonValue> vars = null)
     {
         foreach (BsonDocument stage in pipeline)
         {
@@ -284,7 +287,7 @@ public partial class InMemoryMongoServer
             var arg = stage[0];
             switch (name)
             {
-                case "$match": docs = docs.Where(d => Matches(d, arg.AsBsonDocument)).ToList(); break;
+                case "$match": docs = docs.Where(d => Matches(d, arg.AsBsonDocument, vars)).ToList(); break;
                 case "$sort": docs = Sort(docs, arg.AsBsonDocument); break;
                 case "$skip": docs = docs.Skip(arg.ToInt32()).ToList(); break;
                 case "$limit": docs = docs.Take(arg.ToInt32()).ToList(); break;
@@ -310,10 +313,21 @@ public partial class InMemoryMongoServer
                     break;
                 }
                 case "$group": docs = Group(docs, arg.AsBsonDocument); break;
+                case "$lookup": docs = docs.Select(d => Lookup(db, d, arg.AsBsonDocument)).ToList(); break;
                 default: throw new NotSupportedException($"aggregation stage {name}");
             }
         }
         return docs;
+    }
+
+    /// <summary>$lookup with let and pipeline: the other collection's documents the pipeline keeps, as an array.</summary>
+    private BsonDocument Lookup(string db, BsonDocument doc, BsonDocument spec)
+    {
+        var vars = spec.GetValue("let", new BsonDocument()).AsBsonDocument.ToDictionary(e => e.Name, e => Eval(doc, e.Value));
+        var from = Coll(db, spec["from"].AsString, false)?.Docs.Select(d => d.DeepClone().AsBsonDocument) ?? Enumerable.Empty<BsonDocument>();
+        var c = doc.DeepClone().AsBsonDocument;
+        SetPath(c, spec["as"].AsString, new BsonArray(Aggregate(db, from, spec["pipeline"].AsBsonArray, vars)));
+        return c;
     }
 
     private static List<BsonDocument> Group(IEnumerable<BsonDocument> docs, BsonDocument spec)

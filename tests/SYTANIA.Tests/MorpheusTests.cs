@@ -1,12 +1,18 @@
 using ALTEVO.Core.Identity;
 using ALTEVO.Core.Localization;
+using ALTEVO.Core.Persistence.MongoDb;
 using ALTEVO.Core.Paging.Contracts.Filters;
 using ALTEVO.DataService.Contracts.Primitives;
 using ALTEVO.DataService.Events;
 using Microsoft.Extensions.DependencyInjection;
+using MongoDB.Bson.Serialization.Attributes;
+using MongoDB.Driver;
 using MorpheusExample;
 using SYTANIA.NEO.CL.Morpheus.Core.Entities;
+using SYTANIA.NEO.CL.Morpheus.Core.Extensions;
 using SYTANIA.NEO.CL.Morpheus.Core.Facades;
+using SYTANIA.NEO.CL.Morpheus.Core.Models;
+using SYTANIA.NEO.CL.Morpheus.Core.MongoDb.Models;
 using SYTANIA.NEO.CL.Morpheus.Core.Repositories;
 using SYTANIA.NEO.CL.Morpheus.Integration.DataServiceDataModels.DocumentManagementSystem;
 using SYTANIA.NEO.CL.Morpheus.Integration.DataServiceIntegrations.Clients;
@@ -26,6 +32,19 @@ public sealed class HostFixture : IAsyncLifetime
     public MorpheusHost Host { get; private set; }
     public async Task InitializeAsync() => Host = await MorpheusHost.StartAsync();
     public async Task DisposeAsync() => await Host.DisposeAsync();
+}
+
+/// <summary>A host's document holding two code-list values, and its summary with the joined lookups.</summary>
+public record Folder(string Id, EmbeddedLookupEntity State, EmbeddedLookupEntity Kind);
+
+[BsonIgnoreExtraElements]
+public class FolderSummary : IDataWithLookupModel
+{
+    public LookupEntityLookupModel[] Matched { get; set; }
+    public string StateCode { get; set; }
+    public string StateName { get; set; }
+    public string KindName { get; set; }
+    public LookupEntityLookupModel[] States { get; set; }
 }
 
 [CollectionDefinition("morpheus")]
@@ -169,5 +188,40 @@ public class MorpheusTests(HostFixture fixture)
 
         await Assert.ThrowsAsync<InvalidOperationException>(() => Host.AsOwnerAsync(sp => sp.GetRequiredService<IIntegrationQueueFacade>().SkipIntegrationProcessQueueByIdAsync(MorpheusHost.TenantId, okId)));
         Assert.True(await Host.AsOwnerAsync(sp => sp.GetRequiredService<IIntegrationQueueFacade>().SkipIntegrationProcessQueueByIdAsync(MorpheusHost.TenantId, badId)));
+    }
+
+    /// <summary>Seeds lookups of two new types and a folder with one of each, joins them in Czech, applies the stages.</summary>
+    private Task<FolderSummary> JoinFolderAsync(int state, int kind, Func<IAggregateFluent<FolderSummary>, IAggregateFluent<FolderSummary>> stages) => Host.AsOwnerAsync(async sp =>
+    {
+        var user = sp.GetRequiredService<IRuntimeContext>().Security.User;
+        var repository = sp.GetRequiredService<ILookupEntityRepository>();
+        await repository.AddAsync(new LookupEntity(Guid.NewGuid().ToString(), user, "OPEN", state) { Order = 1, Name = new LocalizedValue<string>(("en-US", "Open"), ("cs-CZ", "Otevřeno")) });
+        await repository.AddAsync(new LookupEntity(Guid.NewGuid().ToString(), user, "CLOSED", state) { Order = 2, Name = new LocalizedValue<string>(("cs-CZ", "Uzavřeno")) });
+        await repository.AddAsync(new LookupEntity(Guid.NewGuid().ToString(), user, "OPEN", kind) { Order = 1, Name = new LocalizedValue<string>(("en-US", "Open shelf")) });
+        var db = sp.GetRequiredService<IDbContext>();
+        var folder = new Folder(Guid.NewGuid().ToString(), new EmbeddedLookupEntity("OPEN", 1), new EmbeddedLookupEntity("OPEN", 1));
+        await db.GetCollection<Folder>().InsertOneAsync(folder);
+        var relations = new[]
+        {
+            new LookupEntityRelationModel { DomainProperyFullName = "State", SummaryModelPropertyName = "State", LookupEnum = state },
+            new LookupEntityRelationModel { DomainProperyFullName = "Kind", SummaryModelPropertyName = "Kind", LookupEnum = kind },
+        };
+        var joined = db.GetCollection<Folder>().Aggregate().Match(f => f.Id == folder.Id).LookupEntities(db.GetCollection<LookupEntity>(), relations, "cs-CZ").As<FolderSummary>();
+        return await stages(joined).SingleAsync();
+    });
+
+    [Fact]
+    public async Task Lookup_entities_join_each_code_of_its_type_in_the_language_or_in_english()
+    {
+        var folder = await JoinFolderAsync(81, 82, s => s);
+        Assert.Equal(new[] { "81 OPEN Otevřeno", "82 OPEN Open shelf" }, folder.Matched.Select(m => $"{m.Type} {m.Code} {m.Name}").OrderBy(m => m));
+    }
+
+    [Fact]
+    public async Task Lookup_stages_take_the_joined_entity_of_their_type()
+    {
+        var folder = await JoinFolderAsync(83, 84, s => s.AppendLookupStage("State", 83).AppendLookupSpecificAttributeStage("KindName", "Name", 84).AppendLookupManyStage("States", 83));
+        Assert.Equal(("OPEN", "Otevřeno", "Open shelf"), (folder.StateCode, folder.StateName, folder.KindName));
+        Assert.Equal("OPEN Otevřeno 1", $"{Assert.Single(folder.States).Code} {folder.States[0].Name} {folder.States[0].Order}");
     }
 }

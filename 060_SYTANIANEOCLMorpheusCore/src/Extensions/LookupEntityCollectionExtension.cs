@@ -137,7 +137,7 @@ public static class LookupEntityCollectionExtension
         foreach (var lookupEntityRelation in lookupEntityRelations)
         {
             pipelineSubMatch += $"{lookupEntityRelation.SummaryModelPropertyName.ToLower()}: '${lookupEntityRelation.DomainProperyFullName}.Code', ";
-            expr += $" {{ $and: [ {{ $eq: [ '$Code',  '$$" + $"{lookupEntityRelation.SummaryModelPropertyName.ToLower()}" + $"' ] }},  {{ $eq: [ '$Type', {(int)lookupEntityRelation.LookupEnum}" + " ] }}] }, ";
+            expr += $" {{ $and: [ {{ $eq: [ '$Code',  '$$" + $"{lookupEntityRelation.SummaryModelPropertyName.ToLower()}" + $"' ] }},  {{ $eq: [ '$Type', {(int)lookupEntityRelation.LookupEnum}" + " ] }] }, ";
         }
 
         pipelineSubMatch += " }";
