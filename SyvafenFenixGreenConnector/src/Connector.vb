@@ -52,13 +52,12 @@ Public Class Connector
 #Region "Synchronizace"
 
     ''' <summary>
-    ''' Vzájemná synchronizace: nepřenesené subjekty do Green, organizace založené v Green do Fenix
-    ''' (podle IČO k existujícímu subjektu, jinak nový), úhrady předpisů z Green do pohledávek Fenix.
+    ''' Vzájemná synchronizace: organizace založené v Green do Fenix (podle IČO k existujícímu subjektu,
+    ''' jinak nový), pak nepřenesené subjekty do Green, úhrady předpisů z Green do pohledávek Fenix.
     ''' </summary>
     Public Sub Synchronize(ByVal frm As frmProgress)
         Over()
         Zapis("Synchronizace ekonomických subjektů a organizací - začátek")
-        PrenesEksuby("cislo_org_heg IS NULL", frm)
         For Each org As XElement In _HegConnection.Volej("Organizace").Elements("Zaznam")
             Dim c As Integer = Cislo(org)
             If CInt(Skalar("SELECT COUNT(*) FROM eksub WHERE cislo_org_heg = ?", c)) > 0 Then Continue For
@@ -71,6 +70,7 @@ Public Class Connector
                    id, If(Pole(org, "ICO") = "", CObj(DBNull.Value), CDec(Pole(org, "ICO"))), Pole(org, "Nazev"), Pole(org, "Ulice"), Pole(org, "Obec"), Pole(org, "PSC"), c)
             Zapis("Organizace " & c & " " & Pole(org, "Nazev") & " založena ve Fenix jako ekonomický subjekt " & id)
         Next
+        PrenesEksuby("cislo_org_heg IS NULL", frm)
         Dim n As Integer = 0
         For Each p As XElement In _HegConnection.Volej("Predpis").Elements("Zaznam")
             If Pole(p, "Uhrazeno") = "" Then Continue For

@@ -31,7 +31,6 @@ Public Class HegConnection
         SauUzivNastaveni.SetGlobal(conStrFx, KEY_LOGIN, Login)
         SauUzivNastaveni.SetGlobal(conStrFx, KEY_PWD, Password)
         SauUzivNastaveni.SetGlobal(conStrFx, KEY_DB_PROFIL, DbProfil)
-        SauUzivNastaveni.SetGlobal(conStrFx, Connector.KEY_USE_HEG, If(UseGreen, "1", "0"))
     End Sub
 
     ''' <summary>

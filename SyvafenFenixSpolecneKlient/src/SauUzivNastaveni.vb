@@ -4,6 +4,7 @@
 Public NotInheritable Class SauUzivNastaveni
 
     Public Shared Function GetForUser(ByVal connStr As String, ByVal klic As String, ByVal idUziv As Integer, Optional ByVal defValue As String = "") As String
+        If String.IsNullOrEmpty(connStr) Then Return defValue
         Using cn As New OleDbConnection(connStr)
             cn.Open()
             Using cmd As New OleDbCommand("SELECT hodnota FROM sau_uziv_nast WHERE id_uziv = ? AND nazev_polozky = ?", cn)
@@ -17,6 +18,7 @@ Public NotInheritable Class SauUzivNastaveni
     End Function
 
     Public Shared Sub SetForUser(ByVal connStr As String, ByVal klic As String, ByVal idUziv As Integer, ByVal hodnota As String)
+        If String.IsNullOrEmpty(connStr) Then Return
         Using cn As New OleDbConnection(connStr)
             cn.Open()
             Using cmd As New OleDbCommand("UPDATE sau_uziv_nast SET hodnota = ? WHERE id_uziv = ? AND nazev_polozky = ?", cn)

@@ -8,12 +8,13 @@
 //   StavDokladu        EID -> Stav, DatumUhrady
 //   OdeslatKeSchvaleni EID -> Stav "Ve schvalování" (only from "Založen")
 //   NastavDatumUhrady  EID, DatumUhrady;  SmazDatumUhrady EID;  PridatPrilohu EID, Nazev, Obsah (same name replaces)
-// Run alone: CroseusService.exe port login password  (ends on Enter)
+// Run alone: CroseusService.exe port login password  (runs until stopped)
 using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.Net;
 using System.Text;
+using System.Threading;
 using System.Xml.Linq;
 
 namespace CroseusService
@@ -105,10 +106,9 @@ namespace CroseusService
 
         static void Main(string[] args)
         {
-            var server = Start(int.Parse(args[0]), args[1], args[2]);
-            Console.WriteLine("Croseus stand-in on http://127.0.0.1:" + args[0] + "/ (Enter ends)");
-            Console.ReadLine();
-            server.Stop();
+            Start(int.Parse(args[0]), args[1], args[2]);
+            Console.WriteLine("Croseus stand-in on http://127.0.0.1:" + args[0] + "/");
+            Thread.Sleep(Timeout.Infinite);
         }
     }
 }

@@ -6,12 +6,13 @@
 //   POST /{profile}/{agenda}  <Zaznam [Cislo="n"]>...</Zaznam>  -> the stored record; with a known Cislo the
 //        fields sent replace those stored (the rest stay), otherwise a new record gets the next number.
 // Wrong user or password: 401; unknown profile: 404.
-// Run alone: GreenServer.exe port login password profile  (ends on Enter)
+// Run alone: GreenServer.exe port login password profile  (runs until stopped)
 using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.Net;
 using System.Text;
+using System.Threading;
 using System.Xml.Linq;
 
 namespace GreenServer
@@ -79,10 +80,9 @@ namespace GreenServer
 
         static void Main(string[] args)
         {
-            var server = Start(int.Parse(args[0]), args[1], args[2], args[3]);
-            Console.WriteLine("Green stand-in on http://127.0.0.1:" + args[0] + "/" + args[3] + "/ (Enter ends)");
-            Console.ReadLine();
-            server.Stop();
+            Start(int.Parse(args[0]), args[1], args[2], args[3]);
+            Console.WriteLine("Green stand-in on http://127.0.0.1:" + args[0] + "/" + args[3] + "/");
+            Thread.Sleep(Timeout.Infinite);
         }
     }
 }

@@ -47,8 +47,10 @@ Public Class GreenSynchroTests
     End Sub
 
     Private Sub Nastav(server As String, login As String, heslo As String, useGreen As String)
-        Dim hc As New HegConnection With {.AppServer = server, .Login = login, .Password = heslo, .DbProfil = "OBEC", .UseGreen = useGreen = "1"}
+        Dim hc As New HegConnection With {.AppServer = server, .Login = login, .Password = heslo, .DbProfil = "OBEC"}
         hc.SaveSettings(ConStr)
+        ' the flag is stored by the settings dialog itself, not by the Green connection
+        SauUzivNastaveni.SetGlobal(ConStr, Connector.KEY_USE_HEG, useGreen)
     End Sub
 
     Private Function Con() As Connector
@@ -65,6 +67,16 @@ Public Class GreenSynchroTests
             e.Add(New XElement(pole(i), pole(i + 1)))
         Next
         Return e
+    End Function
+
+    ''' <summary>Opens the settings dialog and does there what the user does; returns the texts of the message boxes.</summary>
+    Private Shared Function Nastaveni(uzivatel As Action(Of Form)) As List(Of String)
+        Return Okna(Sub() Call New frmFxSettings().ShowDialog(),
+                    Function(f)
+                        ' done after the timer's turn, so that the message boxes the clicks show are answered
+                        f.BeginInvoke(Sub() uzivatel(f))
+                        Return True
+                    End Function)
     End Function
 
     Private Shared Function Zapsano(text As String) As Boolean
@@ -105,6 +117,15 @@ Public Class GreenSynchroTests
         Dim id = Prikaz("SELECT id_platba FROM oc_platba WHERE cislo_predpisu_heg = ?", CInt(p.Attribute("Cislo")))
         Assert.Equal(350D, CDec(Prikaz("SELECT castka FROM oc_platba WHERE id_platba = ?", id)))
         Assert.Equal(id.ToString(), Zaznamy("Predpis").Single().Element("VS").Value)
+    End Sub
+
+    <Fact>
+    Public Sub Synchronize_links_a_subject_to_the_Green_organisation_of_its_ICO()
+        Dim org = Green.Enter("Organizace", Z("ICO", "12345678", "Nazev", "Alfa"))
+        Con().Synchronize(Nothing)
+        Assert.Equal(2, Zaznamy("Organizace").Count)
+        Assert.Equal(2, CInt(Prikaz("SELECT COUNT(*) FROM eksub")))
+        Assert.Equal(org.Attribute("Cislo").Value, Prikaz("SELECT cislo_org_heg FROM eksub WHERE id_eksub = 1").ToString())
     End Sub
 
     <Fact>
@@ -180,22 +201,45 @@ Public Class GreenSynchroTests
     <Fact>
     Public Sub Settings_dialog_stores_both_connections()
         ' the Green fields are stored by the Green connection test (OK stores the Fenix side)
-        Dim zpravy = Okna(Sub() Call New frmFxSettings().ShowDialog(),
-             Function(f)
-                 Pole(Of TextBox)(f, "txtAppServer").Text = Adresa.TrimEnd("/"c)
-                 Pole(Of TextBox)(f, "txtPasswordHeg").Text = "spatne"
-                 ' clicked after the timer's turn, so that the message box the test shows is answered
-                 f.BeginInvoke(Sub()
+        Dim zpravy = Nastaveni(Sub(f)
+                                   Pole(Of TextBox)(f, "txtAppServer").Text = Adresa.TrimEnd("/"c)
+                                   Pole(Of TextBox)(f, "txtPasswordHeg").Text = "spatne"
                                    Pole(Of Button)(f, "btnTestSpojeniHeg").PerformClick()
                                    Pole(Of Button)(f, "btnOk").PerformClick()
                                End Sub)
-                 Return True
-             End Function)
         Dim hc As New HegConnection()
         hc.LoadSavedSettings(ConStr)
         Assert.Equal({Adresa.TrimEnd("/"c), "green", "spatne"}, {hc.AppServer, hc.Login, hc.Password})
         Assert.Contains("Připojení k Helios Green NENÍ nastaveno správně", zpravy.Single())
         Assert.NotEqual("fenix", Registr.CtiSpolReg(Connector.KEY_FX_PWD, "", Connector.SUB_KEY))
+    End Sub
+
+    <Fact>
+    Public Sub Settings_dialog_Fenix_test_with_a_wrong_password_says_so()
+        Dim chyba = ""
+        Dim zpravy = Nastaveni(Sub(f)
+                                   Try
+                                       Pole(Of TextBox)(f, "txtPwdFx").Text = "spatne"
+                                       Pole(Of Button)(f, "btnTestSpojeniFx").PerformClick()
+                                       Pole(Of TextBox)(f, "txtPwdFx").Text = "fenix"
+                                       Pole(Of Button)(f, "btnTestSpojeniFx").PerformClick()
+                                   Catch ex As Exception
+                                       chyba = ex.Message
+                                   End Try
+                                   f.Close()
+                               End Sub)
+        Assert.Equal("", chyba)
+        Assert.Equal({"Připojení k Helios Fenix NENÍ nastaveno správně", "Připojení k Helios Fenix je nastaveno správně"}, zpravy.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Settings_dialog_Green_test_and_Storno_keep_Green_in_use()
+        Dim zpravy = Nastaveni(Sub(f)
+                                   Pole(Of Button)(f, "btnTestSpojeniHeg").PerformClick()
+                                   Pole(Of Button)(f, "btnStorno").PerformClick()
+                               End Sub)
+        Assert.Equal("Připojení k Helios Fenix i k Helios Green je nastaveno správně", zpravy.Single())
+        Assert.True(Con().Initialized)
     End Sub
 
     <Fact>
