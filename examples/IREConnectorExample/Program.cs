@@ -9,7 +9,9 @@ using Syvafen.Fenix.IRE.Connector;
 // its user ire_admin has a notification subscriber; the host creates the COM class by its ProgId, initialises
 // it with its connection, checks the subject and the debtor in the insolvency register (the ISIR stand-in,
 // started here on 127.0.0.1:8741 as the database setting IRE_UrlWsIsir says), puts the debtor on its user's
-// watch list and takes it off again, then opens each dialog the host offers (closed again after a second).
+// watch list and takes it off again, then opens each dialog the host offers (closed again after a second). In the
+// details of subjects 4291, 4293 and 4294 its user presses the VAT-payer check (the VAT-payer register's stand-in,
+// started here on 127.0.0.1:8742 as the program's .config says) and the answer is printed.
 // Needs the database of db/start.sh and a display (xvfb-run).
 static class Program
 {
@@ -40,12 +42,40 @@ static class Program
         timer.Dispose();
     }
 
+    // the host's user opens the subject's detail and presses its VAT-payer check; the check's answer is printed
+    static void VatCheck(Connector._Connector connector, int ekSub)
+    {
+        Form detail = null;
+        var timer = new Timer { Interval = 1000 };
+        timer.Tick += (s, e) =>
+        {
+            var okno = Application.OpenForms.Cast<Form>().LastOrDefault(f => f.Modal);
+            if (okno == null) return;
+            if (detail == null)
+            {
+                detail = okno;
+                okno.BeginInvoke(new Action(((Button)okno.Controls.Find("btnOveritCrpDph", true)[0]).PerformClick));
+                return;
+            }
+            string Pole(string nazev) => okno.Controls.Find(nazev, true)[0].Text;
+            if (okno != detail)
+                Console.WriteLine("VAT-payer check of " + detail.Text + ": dialog \"" + okno.Text + "\": DIČ " + Pole("txtDic") + ", " + Pole("txtStav") + ", FÚ " + Pole("txtCisloFU") +
+                    ", unreliable since " + Pole("txtDatumZver") + ", accounts " + string.Join(" ", ((DataGridView)okno.Controls.Find("dgvUctyPlatce", true)[0]).Rows.Cast<DataGridViewRow>().Select(r => r.Cells[0].Value + "/" + r.Cells[1].Value)));
+            okno.Close();
+        };
+        timer.Start();
+        connector.ZobrazDetailEkSubjektu(ekSub);
+        timer.Dispose();
+    }
+
     [STAThread]
     static int Main()
     {
         var isir = new IsirService.IsirServer(8741, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "isir-data.xml"));
-        Sql("DELETE FROM kdf_ekosub WHERE ek_sub = 4291", "DELETE FROM poh_dluznik WHERE dluznik = 4292",
-            "INSERT INTO kdf_ekosub (ek_sub, naz_org, ico, typ_os, pldph, stav, typ_cinnosti) VALUES (4291, 'STAVBY MORAVA s.r.o.', '25596641', 'P', 'A', 1, 0)",
+        var crpDph = new CrpDphService.CrpDphServer(8742, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "crpdph-data.xml"));
+        Sql("DELETE FROM kdf_ekosub WHERE ek_sub IN (4291, 4293, 4294)", "DELETE FROM poh_dluznik WHERE dluznik = 4292",
+            "INSERT INTO kdf_ekosub (ek_sub, naz_org, ico, dic_eu, dic_ico, typ_os, pldph, stav, typ_cinnosti) VALUES (4291, 'STAVBY MORAVA s.r.o.', '25596641', 'CZ', '25596641', 'P', 'A', 1, 0), " +
+            "(4293, 'Spolehlivá a.s.', '27082440', 'CZ', '27082440', 'P', 'A', 1, 0), (4294, 'Neznámá s.r.o.', '99999999', 'CZ', '99999999', 'P', 'A', 1, 0)",
             "INSERT INTO poh_dluznik (dluznik, cis_dluz, jmeno, prijmeni, narozeni, akt_dluznik, typ_dluz) VALUES (4292, '7001011234', 'Petr', 'Dvořák', '1970-01-01', 1, 1)",
             "DELETE FROM uzivatel WHERE id_uziv = 4291", "INSERT INTO uzivatel (id_uziv, login_uziv, admin_uziv) VALUES (4291, 'ire_admin', 1)");
 
@@ -63,13 +93,15 @@ static class Program
         Console.WriteLine("OdeberPlatcePohledavekZeSledSubjektuProLogin: " + connector.OdeberPlatcePohledavekZeSledSubjektuProLogin(ref dluznici, "ire_admin"));
 
         Dialog("ZobrazZaznamySubjektu", () => connector.ZobrazZaznamySubjektu("25596641", "", "STAVBY MORAVA s.r.o."));
-        Dialog("ZobrazDetailEkSubjektu", () => connector.ZobrazDetailEkSubjektu(4291));
+        foreach (var ekSub in new[] { 4291, 4293, 4294 })
+            VatCheck(connector, ekSub);
         Dialog("ZobrazDetailPlatcePohledavek", () => connector.ZobrazDetailPlatcePohledavek(4292));
         Dialog("OveritHromadnePlatcePohledavek", () => connector.OveritHromadnePlatcePohledavek(ref dluznici));
         Dialog("VyberPredplatitele", () => Console.WriteLine("VyberPredplatitele: " + connector.VyberPredplatitele().Length + " picked"));
         Dialog("ZalozPredplatiteleProLogin", () => Console.WriteLine("ZalozPredplatiteleProLogin: " + connector.ZalozPredplatiteleProLogin("ire_admin")));
         Dialog("SpravovatPredplatiteleProLogin", () => connector.SpravovatPredplatiteleProLogin("ire_admin"));
         isir.Stop();
+        crpDph.Stop();
         return 0;
     }
 }

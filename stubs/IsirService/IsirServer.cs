@@ -1,5 +1,5 @@
 // Stand-in for the insolvency register's SOAP services (ISIR) on 127.0.0.1: the check service
-// (getIsirWsCuzkData: proceedings of a person by IC, birth number or name and birth date) and the public
+// (getIsirWsCuzkData: proceedings of a person by IC, birth number, case number or name and birth date) and the public
 // event feed IsirPub001 (getIsirPub0012: the events from a given id on). It answers from its data file
 // (isir-data.xml beside the program: <rizeni> records and <udalost> events whose text is the event note).
 // Start: IsirService [port] [data file]; both services answer on every path of the port.
@@ -55,13 +55,16 @@ namespace IsirService
 
         private static string Hodnota(XElement e, string name) => ((string)e.Elements().FirstOrDefault(x => x.Name.LocalName == name) ?? "").Trim();
 
-        /// <summary>Proceedings whose debtor matches the IC, the birth number, or the name (and birth date when given).</summary>
+        /// <summary>Proceedings whose debtor matches the IC, the birth number, the case number (kind and year when given), or the name (and birth date when given).</summary>
         private XElement Rizeni(XElement dotaz)
         {
             string ic = Hodnota(dotaz, "ic"), rc = Hodnota(dotaz, "rc").Replace("/", ""), nazev = Hodnota(dotaz, "nazevOsoby"), jmeno = Hodnota(dotaz, "jmeno"), narozeni = Hodnota(dotaz, "datumNarozeni");
+            string druhVec = Hodnota(dotaz, "druhVec"), bcVec = Hodnota(dotaz, "bcVec"), rocnik = Hodnota(dotaz, "rocnik");
             var nalezene = data.Elements("rizeni").Where(z =>
                 ic != "" ? (string)z.Attribute("ic") == ic :
                 rc != "" ? ((string)z.Attribute("rc") ?? "").Replace("/", "") == rc :
+                bcVec != "" ? (string)z.Attribute("bcVec") == bcVec && (druhVec == "" || string.Equals((string)z.Attribute("druhVec"), druhVec, StringComparison.OrdinalIgnoreCase))
+                    && (rocnik == "" || (string)z.Attribute("rocnik") == rocnik) :
                 nazev != "" && string.Equals((string)z.Attribute("nazevOsoby"), nazev, StringComparison.CurrentCultureIgnoreCase)
                     && (jmeno == "" || string.Equals((string)z.Attribute("jmeno"), jmeno, StringComparison.CurrentCultureIgnoreCase))
                     && (narozeni == "" || (string)z.Attribute("datumNarozeni") == narozeni)).ToList();

@@ -39,11 +39,6 @@ Public Class IreTests
             "(4201, '7001011234', 'Petr', 'Dvořák', '1970-01-01', 1, 1), (4202, '26000001', '', 'Čistá firma a.s.', NULL, 1, 0)",
             "DELETE FROM uzivatel WHERE id_uziv = 4201", "INSERT INTO uzivatel (id_uziv, login_uziv, admin_uziv) VALUES (4201, 'ire_admin', 1)")
         Nastaveni.Globalni.ResetCache()
-        ' the two URLs the program takes from its .config (My.Settings of 042), pointed at the stand-ins
-        Dim typ As Type = GetType(Nastaveni).Assembly.GetType("Syvafen.Fenix.IRE.Business.My.MySettings")
-        Dim hodnoty As Object = typ.GetProperty("Default").GetValue(Nothing, Nothing)
-        typ.GetProperty("Syvafen_Fenix_IRE_Business_WsIsir_IsirPub001").SetValue(hodnoty, "http://127.0.0.1:8741/isir_ws/services/IsirPub001", Nothing)
-        typ.GetProperty("Syvafen_Fenix_IRE_Business_WsCrpDph_rozhraniCRPDPH").SetValue(hodnoty, "http://127.0.0.1:8742/adistc/axis2/services/rozhraniCRPDPH.rozhraniCRPDPHSOAP", Nothing)
     End Sub
 
     ''' <summary>The module's settings (uc_param_ico, IRE_*) the tests run with: no pauses, no exclusion window.</summary>
@@ -222,17 +217,23 @@ Public Class IreTests
     <Fact>
     Public Sub StartWithoutLicenceRecordShowsTheRefusalAndEnds()
         Using p As Process = SpustIre("-px5000", RelaceSpousteni())
-            Dim okno As String = ""
-            For i As Integer = 1 To 120
-                okno = Xdotool("search --name ""Neplatn.*licence""").Trim()
-                If okno <> "" OrElse p.HasExited Then Exit For
-                Thread.Sleep(500)
-            Next
-            Assert.NotEqual("", okno)
-            Xdotool("key --window " & okno.Split(CChar(vbLf))(0) & " Return")
-            Assert.True(p.WaitForExit(30000))
+            OdpovezOdmitnutiLicence(p)
         End Using
         Assert.True(CInt(Scalar("SELECT COUNT(*) FROM ire_log WHERE popis LIKE 'Přihlášen uživatel <ire_admin>%' AND datumcas > NOW() - INTERVAL 5 MINUTE")) > 0)
+    End Sub
+
+    ''' <summary>Answers the started program's licence refusal; the program then ends with 0.</summary>
+    Private Shared Sub OdpovezOdmitnutiLicence(p As Process)
+        Dim okno As String = ""
+        For i As Integer = 1 To 120
+            okno = Xdotool("search --name ""Neplatn.*licence""").Trim()
+            If okno <> "" OrElse p.HasExited Then Exit For
+            Thread.Sleep(500)
+        Next
+        Assert.NotEqual("", okno)
+        Xdotool("key --window " & okno.Split(CChar(vbLf))(0) & " Return")
+        Assert.True(p.WaitForExit(30000))
+        Assert.Equal(0, p.ExitCode)
     End Sub
 
     Private Shared Function Xdotool(args As String) As String
@@ -257,6 +258,9 @@ Public Class IreTests
                 Dim text As String = Nothing
                 Assert.True(prijato.TryTake(text, 90000))
                 Assert.Equal("MDIForm_Load", text)
+                Assert.True(prijato.TryTake(text, 30000))
+                Assert.Equal("MainWindowTitle=Insolvenční rejstřík !!! NELICENCOVANÁ INSTALACE !!!", text)
+                OdpovezOdmitnutiLicence(p)
             Finally
                 launcher.CancelClientPipe(True)
                 If Not p.HasExited Then p.Kill()
@@ -286,6 +290,13 @@ Public Class IreTests
             Assert.Equal(1, frm.dgvData.Rows.Count)
             Assert.Equal("KONKURS", CType(frm.dgvData.Rows(0).DataBoundItem, WsIsir2.isirWsCuzkData).druhStavKonkursu)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub CaseNumberQueryFindsTheProceeding()
+        Dim data = WsIsirCuzkComm.Instance.GetIsirWsCuzkData(New IsirWsCuzkParams With {.DruhVec = "INS", .BcVec = 877, .Rocnik = 2025})
+        Assert.Equal("7001011234", data.Single().rc)
+        Assert.Equal("ODDLUŽENÍ", data.Single().druhStavKonkursu)
     End Sub
 
     <Fact>
