@@ -137,7 +137,7 @@ namespace Syvafen.Fenix.Charts
 
             // The primary Y array is inserted at index 0 so it pairs with series[0], and earlier
             // AddNextYDataToColumnChart arrays pair with series[1], series[2] and so on. The list
-            // is cleared once the chart is drawn.
+            // is cleared when the call ends, whether the chart is drawn or refused.
             _dataYlist.Insert(0, dataY);
 
             try
@@ -217,12 +217,15 @@ namespace Syvafen.Fenix.Charts
                 {
                     chart1.SaveImage(OutputFile, ChartImageFormat.Jpeg);
                 }
-                _dataYlist.Clear();
             }
             catch (Exception ex)
             {
                 returnValue = ex.Message;
                 return returnValue;
+            }
+            finally
+            {
+                _dataYlist.Clear();
             }
 
             return returnValue;

@@ -214,6 +214,13 @@ namespace System.Web.UI.DataVisualization.Charting
             });
         }
 
+        /// <summary>A format in braces is a composite format of the value: "0:" goes in after each "{" that lacks it.</summary>
+        private static string AxisLabel(double value, string format)
+        {
+            if (format.IndexOf('{') < 0) return value.ToString(format, CultureInfo.CurrentCulture).Trim();
+            return string.Format(CultureInfo.CurrentCulture, Regex.Replace(format, @"\{(?!0:)", "{0:"), value).Trim();
+        }
+
         private void DrawPie(Graphics g, RectangleF area, ChartArea chartArea, Series series)
         {
             var points = series.Points.Select((p, i) => new DataPoint { AxisLabel = p.AxisLabel, YValue = p.YValue, Color = ColorOf(p.Color, i) }).ToList();
@@ -305,7 +312,7 @@ namespace System.Web.UI.DataVisualization.Charting
             min = Math.Floor(min / step) * step;
             Axis ax = chartArea.AxisX, ay = chartArea.AxisY;
             var yLabels = new List<string>();
-            for (double v = min; v <= max + step / 2; v += step) yLabels.Add(ay.LabelStyle.Enabled ? v.ToString(ay.LabelStyle.Format, CultureInfo.CurrentCulture).Trim() : "");
+            for (double v = min; v <= max + step / 2; v += step) yLabels.Add(ay.LabelStyle.Enabled ? AxisLabel(v, ay.LabelStyle.Format) : "");
             float left = area.X + yLabels.Max(l => g.MeasureString(l, ay.LabelStyle.Font).Width) + 6;
             if (!string.IsNullOrEmpty(ay.Title)) left += g.MeasureString(ay.Title, ay.TitleFont).Height;
             float labelHeight = g.MeasureString("0", ax.LabelStyle.Font).Height;

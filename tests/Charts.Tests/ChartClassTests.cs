@@ -58,8 +58,16 @@ public class ChartClassTests
         chart.AddNextYDataToColumnChart(ref y3);
         Assert.Equal("", chart.ColumnChart(ref x, ref y, ref series));
 
-        int red = 0, blue = 0;
-        using (var image = new Bitmap(chart.OutputFile))
+        int red, blue;
+        CountRedAndBlue(chart.OutputFile, out red, out blue);
+        Assert.True(blue * 3 < red, "red " + red + ", blue " + blue);
+    }
+
+    private static void CountRedAndBlue(string file, out int red, out int blue)
+    {
+        red = 0;
+        blue = 0;
+        using (var image = new Bitmap(file))
             for (int i = 0; i < image.Width; i++)
                 for (int j = 0; j < image.Height; j++)
                 {
@@ -67,17 +75,27 @@ public class ChartClassTests
                     if (c.R > 200 && c.G < 60 && c.B < 60) red++;
                     if (c.B > 200 && c.R < 60 && c.G < 60) blue++;
                 }
-        Assert.True(blue * 3 < red, "red " + red + ", blue " + blue);
     }
 
     [Fact]
-    public void ColumnChart_reports_series_without_data_as_message()
+    public void ColumnChart_reports_series_without_data_as_message_and_drops_its_data()
     {
         var chart = NewChart("charts-test-missing.jpg");
+        int[] palette = { 0x0000FF, 0xFF0000 };   // COLORREF red, blue
+        chart.SetColorPalette(ref palette);
         string[] x = { "2025" };
-        int[] y = { 5 };
-        string[] series = { "Příjmy", "Výdaje" };
+        int[] y = { 1 };
+        string[] series = { "Příjmy", "Výdaje", "Saldo" };
 
         Assert.NotEqual("", chart.ColumnChart(ref x, ref y, ref series));
+
+        // The next chart pairs its second series with its own queued array, not the refused call's.
+        int[] y1 = { 1 }, y2 = { 3 };
+        series = new[] { "Příjmy", "Výdaje" };
+        chart.AddNextYDataToColumnChart(ref y2);
+        Assert.Equal("", chart.ColumnChart(ref x, ref y1, ref series));
+        int red, blue;
+        CountRedAndBlue(chart.OutputFile, out red, out blue);
+        Assert.True(blue > red * 2, "red " + red + ", blue " + blue);
     }
 }
