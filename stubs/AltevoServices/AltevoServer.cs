@@ -44,6 +44,9 @@ public sealed class AltevoServer : IAsyncDisposable
 
     private static readonly HashSet<string> IdentityNames = new(StringComparer.OrdinalIgnoreCase)
         { "id", "code", "number", "name", "userName", "clientId", "path", "externalId", "identifier", "token" };
+    // 011's Permission values by name (a permission check asks by name, the sets store the numbers)
+    private static readonly Dictionary<string, int> Permissions = new(StringComparer.OrdinalIgnoreCase)
+        { ["Create"] = 1, ["Read"] = 2, ["Update"] = 4, ["Delete"] = 8, ["Execute"] = 16, ["APICall"] = 32 };
     private static readonly Regex Word = new("^[A-Za-z][A-Za-z_-]*$");
     private static readonly Regex Version = new("^v[0-9]+$", RegexOptions.IgnoreCase);
     private static readonly Regex Key = new("^([Bb]y|Of)[A-Z]");
@@ -201,8 +204,10 @@ public sealed class AltevoServer : IAsyncDisposable
                 }
                 if (!authorization)
                 {
-                    // a check of the path's items ("Folders/{id}/DocumentPermissions/CheckPermission"): the query narrows as in a list
-                    any = items.Any(i => values.All(v => Refers(i, v)) && query.All(q => Fits(i, q.Key, q.Value)));
+                    // a check of the path's items ("Folders/{id}/DocumentPermissions/CheckPermission"): the query narrows as in a list,
+                    // an asked permission ("?permission=Delete") only where a stored set lists its number (011's Permission)
+                    any = items.Any(i => values.All(v => Refers(i, v)) && query.All(q => !q.Key.Equals("permission", StringComparison.OrdinalIgnoreCase) ? Fits(i, q.Key, q.Value)
+                        : Permissions.TryGetValue(q.Value, out var n) && Contains(i.Data, n.ToString())));
                     status = any ? 200 : 404;
                     reply = JsonValue.Create(any);
                     goto Send;

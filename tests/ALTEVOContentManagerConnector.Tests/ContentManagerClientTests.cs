@@ -91,6 +91,7 @@ public class ContentManagerClientTests : IAsyncLifetime
         await client.FolderPermissions.CreateDocumentPermissionsAsync(DataAccessLevel.Write, "folder-1", set);
         Assert.NotEmpty(await client.FolderPermissions.GetDocumentPermissionsAsync(DataAccessLevel.Write, "folder-1"));
         Assert.True(await client.FolderPermissions.CheckDocumentPermissionsAsync(DataAccessLevel.Write, "folder-1", Permission.Read));
+        Assert.False(await client.FolderPermissions.CheckDocumentPermissionsAsync(DataAccessLevel.Write, "folder-1", Permission.Delete));
         Assert.True(await client.FolderPermissions.DeleteDocumentPermissionsAsync(DataAccessLevel.Write, "folder-1"));
         Assert.False(await client.FolderPermissions.CheckDocumentPermissionsAsync(DataAccessLevel.Write, "folder-1", Permission.Read));
     }
