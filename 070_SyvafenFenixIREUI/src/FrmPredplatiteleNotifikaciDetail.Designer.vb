@@ -252,7 +252,6 @@ Partial Class FrmPredplatiteleNotifikaciDetail
         'btnSubjekVyjmout
         '
         Me.btnSubjekVyjmout.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnSubjekVyjmout.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnSubjekVyjmout.Location = New System.Drawing.Point(794, 201)
         Me.btnSubjekVyjmout.Name = "btnSubjekVyjmout"
         Me.btnSubjekVyjmout.Size = New System.Drawing.Size(75, 23)
@@ -263,7 +262,6 @@ Partial Class FrmPredplatiteleNotifikaciDetail
         'btnSubjektDetail
         '
         Me.btnSubjektDetail.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnSubjektDetail.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnSubjektDetail.Location = New System.Drawing.Point(794, 237)
         Me.btnSubjektDetail.Name = "btnSubjektDetail"
         Me.btnSubjektDetail.Size = New System.Drawing.Size(75, 23)
@@ -274,7 +272,6 @@ Partial Class FrmPredplatiteleNotifikaciDetail
         'btnSubjektPridat
         '
         Me.btnSubjektPridat.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnSubjektPridat.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnSubjektPridat.Location = New System.Drawing.Point(794, 164)
         Me.btnSubjektPridat.Name = "btnSubjektPridat"
         Me.btnSubjektPridat.Size = New System.Drawing.Size(75, 23)

@@ -294,8 +294,6 @@ Public Class FrmPredplatiteleNotifikaciDetail
         Else
             MsgBox("Není vybrán žádný sledovaný subjekt", vbInformation, "Upozornění")
         End If
-        ' The designer gives this button DialogResult Cancel, which would close the modal form on
-        ' click. Resetting it to None keeps the dialog open after the detail is shown.
         Me.DialogResult = Windows.Forms.DialogResult.None
     End Sub
 
@@ -311,8 +309,6 @@ Public Class FrmPredplatiteleNotifikaciDetail
         Dim frm As New frmSledovaneSubjektyVyber(_predplatitel)
         frm.ShowDialog()
         NactiSledovaneSubjekty()
-        ' The designer sets this button to Cancel, so the result is cleared here to keep the form
-        ' open.
         Me.DialogResult = Windows.Forms.DialogResult.None
     End Sub
 
@@ -328,8 +324,6 @@ Public Class FrmPredplatiteleNotifikaciDetail
         Else
             MsgBox("Nejsou vybrány žádné sledované subjekty k vyjmutí", vbInformation, "Upozornění")
         End If
-        ' The designer sets this button to Cancel, so the result is cleared here to keep the form
-        ' open.
         Me.DialogResult = Windows.Forms.DialogResult.None
     End Sub
 

@@ -198,6 +198,41 @@ Public Class IreTests
     End Sub
 
     <Fact>
+    Public Sub SubscriberDetailStaysOpenAfterRemovingAWatchedSubject()
+        Dim p As PredplatitelNotifikaci = PredplatitelSeSubjektem()
+        Dim kliknuto, vyjmuto As Boolean
+        Dim radky As Integer = -1
+        Using frm As New FrmPredplatiteleNotifikaciDetail(p.Id, "")
+            Dim tmr As New System.Windows.Forms.Timer With {.Interval = 300}
+            AddHandler tmr.Tick, Sub()
+                                     Dim okno = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal)
+                                     If okno Is Nothing Then Return
+                                     If okno IsNot frm Then
+                                         okno.DialogResult = DialogResult.Yes ' the question whether to remove the subject
+                                     ElseIf Not kliknuto Then
+                                         kliknuto = True
+                                         frm.BeginInvoke(New Action(Sub()
+                                                                        frm.dgvSledovaneSubjekty.Rows(0).Selected = True
+                                                                        frm.btnSubjekVyjmout.PerformClick()
+                                                                        vyjmuto = True
+                                                                    End Sub))
+                                     ElseIf vyjmuto Then
+                                         radky = frm.dgvSledovaneSubjekty.Rows.Count
+                                         frm.Close()
+                                     End If
+                                 End Sub
+            ' A form whose Load failed earlier on this thread leaves Mono's Application.Exit in the
+            ' thread's queue, which would end the detail's modal loop at once; it is taken here.
+            Application.DoEvents()
+            tmr.Start()
+            frm.ShowDialog()
+            tmr.Dispose()
+        End Using
+        Assert.Equal(0, radky)
+        Assert.Empty(SledovanySubjektList.DejSeznamSledovanychSubjektuPredplatitele(p.Id))
+    End Sub
+
+    <Fact>
     Public Sub DebtorListShowsTheDebtorsWithTheirRegisterState()
         Using frm As New Syvafen.Fenix.IRE.FrmDluznikSeznam()
             frm.Show()
