@@ -172,6 +172,7 @@ public partial class InMemoryMongoServer
             Dictionary<string, BsonValue> With(BsonValue x) => new(vars ?? new()) { [raw.AsBsonDocument.GetValue("as", "this").AsString] = x };
             if (op == "$map") return new BsonArray(Eval(doc, raw["input"], vars).AsBsonArray.Select(x => Eval(doc, raw["in"], With(x))));
             if (op == "$filter") return new BsonArray(Eval(doc, raw["input"], vars).AsBsonArray.Where(x => Truthy(Eval(doc, raw["cond"], With(x)))));
+            if (op == "$let") return Eval(doc, raw["in"], raw["vars"].AsBsonDocument.Aggregate(new Dictionary<string, BsonValue>(vars ?? new()), (inner, v) => { inner[v.Name] = Eval(doc, v.Value, vars); return inner; }));
             var args = raw is BsonArray a ? a.Select(x => Eval(doc, x, vars)).ToList() : new List<BsonValue> { Eval(doc, raw, vars) };
             switch (op)
             {

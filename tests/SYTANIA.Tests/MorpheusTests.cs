@@ -5,6 +5,7 @@ using ALTEVO.Core.Paging.Contracts.Filters;
 using ALTEVO.DataService.Contracts.Primitives;
 using ALTEVO.DataService.Events;
 using Microsoft.Extensions.DependencyInjection;
+using MongoDB.Bson;
 using MongoDB.Bson.Serialization.Attributes;
 using MongoDB.Driver;
 using MorpheusExample;
@@ -12,6 +13,7 @@ using SYTANIA.NEO.CL.Morpheus.Core.Entities;
 using SYTANIA.NEO.CL.Morpheus.Core.Extensions;
 using SYTANIA.NEO.CL.Morpheus.Core.Facades;
 using SYTANIA.NEO.CL.Morpheus.Core.Models;
+using SYTANIA.NEO.CL.Morpheus.Core.MongoDb;
 using SYTANIA.NEO.CL.Morpheus.Core.MongoDb.Models;
 using SYTANIA.NEO.CL.Morpheus.Core.Repositories;
 using SYTANIA.NEO.CL.Morpheus.Integration.DataServiceDataModels.DocumentManagementSystem;
@@ -223,5 +225,27 @@ public class MorpheusTests(HostFixture fixture)
         var folder = await JoinFolderAsync(83, 84, s => s.AppendLookupStage("State", 83).AppendLookupSpecificAttributeStage("KindName", "Name", 84).AppendLookupManyStage("States", 83));
         Assert.Equal(("OPEN", "Otevřeno", "Open shelf"), (folder.StateCode, folder.StateName, folder.KindName));
         Assert.Equal("OPEN Otevřeno 1", $"{Assert.Single(folder.States).Code} {folder.States[0].Name} {folder.States[0].Order}");
+    }
+
+    [Fact]
+    public async Task Lookup_stages_over_a_join_named_by_language_code_take_the_language_or_english()
+    {
+        var folder = await Host.AsOwnerAsync(async sp =>
+        {
+            var user = sp.GetRequiredService<IRuntimeContext>().Security.User;
+            var repository = sp.GetRequiredService<ILookupEntityRepository>();
+            await repository.AddAsync(new LookupEntity(Guid.NewGuid().ToString(), user, "OPEN", 85) { Order = 1, Name = new LocalizedValue<string>(("en-US", "Open"), ("cs-CZ", "Otevřeno")) });
+            await repository.AddAsync(new LookupEntity(Guid.NewGuid().ToString(), user, "OPEN", 86) { Order = 1, Name = new LocalizedValue<string>(("en-US", "Open shelf")) });
+            var db = sp.GetRequiredService<IDbContext>();
+            var id = Guid.NewGuid().ToString();
+            await db.GetCollection<Folder>().InsertOneAsync(new Folder(id, new EmbeddedLookupEntity("OPEN", 1), new EmbeddedLookupEntity("OPEN", 1)));
+            var named = new EmptyPipelineDefinition<LookupEntity>().Match("{ $expr: { $eq: ['$Code', '$$code'] } }")
+                .AppendStage(MongoDbExtensions.SetAttributeValueFromLanguageCode<LookupEntity, BsonDocument>("Name", "Name", "cs-CZ"))
+                .Project<LookupEntity, BsonDocument, LookupEntityLookupModel>("{ _id: 0, Type: 1, Code: 1, Name: 1, Order: 1 }");
+            return await db.GetCollection<Folder>().Aggregate().Match(f => f.Id == id)
+                .Lookup(db.GetCollection<LookupEntity>(), new BsonDocument("code", "$State.Code"), named, (FieldDefinition<FolderSummary, LookupEntityLookupModel[]>)"Matched")
+                .AppendLookupStage("State", 85).AppendLookupSpecificAttributeStage("KindName", "Name", 86).AppendLookupManyStage("States", 85).SingleAsync();
+        });
+        Assert.Equal(("Otevřeno", "Open shelf", "Otevřeno"), (folder.StateName, folder.KindName, Assert.Single(folder.States).Name));
     }
 }
