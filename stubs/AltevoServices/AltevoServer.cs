@@ -190,8 +190,7 @@ public sealed class AltevoServer : IAsyncDisposable
                 string version = req.Headers.IfNoneMatch.ToString().Trim('"');
                 if (version.Length > 0) asked.Add(version);
                 bool authorization = segs[0].Equals("Authorization", StringComparison.OrdinalIgnoreCase);
-                var pool = authorization ? store.Where(s => !s.Key.Equals(segs[0], StringComparison.OrdinalIgnoreCase)).SelectMany(s => s.Value) : items;
-                bool any = pool.Any(i => asked.All(v => Refers(i, v)));
+                bool any;
                 if (version.Length > 0)
                 {
                     // CheckXImport compares with what ImportX stored (plural forms aside: the routes
@@ -212,6 +211,7 @@ public sealed class AltevoServer : IAsyncDisposable
                     reply = JsonValue.Create(any);
                     goto Send;
                 }
+                any = store.Where(s => !s.Key.Equals(segs[0], StringComparison.OrdinalIgnoreCase)).SelectMany(s => s.Value).Any(i => asked.All(v => Refers(i, v)));
                 status = any || !verb.StartsWith("Authorize", StringComparison.OrdinalIgnoreCase) ? 200 : 403;
                 reply = new JsonObject { ["accessGranted"] = any, ["reason"] = any ? "granted" : "no stored assignment names " + string.Join(", ", asked) };
                 goto Send;
