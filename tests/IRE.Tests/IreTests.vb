@@ -41,12 +41,12 @@ Public Class IreTests
         Nastaveni.Globalni.ResetCache()
     End Sub
 
-    ''' <summary>The module's settings (uc_param_ico, IRE_*) the tests run with: no pauses, no exclusion window.</summary>
+    ''' <summary>The module's settings (uc_param_ico, IRE_*) the tests run with: no waits, the shortest batch pause, no exclusion window.</summary>
     Private Shared Sub NastavParametry()
         Run("DELETE FROM uc_param_ico WHERE id_par BETWEEN 4200 AND 4299 OR nazev_par LIKE 'IRE_%'",
             "INSERT INTO uc_param_ico (id_par, ico, rok_od, rok_do, nazev_par, hodnota_par) VALUES " &
             "(4200, 0, 0, 9999, 'IRE_UrlWsIsir', 'http://127.0.0.1:8741/isir_cuzk_ws/IsirWsCuzkService'), (4201, 0, 0, 9999, 'IRE_WsSleep', '0'), " &
-            "(4202, 0, 0, 9999, 'IRE_WsBatchExclude', '0'), (4203, 0, 0, 9999, 'IRE_WsBatchPause', '0')")
+            "(4202, 0, 0, 9999, 'IRE_WsBatchExclude', '0'), (4203, 0, 0, 9999, 'IRE_WsBatchPause', '1')")
         Nastaveni.Globalni.ResetCache()
     End Sub
 
@@ -221,9 +221,6 @@ Public Class IreTests
                                          frm.Close()
                                      End If
                                  End Sub
-            ' A form whose Load failed earlier on this thread leaves Mono's Application.Exit in the
-            ' thread's queue, which would end the detail's modal loop at once; it is taken here.
-            Application.DoEvents()
             tmr.Start()
             frm.ShowDialog()
             tmr.Dispose()
@@ -304,6 +301,8 @@ Public Class IreTests
     End Sub
     <Fact>
     Public Sub SettingsFormStoresTheGlobalSettings()
+        Run("INSERT INTO uc_param_ico (id_par, ico, rok_od, rok_do, nazev_par, hodnota_par) VALUES (4204, 0, 0, 9999, 'IRE_ProxyAdresa', 'proxy.ire.test:3128')")
+        Nastaveni.Globalni.ResetCache()
         Using frm As New Syvafen.Fenix.IRE.FrmNastaveni()
             frm.Show()
             frm.nudSendTimeout.Value = 45
@@ -312,6 +311,7 @@ Public Class IreTests
         End Using
         Assert.Equal(45, CInt(Nastaveni.Globalni.WsIsirSendTimeout))
         Assert.Equal("Tajne-heslo", Nastaveni.Globalni.Proxy.Password)
+        Assert.Equal("proxy.ire.test:3128", Nastaveni.Globalni.Proxy.Adresa)
         Assert.Equal("http://127.0.0.1:8741/isir_cuzk_ws/IsirWsCuzkService", Nastaveni.Globalni.WsIsirUrl)
         NastavParametry()
     End Sub
