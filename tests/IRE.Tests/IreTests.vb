@@ -301,7 +301,14 @@ Public Class IreTests
     End Sub
     <Fact>
     Public Sub SettingsFormStoresTheGlobalSettings()
-        Run("INSERT INTO uc_param_ico (id_par, ico, rok_od, rok_do, nazev_par, hodnota_par) VALUES (4204, 0, 0, 9999, 'IRE_ProxyAdresa', 'proxy.ire.test:3128')")
+        Using cn As New OleDbConnection(ConnString) ' a setting that Load reads late
+            cn.Open()
+            Dim cmd As New OleDbCommand("INSERT INTO uc_param_ico (id_par, ico, rok_od, rok_do, nazev_par, hodnota_par) VALUES (?, 0, 0, 9999, ?, ?)", cn)
+            cmd.Parameters.AddWithValue("id_par", 4204)
+            cmd.Parameters.AddWithValue("nazev_par", "IRE_ProxyAdresa")
+            cmd.Parameters.AddWithValue("hodnota_par", "proxy.ire.test:3128")
+            cmd.ExecuteNonQuery()
+        End Using
         Nastaveni.Globalni.ResetCache()
         Using frm As New Syvafen.Fenix.IRE.FrmNastaveni()
             frm.Show()
