@@ -192,8 +192,9 @@ public class MorpheusTests(HostFixture fixture)
         Assert.True(await Host.AsOwnerAsync(sp => sp.GetRequiredService<IIntegrationQueueFacade>().SkipIntegrationProcessQueueByIdAsync(MorpheusHost.TenantId, badId)));
     }
 
-    /// <summary>Seeds lookups of two new types and a folder with one of each, joins them in Czech, applies the stages.</summary>
-    private Task<FolderSummary> JoinFolderAsync(int state, int kind, Func<IAggregateFluent<FolderSummary>, IAggregateFluent<FolderSummary>> stages) => Host.AsOwnerAsync(async sp =>
+    /// <summary>Seeds lookups of two new types and a folder with one of each, joins them in Czech (or as join says), applies the stages.</summary>
+    private Task<FolderSummary> JoinFolderAsync(int state, int kind, Func<IAggregateFluent<FolderSummary>, IAggregateFluent<FolderSummary>> stages,
+        Func<IDbContext, IAggregateFluent<Folder>, IAggregateFluent<FolderSummary>> join = null) => Host.AsOwnerAsync(async sp =>
     {
         var user = sp.GetRequiredService<IRuntimeContext>().Security.User;
         var repository = sp.GetRequiredService<ILookupEntityRepository>();
@@ -208,7 +209,8 @@ public class MorpheusTests(HostFixture fixture)
             new LookupEntityRelationModel { DomainProperyFullName = "State", SummaryModelPropertyName = "State", LookupEnum = state },
             new LookupEntityRelationModel { DomainProperyFullName = "Kind", SummaryModelPropertyName = "Kind", LookupEnum = kind },
         };
-        var joined = db.GetCollection<Folder>().Aggregate().Match(f => f.Id == folder.Id).LookupEntities(db.GetCollection<LookupEntity>(), relations, "cs-CZ").As<FolderSummary>();
+        var matched = db.GetCollection<Folder>().Aggregate().Match(f => f.Id == folder.Id);
+        var joined = join?.Invoke(db, matched) ?? matched.LookupEntities(db.GetCollection<LookupEntity>(), relations, "cs-CZ").As<FolderSummary>();
         return await stages(joined).SingleAsync();
     });
 
@@ -230,22 +232,11 @@ public class MorpheusTests(HostFixture fixture)
     [Fact]
     public async Task Lookup_stages_over_a_join_named_by_language_code_take_the_language_or_english()
     {
-        var folder = await Host.AsOwnerAsync(async sp =>
-        {
-            var user = sp.GetRequiredService<IRuntimeContext>().Security.User;
-            var repository = sp.GetRequiredService<ILookupEntityRepository>();
-            await repository.AddAsync(new LookupEntity(Guid.NewGuid().ToString(), user, "OPEN", 85) { Order = 1, Name = new LocalizedValue<string>(("en-US", "Open"), ("cs-CZ", "Otevřeno")) });
-            await repository.AddAsync(new LookupEntity(Guid.NewGuid().ToString(), user, "OPEN", 86) { Order = 1, Name = new LocalizedValue<string>(("en-US", "Open shelf")) });
-            var db = sp.GetRequiredService<IDbContext>();
-            var id = Guid.NewGuid().ToString();
-            await db.GetCollection<Folder>().InsertOneAsync(new Folder(id, new EmbeddedLookupEntity("OPEN", 1), new EmbeddedLookupEntity("OPEN", 1)));
-            var named = new EmptyPipelineDefinition<LookupEntity>().Match("{ $expr: { $eq: ['$Code', '$$code'] } }")
-                .AppendStage(MongoDbExtensions.SetAttributeValueFromLanguageCode<LookupEntity, BsonDocument>("Name", "Name", "cs-CZ"))
-                .Project<LookupEntity, BsonDocument, LookupEntityLookupModel>("{ _id: 0, Type: 1, Code: 1, Name: 1, Order: 1 }");
-            return await db.GetCollection<Folder>().Aggregate().Match(f => f.Id == id)
-                .Lookup(db.GetCollection<LookupEntity>(), new BsonDocument("code", "$State.Code"), named, (FieldDefinition<FolderSummary, LookupEntityLookupModel[]>)"Matched")
-                .AppendLookupStage("State", 85).AppendLookupSpecificAttributeStage("KindName", "Name", 86).AppendLookupManyStage("States", 85).SingleAsync();
-        });
+        var named = new EmptyPipelineDefinition<LookupEntity>().Match("{ $expr: { $eq: ['$Code', '$$code'] } }")
+            .AppendStage(MongoDbExtensions.SetAttributeValueFromLanguageCode<LookupEntity, BsonDocument>("Name", "Name", "cs-CZ"))
+            .Project<LookupEntity, BsonDocument, LookupEntityLookupModel>("{ _id: 0, Type: 1, Code: 1, Name: 1, Order: 1 }");
+        var folder = await JoinFolderAsync(85, 86, s => s.AppendLookupStage("State", 85).AppendLookupSpecificAttributeStage("KindName", "Name", 86).AppendLookupManyStage("States", 85),
+            (db, matched) => matched.Lookup(db.GetCollection<LookupEntity>(), new BsonDocument("code", "$State.Code"), named, (FieldDefinition<FolderSummary, LookupEntityLookupModel[]>)"Matched"));
         Assert.Equal(("Otevřeno", "Open shelf", "Otevřeno"), (folder.StateName, folder.KindName, Assert.Single(folder.States).Name));
     }
 }
