@@ -81,6 +81,8 @@ static class Program
 
         var connector = (Connector._Connector)ComActivator.CreateObject("Syvafen.Fenix.IRE.Connector.Connector");
         Console.WriteLine("Initialize: " + connector.Initialize(Db, "IRE", "ire_admin"));
+        // IRE is installed on the host: its tables are made as at IRE's first login (over the connection Initialize keeps)
+        Syvafen.Fenix.IRE.Business.DatabaseChecker.OveritUpravitStruktury(new Syvafen.Fenix.SpolecneKlient.SpojeniDb.ConnectionInfo { ConnString = Db });
         Sql("DELETE FROM ire_predplatitel WHERE id_predplatitel = 4291",
             "INSERT INTO ire_predplatitel (id_predplatitel, ico, nazev, email, neaktivni, poznamka, typ_reportu, id_uziv) VALUES (4291, 0, 'Účtárna', 'uctarna@example.cz', 0, ' ', 2, 4291)");
         Console.WriteLine("AktualizujStavEksubu(4291): " + connector.AktualizujStavEksubu(4291));
