@@ -980,6 +980,9 @@ namespace Velmetia.ELROLIA.AIDCCodes.Common
             svgImage.AddRectangle(area, properties.GrayColor);
 
             var graphics = svgImage.CreateGroup();
+            // The code is turned by the same matrix as in the bitmap, so the label turns with it.
+            if (properties.Orientation != CodeOrientation.Regular)
+                graphics.Transform = "matrix(" + String.Join(" ", this.CreateMatrix2DForOrientation(properties.Orientation, area).Elements.Select(e => Math.Round(e).ToString(System.Globalization.CultureInfo.InvariantCulture))) + ")";
             this._DrawCodeToSvg(graphics, area, properties.WhiteColor, properties.BlackColor, properties.LabelColor, labelVisible, _IsOrientation90(properties.Orientation));
 
             return svgImage;

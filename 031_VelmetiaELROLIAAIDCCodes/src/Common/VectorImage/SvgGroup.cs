@@ -21,6 +21,10 @@ namespace Velmetia.ELROLIA.AIDCCodes.Common.VectorImage
         /// </summary>
         public SvgFont Font { get; set; }
         /// <summary>
+        /// Transformace grupy (atribut transform), ponechat null pokud se nepoužije
+        /// </summary>
+        public string Transform { get; set; }
+        /// <summary>
         /// Header headru = hlavičky grupy (hlavička úplně první)
         /// </summary>
         protected override string HeaderText
@@ -37,9 +41,9 @@ namespace Velmetia.ELROLIA.AIDCCodes.Common.VectorImage
         {
             get
             {
-                // The id attribute is left out when it is null, and the font attributes are placed
+                // The id and transform attributes are left out when they are null, and the font attributes are placed
                 // on the group element itself.
-                return SvgItem.StringToXml("id", this.Id) + (Font == null ? "" : this.Font.Text) + ">" + EOL;
+                return SvgItem.StringToXml("id", this.Id) + SvgItem.StringToXml("transform", this.Transform) + (Font == null ? "" : this.Font.Text) + ">" + EOL;
             }
         }
         /// <summary>
