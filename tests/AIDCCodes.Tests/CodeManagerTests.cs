@@ -1,6 +1,8 @@
 using System;
 using System.Drawing;
 using System.IO;
+using System.Linq;
+using System.Text.RegularExpressions;
 using Velmetia.ELROLIA.AIDCCodes;
 using Velmetia.ELROLIA.AIDCCodes.CodeSettings;
 using Velmetia.ELROLIA.AIDCCodes.Common;
@@ -69,6 +71,30 @@ public class CodeManagerTests
             Assert.Equal("8591234567893", Read(bitmap, BarcodeFormat.EAN_13)?.Text);
         File.Delete(file);
         Assert.False(string.IsNullOrEmpty(CodeManager.EncodeToFile("8591234567893", "EAN13", 3, "")));
+    }
+
+    [Fact]
+    public void SvgTurnedAQuarterKeepsEveryModuleInsideTheImage()
+    {
+        string svg = System.Text.Encoding.UTF8.GetString(CodeManager.EncodeToBuffer("8591234567893", CodeType.EAN13, 0, 0, ImageType.Svg, CodeOrientation.Rotate1));
+        var size = Regex.Match(svg, "<svg width=\"(\\d+)\" height=\"(\\d+)\"");
+        int width = int.Parse(size.Groups[1].Value), height = int.Parse(size.Groups[2].Value);
+        Assert.True(height > width);
+        // The modules are read through the group's transform, as a viewer places them.
+        var turn = Regex.Match(svg, "<g transform=\"matrix\\(([-\\d ]+)\\)\"");
+        int[] m = turn.Success ? turn.Groups[1].Value.Split(' ').Select(int.Parse).ToArray() : new[] { 1, 0, 0, 1, 0, 0 };
+        var modules = Regex.Matches(svg, "<rect x=\"(-?\\d+)\" y=\"(-?\\d+)\" width=\"(\\d+)\" height=\"(\\d+)\" />").Cast<Match>().ToList();
+        Assert.NotEmpty(modules);
+        foreach (var r in modules)
+        {
+            int x = int.Parse(r.Groups[1].Value), y = int.Parse(r.Groups[2].Value);
+            foreach (var corner in new[] { new Point(x, y), new Point(x + int.Parse(r.Groups[3].Value), y + int.Parse(r.Groups[4].Value)) })
+            {
+                int px = m[0] * corner.X + m[2] * corner.Y + m[4], py = m[1] * corner.X + m[3] * corner.Y + m[5];
+                Assert.InRange(px, 0, width);
+                Assert.InRange(py, 0, height);
+            }
+        }
     }
 
     [Fact]
