@@ -67,7 +67,7 @@ public partial class ContentManagerClient :
 
     #endregion
 
-#if ALTERNATE_RENDERING // repeats of the file-attribute members ContentManagerClient.3/.4 implement; left out of the build
+#if ALTERNATE_RENDERING // repeats of the file-attribute members ContentManagerClient.MoveDownloadsTokensFileAttributes/.AttributeEndpoints implement; left out of the build
     #region File attributes
 
     async Task<FileAttributeModel> IContentManagerClientFileAttributeEndpoint.CreateFileAttributeAsync(string? applicationCode, DataAccessLevel accessLevel, FileAttributeModelCreate model, CancellationToken ct)
