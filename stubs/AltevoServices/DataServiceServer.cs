@@ -62,8 +62,8 @@ public sealed class DataServiceServer : IAsyncDisposable
             var text = await new StreamReader(req.Body).ReadToEndAsync();
             if (text.Length > 0) body = JsonNode.Parse(text) as JsonObject;
         }
-        string Q(string key) => req.Query.FirstOrDefault(q => q.Key.Equals(key, StringComparison.OrdinalIgnoreCase)).Value.ToString() is var v && v.Length > 0 ? v : null;
-        int offset = int.TryParse(Q("Offset"), out var o) ? o : 0, limit = int.TryParse(Q("Limit"), out var l) ? l : int.MaxValue;
+        string QueryValue(string key) => req.Query.FirstOrDefault(q => q.Key.Equals(key, StringComparison.OrdinalIgnoreCase)).Value.ToString() is var v && v.Length > 0 ? v : null;
+        int offset = int.TryParse(QueryValue("Offset"), out var o) ? o : 0, limit = int.TryParse(QueryValue("Limit"), out var l) ? l : int.MaxValue;
         JsonNode Page(IEnumerable<JsonObject> list) => new JsonObject
         {
             ["Items"] = new JsonArray(list.Skip(offset).Take(limit).Select(i => i.DeepClone()).ToArray()),
@@ -88,7 +88,7 @@ public sealed class DataServiceServer : IAsyncDisposable
                     reply = body;
                     break;
                 case "datasources" when HttpMethods.IsGet(method):
-                    reply = p.Length > 1 ? sources.FirstOrDefault(s => Same(s, "Id", p[1])) : Page(sources.Where(s => Q("agentId") == null || Same(s, "AgentId", Q("agentId"))));
+                    reply = p.Length > 1 ? sources.FirstOrDefault(s => Same(s, "Id", p[1])) : Page(sources.Where(s => QueryValue("agentId") == null || Same(s, "AgentId", QueryValue("agentId"))));
                     break;
                 case "datasources" when p.Length > 2:
                     var source = sources.FirstOrDefault(s => Same(s, "Id", p[1]));
@@ -103,7 +103,7 @@ public sealed class DataServiceServer : IAsyncDisposable
                     reply = body;
                     break;
                 case "datatransformations" when HttpMethods.IsGet(method):
-                    reply = Page(transformations.Where(t => Q("sourceId") == null || Same(t, "SourceId", Q("sourceId"))));
+                    reply = Page(transformations.Where(t => QueryValue("sourceId") == null || Same(t, "SourceId", QueryValue("sourceId"))));
                     break;
                 case "datatransformations" when HttpMethods.IsPut(method):
                     var transformation = transformations.FirstOrDefault(t => Same(t, "Id", p[1]));
@@ -116,11 +116,11 @@ public sealed class DataServiceServer : IAsyncDisposable
                     reply = body;
                     break;
                 case "operatinglog" when HttpMethods.IsGet(method):
-                    reply = Page(log.Where(e => (Q("SourceId") == null || Same(e, "SourceId", Q("SourceId")))
-                        && (Q("OperationId") == null || Same(e, "OperationId", Q("OperationId")))
-                        && (Q("IncludeSystemLevel") == "True" || !Same(e, "SystemLevel", "true"))
-                        && (Q("SeverityLevel") == null || (int)e["Severity"] >= Severity(Q("SeverityLevel")))
-                        && (Q("CreatedFrom") == null || DateTime.Parse(Str(e, "CreatedOn")) >= DateTime.Parse(Q("CreatedFrom")))));
+                    reply = Page(log.Where(e => (QueryValue("SourceId") == null || Same(e, "SourceId", QueryValue("SourceId")))
+                        && (QueryValue("OperationId") == null || Same(e, "OperationId", QueryValue("OperationId")))
+                        && (QueryValue("IncludeSystemLevel") == "True" || !Same(e, "SystemLevel", "true"))
+                        && (QueryValue("SeverityLevel") == null || (int)e["Severity"] >= Severity(QueryValue("SeverityLevel")))
+                        && (QueryValue("CreatedFrom") == null || DateTime.Parse(Str(e, "CreatedOn")) >= DateTime.Parse(QueryValue("CreatedFrom")))));
                     break;
                 case "operatinglog":
                     body["Id"] = Guid.NewGuid().ToString();
@@ -136,7 +136,7 @@ public sealed class DataServiceServer : IAsyncDisposable
                     reply = Page(Records(p[1]).Where(r => filters.All(f => Same(r, f.Key, f.Value.ToString()))));
                     break;
                 case "sourcingdata":
-                    reply = Edge(p, method, body, Q("operationId"), Page, ref status);
+                    reply = Edge(p, method, body, QueryValue("operationId"), Page, ref status);
                     break;
             }
         }

@@ -30,8 +30,7 @@ namespace AresServices
         public static HttpListener Start(int port, string dataFile)
         {
             var subjects = XDocument.Load(dataFile).Root.Elements("Subjekt").ToList();
-            var listener = HttpStubServer.Listen("http://127.0.0.1:" + port + "/ares/", subjects, context => Answer(context, subjects));
-            return listener;
+            return HttpStubServer.Listen("http://127.0.0.1:" + port + "/ares/", subjects, context => Answer(context, subjects));
         }
 
         public static int Main(string[] args)
@@ -102,11 +101,11 @@ namespace AresServices
             context.Response.Close();
         }
 
-        private static string A(XElement s, string name) { return (string)s.Attribute(name); }
+        private static string Attr(XElement s, string name) { return (string)s.Attribute(name); }
 
         private static DateTime? Date(XElement s, string name)
         {
-            string v = A(s, name);
+            string v = Attr(s, name);
             return v == null ? (DateTime?)null : DateTime.ParseExact(v, "yyyy-MM-dd", CultureInfo.InvariantCulture);
         }
 
@@ -122,7 +121,7 @@ namespace AresServices
             foreach (var dotaz in dotazy.Dotaz.Where(d => d != null))
             {
                 var ico = dotaz.Items.Where((item, i) => dotaz.ItemsElementName[i] == B.ItemsChoiceType.ICO).Select(Convert.ToString).FirstOrDefault();
-                var found = subjects.Where(s => SameNumber(A(s, "ICO"), ico)).ToList();
+                var found = subjects.Where(s => SameNumber(Attr(s, "ICO"), ico)).ToList();
                 var odpoved = new B.odpoved_basic { PID = dotaz.Pomocne_ID };
                 if (found.Count == 0)
                     odpoved.E = new B.error_ARES { EK = 1, ET = NotFound };
@@ -138,11 +137,11 @@ namespace AresServices
         {
             var v = new B.vypis_basic
             {
-                ICO = new B.ico { Value = A(s, "ICO") },
-                OF = new B.obchodni_firma { Value = A(s, "Nazev") },
-                DIC = A(s, "DIC") == null ? null : new B.dic { Value = A(s, "DIC") },
-                PF = new B.pravni_forma { KPF = short.Parse(A(s, "KodPF")), KPFSpecified = true, NPF = A(s, "NazevPF") },
-                AA = new B.adresa_ARES { N = A(s, "Obec"), NOK = A(s, "Okres"), NU = A(s, "Ulice"), CD = int.Parse(A(s, "CD")), CDSpecified = true, CO = A(s, "CO"), PSC = A(s, "PSC"), NS = "Česká republika" }
+                ICO = new B.ico { Value = Attr(s, "ICO") },
+                OF = new B.obchodni_firma { Value = Attr(s, "Nazev") },
+                DIC = Attr(s, "DIC") == null ? null : new B.dic { Value = Attr(s, "DIC") },
+                PF = new B.pravni_forma { KPF = short.Parse(Attr(s, "KodPF")), KPFSpecified = true, NPF = Attr(s, "NazevPF") },
+                AA = new B.adresa_ARES { N = Attr(s, "Obec"), NOK = Attr(s, "Okres"), NU = Attr(s, "Ulice"), CD = int.Parse(Attr(s, "CD")), CDSpecified = true, CO = Attr(s, "CO"), PSC = Attr(s, "PSC"), NS = "Česká republika" }
             };
             if (Date(s, "Vznik").HasValue) { v.DV = Date(s, "Vznik").Value; v.DVSpecified = true; }
             if (Date(s, "Zanik").HasValue) { v.DZ = Date(s, "Zanik").Value; v.DZSpecified = true; }
@@ -157,11 +156,11 @@ namespace AresServices
                 var keys = dotaz.Klicove_polozky ?? new S.klicove_polozky();
                 S.vyhledano_dle by;
                 IEnumerable<XElement> found;
-                if (!string.IsNullOrEmpty(keys.ICO)) { by = S.vyhledano_dle.ICO; found = subjects.Where(s => SameNumber(A(s, "ICO"), keys.ICO)); }
-                else if (!string.IsNullOrEmpty(keys.Rodne_cislo)) { by = S.vyhledano_dle.RC; found = subjects.Where(s => SameNumber(A(s, "RC"), keys.Rodne_cislo)); }
-                else { by = S.vyhledano_dle.OF; found = subjects.Where(s => (A(s, "Nazev") ?? "").IndexOf(keys.Obchodni_firma ?? "", StringComparison.CurrentCultureIgnoreCase) >= 0); }
-                if (!string.IsNullOrEmpty(dotaz.Nazev_obce)) found = found.Where(s => string.Equals(A(s, "Obec"), dotaz.Nazev_obce, StringComparison.CurrentCultureIgnoreCase));
-                if (dotaz.Pravni_formaSpecified) found = found.Where(s => short.Parse(A(s, "KodPF")) == dotaz.Pravni_forma);
+                if (!string.IsNullOrEmpty(keys.ICO)) { by = S.vyhledano_dle.ICO; found = subjects.Where(s => SameNumber(Attr(s, "ICO"), keys.ICO)); }
+                else if (!string.IsNullOrEmpty(keys.Rodne_cislo)) { by = S.vyhledano_dle.RC; found = subjects.Where(s => SameNumber(Attr(s, "RC"), keys.Rodne_cislo)); }
+                else { by = S.vyhledano_dle.OF; found = subjects.Where(s => (Attr(s, "Nazev") ?? "").IndexOf(keys.Obchodni_firma ?? "", StringComparison.CurrentCultureIgnoreCase) >= 0); }
+                if (!string.IsNullOrEmpty(dotaz.Nazev_obce)) found = found.Where(s => string.Equals(Attr(s, "Obec"), dotaz.Nazev_obce, StringComparison.CurrentCultureIgnoreCase));
+                if (dotaz.Pravni_formaSpecified) found = found.Where(s => short.Parse(Attr(s, "KodPF")) == dotaz.Pravni_forma);
                 if (dotaz.Aktivni) found = found.Where(s => !Date(s, "Zanik").HasValue);
                 if (dotaz.Max_pocet > 0) found = found.Take(dotaz.Max_pocet);
                 var list = found.ToList();
@@ -180,18 +179,18 @@ namespace AresServices
             var z = new S.zaznam
             {
                 Vyhledano_dle = by,
-                ICO = A(s, "ICO"),
-                Obchodni_firma = A(s, "Nazev"),
+                ICO = Attr(s, "ICO"),
+                Obchodni_firma = Attr(s, "Nazev"),
                 Datum_platnosti = DateTime.Today,
-                Pravni_forma = new S.pravni_forma { Kod_PF = short.Parse(A(s, "KodPF")), Kod_PFSpecified = true, Nazev_PF = A(s, "NazevPF"), PF_osoba = A(s, "Osoba") == "F" ? S.pf_osoba.F : S.pf_osoba.P, PF_osobaSpecified = true },
+                Pravni_forma = new S.pravni_forma { Kod_PF = short.Parse(Attr(s, "KodPF")), Kod_PFSpecified = true, Nazev_PF = Attr(s, "NazevPF"), PF_osoba = Attr(s, "Osoba") == "F" ? S.pf_osoba.F : S.pf_osoba.P, PF_osobaSpecified = true },
                 Identifikace = new S.identifikace
                 {
-                    Adresa_ARES = new S.adresa_ARES { Nazev_obce = A(s, "Obec"), Nazev_okresu = A(s, "Okres"), Nazev_ulice = A(s, "Ulice"), Cislo_domovni = int.Parse(A(s, "CD")), Cislo_domovniSpecified = true, Cislo_orientacni = A(s, "CO"), PSC = A(s, "PSC"), Nazev_statu = "Česká republika" }
+                    Adresa_ARES = new S.adresa_ARES { Nazev_obce = Attr(s, "Obec"), Nazev_okresu = Attr(s, "Okres"), Nazev_ulice = Attr(s, "Ulice"), Cislo_domovni = int.Parse(Attr(s, "CD")), Cislo_domovniSpecified = true, Cislo_orientacni = Attr(s, "CO"), PSC = Attr(s, "PSC"), Nazev_statu = "Česká republika" }
                 }
             };
-            if (A(s, "Osoba") == "F")
+            if (Attr(s, "Osoba") == "F")
             {
-                z.Identifikace.Osoba = new S.fyzicka_osoba { Jmeno = A(s, "Jmeno"), Prijmeni = A(s, "Prijmeni"), Rodne_cislo = A(s, "RC") };
+                z.Identifikace.Osoba = new S.fyzicka_osoba { Jmeno = Attr(s, "Jmeno"), Prijmeni = Attr(s, "Prijmeni"), Rodne_cislo = Attr(s, "RC") };
                 if (Date(s, "Narozen").HasValue) { z.Identifikace.Osoba.Datum_narozeni = Date(s, "Narozen").Value; z.Identifikace.Osoba.Datum_narozeniSpecified = true; }
             }
             if (Date(s, "Vznik").HasValue) { z.Datum_vzniku = Date(s, "Vznik").Value; z.Datum_vznikuSpecified = true; }

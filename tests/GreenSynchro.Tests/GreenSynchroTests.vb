@@ -61,7 +61,7 @@ Public Class GreenSynchroTests
         Return Green.Records(agenda)
     End Function
 
-    Private Shared Function Z(ParamArray pole() As String) As XElement
+    Private Shared Function NovyZaznam(ParamArray pole() As String) As XElement
         Dim e As New XElement("Zaznam")
         For i = 0 To pole.Length - 1 Step 2
             e.Add(New XElement(pole(i), pole(i + 1)))
@@ -85,8 +85,8 @@ Public Class GreenSynchroTests
 
     <Fact>
     Public Sub Main_s_sends_new_subjects_takes_Green_organisations_and_payments()
-        Green.Enter("Organizace", Z("ICO", "11223344", "Nazev", "Gama", "Obec", "Olomouc"))
-        Dim predpis = Green.Enter("Predpis", Z("Castka", "5000", "Uhrazeno", "5000"))
+        Green.Enter("Organizace", NovyZaznam("ICO", "11223344", "Nazev", "Gama", "Obec", "Olomouc"))
+        Dim predpis = Green.Enter("Predpis", NovyZaznam("Castka", "5000", "Uhrazeno", "5000"))
         Prikaz("UPDATE oc_platba SET cislo_predpisu_heg = ? WHERE id_platba = 100", CInt(predpis.Attribute("Cislo")))
         Starter.Main({"/s"})
         Assert.Equal(0, CInt(Prikaz("SELECT COUNT(*) FROM eksub WHERE cislo_org_heg IS NULL")))
@@ -111,7 +111,7 @@ Public Class GreenSynchroTests
         c.AktualizovatKnihyDoGreenu(Path.GetTempFileName(), Nothing)
         Dim org = Prikaz("SELECT cislo_org_heg FROM eksub WHERE id_eksub = 1").ToString()
         Green.Enter("Organizace", New XElement("Zaznam", New XAttribute("Cislo", org), New XElement("Obec", "Jihlava")))
-        Dim p = Green.Enter("Predpis", Z("Kniha", Prikaz("SELECT cislo_knihy_heg FROM oc_typ_pohl").ToString(), "Organizace", org, "Castka", "350.00", "Splatnost", "2026-04-30", "Vymahani", "1"))
+        Dim p = Green.Enter("Predpis", NovyZaznam("Kniha", Prikaz("SELECT cislo_knihy_heg FROM oc_typ_pohl").ToString(), "Organizace", org, "Castka", "350.00", "Splatnost", "2026-04-30", "Vymahani", "1"))
         Starter.Main({"/v"})
         Assert.Equal("Jihlava", Prikaz("SELECT obec FROM eksub WHERE id_eksub = 1"))
         Dim id = Prikaz("SELECT id_platba FROM oc_platba WHERE cislo_predpisu_heg = ?", CInt(p.Attribute("Cislo")))
@@ -121,7 +121,7 @@ Public Class GreenSynchroTests
 
     <Fact>
     Public Sub Synchronize_links_a_subject_to_the_Green_organisation_of_its_ICO()
-        Dim org = Green.Enter("Organizace", Z("ICO", "12345678", "Nazev", "Alfa"))
+        Dim org = Green.Enter("Organizace", NovyZaznam("ICO", "12345678", "Nazev", "Alfa"))
         Con().Synchronize(Nothing)
         Assert.Equal(2, Zaznamy("Organizace").Count)
         Assert.Equal(2, CInt(Prikaz("SELECT COUNT(*) FROM eksub")))
@@ -141,9 +141,9 @@ Public Class GreenSynchroTests
         c.AktualizovatPredpisyDoGreenu(Path.GetTempFileName(), Nothing)
         Dim p = Prikaz("SELECT cislo_predpisu_heg FROM oc_platba WHERE id_platba = 100").ToString()
         Prikaz("INSERT INTO oc_plat_kal VALUES (100, '2020-01-01', 1)")
-        Green.Enter("PlatebniKalendar", Z("Predpis", p, "Splatnost", "2026-01-31", "Castka", "2500"))
-        Green.Enter("PlatebniKalendar", Z("Predpis", p, "Splatnost", "2026-02-28", "Castka", "2500"))
-        Green.Enter("PlatebniKalendar", Z("Predpis", "999", "Splatnost", "2026-02-28", "Castka", "1"))
+        Green.Enter("PlatebniKalendar", NovyZaznam("Predpis", p, "Splatnost", "2026-01-31", "Castka", "2500"))
+        Green.Enter("PlatebniKalendar", NovyZaznam("Predpis", p, "Splatnost", "2026-02-28", "Castka", "2500"))
+        Green.Enter("PlatebniKalendar", NovyZaznam("Predpis", "999", "Splatnost", "2026-02-28", "Castka", "1"))
         Assert.Equal(1, c.AktualizujPlatebniKalendarDleHeG(Nothing))
         Assert.Equal(5000D, CDec(Prikaz("SELECT SUM(castka) FROM oc_plat_kal WHERE id_platba = 100")))
         Assert.True(Zapsano("předpisu 999: pohledávka ve Fenix nenalezena"))
@@ -284,7 +284,7 @@ Public Class GreenSynchroTests
 
     <Fact>
     Public Sub An_enforcement_prescription_of_an_unknown_organisation_is_logged_not_booked()
-        Green.Enter("Predpis", Z("Kniha", "1", "Organizace", "999", "Castka", "10", "Vymahani", "1"))
+        Green.Enter("Predpis", NovyZaznam("Kniha", "1", "Organizace", "999", "Castka", "10", "Vymahani", "1"))
         Con().SynchronizePredpisuVyp(Nothing)
         Assert.Equal(2, CInt(Prikaz("SELECT COUNT(*) FROM oc_platba")))
         Assert.True(Zapsano("organizace 999 nebo kniha 1 nemá protějšek ve Fenix"))
