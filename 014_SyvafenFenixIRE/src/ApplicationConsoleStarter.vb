@@ -40,7 +40,7 @@ Public Class ApplicationConsoleStarter
                 Dim au As New AutoExecutor
                 au.AktualizovatSledovaneSubjekty()
             ElseIf commandLineArguments(0).Contains("/m") Then
-                'FIX #890 - upravit pro Úkony prod. seznam na prac.Notifikací
+                'upravit pro Úkony prod. seznam na prac.Notifikací
                 Dim au As New AutoExecutor
                 au.AktualizovatSsRozeslatNotifikace()
             Else

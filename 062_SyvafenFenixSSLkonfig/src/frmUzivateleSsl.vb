@@ -119,7 +119,7 @@ Public Class frmUzivateleSsl
         End With
     End Sub
 
-    '[Maskování hesla pro režim rEsms - Tasks#99 Porovnat s Fenix86]
+    '[Maskování hesla pro režim rEsms - Porovnat s Fenix86]
     Private Sub dgvUzivatele_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgvUzivatele.EditingControlShowing
         If dgvUzivatele.CurrentCell Is Nothing Then Return
         Dim tb As TextBox = TryCast(e.Control, TextBox)
