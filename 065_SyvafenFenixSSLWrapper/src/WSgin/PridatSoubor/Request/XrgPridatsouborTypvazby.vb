@@ -1,4 +1,4 @@
-Imports Telvovio.Tools.WsClient
+Imports Gordic.Tools.WsClient
 Imports Syvafen.Fenix.SpolecneKlient
 
 Namespace WsGin.PridatSoubor.Request

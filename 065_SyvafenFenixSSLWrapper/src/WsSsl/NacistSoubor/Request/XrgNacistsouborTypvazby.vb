@@ -1,4 +1,4 @@
-Imports Telvovio.Tools.WsClient
+Imports Gordic.Tools.WsClient
 
 Namespace WsSsl.NacistSoubor.Request
     ''' <remarks/>
