@@ -1,4 +1,0 @@
-Partial Public Class mdiMain
-    Inherits Syvafen.Fenix.SpolecneKlient.mdiPredek
-
-End Class
