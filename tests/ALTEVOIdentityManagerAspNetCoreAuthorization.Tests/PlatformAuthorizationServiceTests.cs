@@ -18,7 +18,7 @@ using Microsoft.Extensions.Logging.Abstractions;
 using Microsoft.Extensions.Options;
 using Xunit;
 
-namespace ALTEVOIdentityManagerAspNetCoreA.Tests;
+namespace ALTEVOIdentityManagerAspNetCoreAuthorization.Tests;
 
 /// <summary>074's PlatformAuthorizationService over the 004 client and the services stand-in.</summary>
 public class PlatformAuthorizationServiceTests : IAsyncLifetime

@@ -13,7 +13,7 @@ using Microsoft.Extensions.DependencyInjection;
 using Microsoft.Extensions.Diagnostics.HealthChecks;
 using Xunit;
 
-namespace ALTEVOIdentityManagerAspNetCoreE.Tests;
+namespace ALTEVOIdentityManagerAspNetCoreExtensions.Tests;
 
 /// <summary>A tenant-creation unit of the application: creates the tenant database, or fails for another item.</summary>
 public class CreateDatabaseUnit : ITenantCreationUnit
