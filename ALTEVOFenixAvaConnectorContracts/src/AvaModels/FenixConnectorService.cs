@@ -406,7 +406,9 @@ namespace ALTEVO.FenixAvaConnector.Contracts.AvaModels
             
             var folderMetadata = new FolderMetadata()
             {
-                AgendaCode = EssDocumentTypesTranslator.TranslateToCzech(essFolder.FenixUloha.Value),
+                AgendaCode = essFolder.FenixUloha == null
+                    ? null
+                    : EssDocumentTypesTranslator.TranslateToCzech(essFolder.FenixUloha.Value),
                 ApplicationCode = "FENIX",
                 FolderTypeCode = !string.IsNullOrEmpty(essFolder.EssHodnotaId) ? defaultFolderTypeCodeWithReferenceNumber : defaultFolderTypeCode,
                 Author = emailUzivatele,
