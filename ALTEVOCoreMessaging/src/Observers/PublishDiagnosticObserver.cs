@@ -87,6 +87,11 @@ namespace ALTEVO.Core.Messaging.Observers
         public Task PublishFault<T>(PublishContext<T> context, Exception exception)
             where T : class
         {
+            if (context.MessageId.HasValue && activities.TryRemove(context.MessageId.Value, out var activity))
+            {
+                MessagingDiagnosticListener.Default.Value.StopActivity(activity, null);
+            }
+
             return Task.CompletedTask;
         }
     }
