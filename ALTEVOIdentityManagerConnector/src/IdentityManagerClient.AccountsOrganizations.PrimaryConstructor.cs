@@ -75,12 +75,12 @@ public partial class IdentityManagerClient(ILogger<IdentityManagerClient> logger
     string url = $"{this.ApiVersionPrefix}/Accounts/persons";
     this.Logger.LogDebug("Retrieving data from {Url}", this.CombineUri(url));
 
-    // This endpoint sends no query arguments, so the filter parameter has no effect on the request
-    // that is built.
+    // The filter is sent as query arguments to restrict the accounts returned.
     var request = await this.AddAuthenticationAndHeaders(this.Client.GetAsync(url), ct);
     request = request
         .WithOptions(throwExceptions: false)
-        .WithCancellationToken(ct);
+        .WithCancellationToken(ct)
+        .WithArguments(filter);
 
     return await request.As<CollectionResult<PersonAccountFlatModel>>();
   }
@@ -197,7 +197,7 @@ public partial class IdentityManagerClient(ILogger<IdentityManagerClient> logger
     // The role model is serialized as the POST body; the same endpoint both creates and updates,
     // so the service decides which happens.
     var request = (await this.AddAuthenticationAndHeaders(Client.PostAsync(url, model), ct))
-      .WithOptions(throwExceptions: false)
+      .WithOptions(throwExceptions: true)
       .WithCancellationToken(ct);
 
     var result = await request.As<RoleModel>();
