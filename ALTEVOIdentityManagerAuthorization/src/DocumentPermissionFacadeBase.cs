@@ -51,7 +51,7 @@ namespace ALTEVO.IdentityManager.Authorization
             var entity = CheckIfDocumentExistsAndGetInstance(applicationCode, accessLevel, documentId);
             // Documents that are not protected report an empty list even if permission rows exist,
             // so the protected flag gates all reads.
-            if (!(bool?)entity.Item1.Protected ?? false)
+            if (!(entity.Item1?.Protected ?? false))
             {
                 return Task.FromResult(new CollectionResult<DocumentPermissionModel>() { Items = Array.Empty<DocumentPermissionModel>(), TotalCount = 0 });
             }
@@ -204,9 +204,9 @@ namespace ALTEVO.IdentityManager.Authorization
             var entity = CheckIfDocumentExistsAndGetInstance(applicationCode, accessLevel, documentId);
             var permissionRepository = PermissionRepository.GetRepository(accessLevel == DataAccessLevel.OtherTenant);
 
-            // Stored role codes are lowercased for the match but model.RoleCode is compared as
-            // given, so it needs to be lowercase for an existing row to be replaced.
-            var deleted = await permissionRepository.DeleteAsync(item => item.ApplicationCode == applicationCode && item.DocumentId == entity.Item2 && item.RoleCode.ToLowerInvariant() == model.RoleCode, ct);
+            // Stored role codes and model.RoleCode are both lowercased for the match, so an
+            // existing row is replaced regardless of casing.
+            var deleted = await permissionRepository.DeleteAsync(item => item.ApplicationCode == applicationCode && item.DocumentId == entity.Item2 && item.RoleCode.ToLowerInvariant() == model.RoleCode.ToLowerInvariant(), ct);
             if (deleted && permissionRepository.UnitOfWork != null)
             {
                 await permissionRepository.UnitOfWork.CompleteAsync();
@@ -242,7 +242,7 @@ namespace ALTEVO.IdentityManager.Authorization
             var entity = CheckIfDocumentExistsAndGetInstance(applicationCode, accessLevel, documentId);
             var permissionRepository = PermissionRepository.GetRepository(accessLevel == DataAccessLevel.OtherTenant);
 
-            var deleted = await permissionRepository.DeleteAsync(item => item.ApplicationCode == applicationCode && item.DocumentId == entity.Item2 && item.RoleCode.ToLowerInvariant() == model.RoleCode, ct);
+            var deleted = await permissionRepository.DeleteAsync(item => item.ApplicationCode == applicationCode && item.DocumentId == entity.Item2 && item.RoleCode.ToLowerInvariant() == model.RoleCode.ToLowerInvariant(), ct);
             if (deleted && permissionRepository.UnitOfWork != null)
             {
                 await permissionRepository.UnitOfWork.CompleteAsync();
