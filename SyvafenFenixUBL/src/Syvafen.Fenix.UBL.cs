@@ -36,7 +36,7 @@ namespace Syvafen.Fenix.UBL
                 {
                     // The file is opened a second time here, after GetXSDType has already loaded
                     // it once to read the namespace.
-                    using (FileStream fs = new FileStream(fileName, FileMode.Open))
+                    using (FileStream fs = new FileStream(fileName, FileMode.Open, FileAccess.Read))
                     {
                         switch (aType)
                         {
