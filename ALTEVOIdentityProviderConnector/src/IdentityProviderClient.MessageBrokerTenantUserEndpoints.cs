@@ -151,7 +151,7 @@ public partial class IdentityProviderClient : SecuredApiClientBase<IdentityProvi
         var response = await request.AsResponse();
 
         // A NotFound status is the only answer read as "not owned"; NoContent and every other
-        // status that reaches here count as true. WithOptions(true) is passed so a 404 arrives as
+        // success status count as true, while a failing status throws. WithOptions(true) is passed so a 404 arrives as
         // a response to inspect instead of surfacing as an exception.
         switch (response.Status)
         {
@@ -162,6 +162,7 @@ public partial class IdentityProviderClient : SecuredApiClientBase<IdentityProvi
             case System.Net.HttpStatusCode.NoContent:
             default:
                 {
+                    response.Message.EnsureSuccessStatusCode();
                     return true;
                 }
         }
