@@ -38,10 +38,6 @@ namespace ALTEVO.IdentityProvider.Connector
             if (tenantFilter != null)
             {
                 request = request.WithArguments(tenantFilter);
-                if (!String.IsNullOrEmpty(tenantFilter.Id))
-                {
-                    request = request.WithArguments(tenantFilter);
-                }
             }
 
             var usertest = await request.As<CollectionResult<TenantModel>>();
@@ -130,17 +126,19 @@ namespace ALTEVO.IdentityProvider.Connector
             // AsResponse is used instead of As<T> so the status code can be inspected before the
             // body is read.
             var resp = await (await AddAuthenticationAndHeaders(Client.GetAsync(url), ct))
+                .WithOptions(acceptNotFound)
                 .WithCancellationToken(ct)
                 .AsResponse();
                 
 
             // Null is returned only when the caller opted in with acceptNotFound; any other
-            // status, including 404 without the opt-in, goes on to deserialization below.
+            // failing status, including 404 without the opt-in, throws.
             if (resp.Status == HttpStatusCode.NotFound && acceptNotFound)
             {
                 Logger.LogDebug($"User with user identifier '{userIdentifier}' not found. As expected call method with paramter '{nameof(acceptNotFound)}' to false");
                 return null;
             }
+            resp.Message.EnsureSuccessStatusCode();
             return await resp.As<UserInfoModel>();
         }
     }
