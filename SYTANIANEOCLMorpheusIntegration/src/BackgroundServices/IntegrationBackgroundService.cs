@@ -79,7 +79,7 @@ namespace SYTANIA.NEO.CL.Morpheus.Integration.BackgroundServices
                     // A record is skipped when its Id or its Type is already running, which keeps
                     // at most one job per type even when the fetched batch holds several of that
                     // type.
-                    if (!runningIntegrationTasks.Any(x => x.IntegrationProcessQueueId.Equals(integrationRecord.Id) || x.Type.Equals(integrationRecord.Type)))
+                    if (runningIntegrationTasks.Count < maximumTasks && !runningIntegrationTasks.Any(x => x.IntegrationProcessQueueId.Equals(integrationRecord.Id) || x.Type.Equals(integrationRecord.Type)))
                     {
                         runningIntegrationTasks.Add((
                                 TenantId: integrationRecord.ContractorInfo.TenantId,
