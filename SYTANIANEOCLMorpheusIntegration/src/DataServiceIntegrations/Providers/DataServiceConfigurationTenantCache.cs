@@ -218,12 +218,11 @@ public class DataServiceConfigurationTenantCache<TOptions> : TenantAwareMemoryCa
             tenantsResult = await IdentityProviderClient.RunWithServiceIdentityAsync(
                 () => IdentityProviderClient.Client.Tenants.GetTenantsAsync(filter, ct), tenantId, null, null, ct);
         }
-        catch (Exception)
+        catch (Exception ex)
         {
-            // Any failure yields an empty list, and that empty list is still cached for ten
-            // minutes, so every tenant-access check fails until it expires or ResetTenants is
-            // called.
-            tenantsResult = ALTEVO.Core.Paging.Contracts.CollectionResult<TenantModel2>.Empty;
+            // Any failure is logged and passed on, so no tenant list is cached for it.
+            Logger.LogError(ex, "Failed to load tenants.");
+            throw;
         }
 
         Logger.LogInformation($"Initialized tenants ({tenantsResult.Items.Count})");
