@@ -44,6 +44,9 @@ public class DataServiceMetadataExchangeProvider : IDataServiceMetadataExchangeP
         var existingDefinitionsDict = existingDefinitions
             .ToDictionary(definition => string.Join("-", definition.Mappings.Select(i => i.EntityId)), StringComparer.OrdinalIgnoreCase);
 
+        if (DataServiceMetadata == null)
+            return changed;
+
         foreach ((Assembly assembly, string definitionPath) in DataServiceMetadata.GetDataTransformations())
         {
             var definitionDeserialized = LoadDefinitionFromEmbeddedResource<DataTransformationDefinitionCreate>(assembly, definitionPath);
