@@ -65,10 +65,11 @@ namespace ALTEVO.Core.Domain
 
             var thisValues = GetAtomicValues().GetEnumerator();
             var otherValues = other.GetAtomicValues().GetEnumerator();
+            bool thisHasNext = false, otherHasNext = false;
 
             // Components are compared pairwise in order; one side being null while the other is
             // not means inequality.
-            while (thisValues.MoveNext() && otherValues.MoveNext())
+            while ((thisHasNext = thisValues.MoveNext()) & (otherHasNext = otherValues.MoveNext()))
             {
                 if ((thisValues.Current == null) ^
                     (otherValues.Current == null))
@@ -84,7 +85,7 @@ namespace ALTEVO.Core.Domain
             }
 
             // Both sequences must end together; a differing component count means inequality.
-            return !thisValues.MoveNext() && !otherValues.MoveNext();
+            return !thisHasNext && !otherHasNext;
         }
 
         /// <summary>
