@@ -86,6 +86,11 @@ namespace Syvafen.Fenix.OOU.UI
             // opened the menu has already set.
             DtsAgendoveListy.AgendoveListyRow dadwkRow = (DtsAgendoveListy.AgendoveListyRow)this.gridView1.GetFocusedDataRow();
 
+            if (dadwkRow == null)
+            {
+                return;
+            }
+
             DtsMajitelKonfig.MajitelSubjektZmenaRow majitelSubjektZmenaRow = null;
 
             DtsMajitelKonfig dtsMajitelKonfig = new DtsMajitelKonfig();
