@@ -140,8 +140,8 @@ namespace Velmetia.ELROLIA.AIDCCodes.BarCodes
                 dictionary.Add('9', 9);
                 dictionary.Add('-', 10);
 
-                // Example: "123" gives 1*1 + 2*2 + 3*3 = 14, and 14 % 11 = 3, so the code becomes
-                // "1233". That is under 10 characters, so no second digit is added.
+                // Example: "123" gives 3*1 + 2*2 + 1*3 = 10, and 10 % 11 = 10, so the code becomes
+                // "123-". That is under 10 characters, so no second digit is added.
                 code += _GetCheckSum(code, dictionary, 1, 10);
 
                 if (code.Length >= 10)
@@ -157,14 +157,14 @@ namespace Velmetia.ELROLIA.AIDCCodes.BarCodes
             int weight = 0;
             int k = weightMin;
             string upper = code;
-            for (int i = 0; i < upper.Length; i++)
+            for (int i = upper.Length - 1; i >= 0; i--)
             {
                 char c = upper[i];
                 // '-' counts as 10. Any character outside the dictionary throws
                 // KeyNotFoundException, which CheckContent prevents.
                 int num2 = values[c];
                 weight += num2 * k;
-                // Weights run from the leftmost character and wrap from weightMax back to
+                // Weights run from the rightmost character and wrap from weightMax back to
                 // weightMin.
                 k = (k >= weightMax) ? weightMin : (++k);
             }
