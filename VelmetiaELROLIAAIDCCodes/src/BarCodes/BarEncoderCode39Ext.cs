@@ -191,10 +191,10 @@ namespace Velmetia.ELROLIA.AIDCCodes.BarCodes
             {
                 char c = cd[i];
                 string strCode = c.ToString();
-                // The plain key is tried first, so a character in the base table uses its
-                // one-symbol pattern. Only characters missing there fall back to the extended
-                // two-symbol pattern.
-                if (!CodeTable.ContainsKey(strCode))
+                // The extended key is tried first, so a character with an extended entry uses its
+                // two-symbol pattern. Only characters missing there fall back to the plain
+                // one-symbol pattern of the base table.
+                if (CodeTable.ContainsKey(ExtendCode(strCode)))
                     strCode = ExtendCode(strCode);
                 // This catches anything outside the table, such as characters above 127 other than
                 // '×'.
