@@ -27,14 +27,14 @@ namespace Velmetia.ELROLIA.AIDCCodes.BarCodes
             // Every digit is 14 modules and carries its own spacing, so no gap is added between
             // characters.
             Dictionary<string, string> ct = new Dictionary<string, string>();
-            ct.Add("0", "11101010101110");
-            ct.Add("1", "10111010101110");
-            ct.Add("2", "11101110101010");
-            ct.Add("3", "10101110101110");
-            ct.Add("4", "11101011101010");
-            ct.Add("5", "10111011101010");
-            ct.Add("6", "10101011101110");
-            ct.Add("7", "10101110111010");
+            ct.Add("0", "10101110111010");
+            ct.Add("1", "11101010101110");
+            ct.Add("2", "10111010101110");
+            ct.Add("3", "11101110101010");
+            ct.Add("4", "10101110101110");
+            ct.Add("5", "11101011101010");
+            ct.Add("6", "10111011101010");
+            ct.Add("7", "10101011101110");
             ct.Add("8", "11101010111010");
             ct.Add("9", "10111010111010");
             // "[" and "]" are the start and stop symbols, pushed around the data in Encode.
