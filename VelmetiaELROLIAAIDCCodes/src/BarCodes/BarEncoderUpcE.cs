@@ -91,6 +91,11 @@ namespace Velmetia.ELROLIA.AIDCCodes.BarCodes
             string pattern = this.GetPattern(loChar == '0' ? PATT_UPCE0 : PATT_UPCE1, hiChar);
             int pLen = pattern.Length;
 
+            if (length == 8)
+            {
+                // number system and check digit are not encoded as data bars
+                newContent = newContent.Substring(1, 6);
+            }
             length = newContent.Length;
             for (int i = 0; i < length; i++)
             {
