@@ -270,8 +270,8 @@ namespace Velmetia.ELROLIA.AIDCCodes.Common
 			int target = 0;
 			while (index < contentLength && target < length)
 			{
-				// Each step reads exactly 8 characters, which become one value from 0 to 255.
-				string text = content.Substring(index, stride);
+				// Each step reads up to 8 characters, padded on the right with '0' to 8, which become one value from 0 to 255.
+				string text = content.Substring(index, Math.Min(stride, contentLength - index)).PadRight(stride, '0');
 				bytes[target] = CreateInt32(text);
 				index += stride;
 				target++;
