@@ -43,8 +43,7 @@ namespace Velmetia.ELROLIA.AIDCCodes.Common.VectorImage
             Dictionary<char, string> entities = SvgItem.Entities;
             foreach (char c in text)
             {
-                // Only the double quote and the angle brackets are replaced; an ampersand is
-                // copied as it is.
+                // Only the ampersand, the double quote and the angle brackets are replaced.
                 if (entities.TryGetValue(c, out string entity))
                     s += entity;
                 else
@@ -205,6 +204,7 @@ namespace Velmetia.ELROLIA.AIDCCodes.Common.VectorImage
                 if (_Entities == null)
                 {
                     _Entities = new Dictionary<char, string>();
+                    _Entities.Add('&', "&amp;");
                     _Entities.Add('\"', "&quot;");
                     _Entities.Add('<', "&lt;");
                     _Entities.Add('>', "&gt;");
