@@ -109,6 +109,7 @@ namespace Velmetia.ELROLIA.AIDCCodes.GifCoder
             // Podle potřeby to umožňuje libovolný přístup do struktury dat
             using (this.BufferLocalScope())
             {
+                this.Buffer.Skip(1);
                 this._LzwBytes = this._ProcessLzwBytes(true);
             }
         }
