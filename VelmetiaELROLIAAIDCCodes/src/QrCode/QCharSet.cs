@@ -203,6 +203,12 @@ namespace Velmetia.ELROLIA.AIDCCodes.QrCode
 			else
 			{
 				var definition = _GetExtendedCharacterSet(encodingName);
+				// A non-empty single-byte table also maps codes 0..127 to themselves.
+				if (definition.Length > 0)
+				{
+					for (int i = 0; i < 128; i++)
+						ctab._CharacterTable.Add((char)i, i);
+				}
 				// Extended definitions start at code 160, so the character at index i gets code
 				// 160 + i. An empty definition gives an empty table.
 				ctab._FillTable(definition, 160, true);
