@@ -142,7 +142,7 @@ namespace Velmetia.ELROLIA.AIDCCodes.QrCode
         /// <summary>
         /// Počet bytů v jednom maximálním RS bloku.
         /// </summary>
-        internal int RsBlockDataBytesMax { get { return (this.RsBlockGroup1.BytesInBlockData > this.RsBlockGroup2.BytesInBlockData ? this.RsBlockGroup1.BytesInBlockData : this.RsBlockGroup2.BytesInBlockData); } }
+        internal int RsBlockDataBytesMax { get { return (this.RsBlockGroup2.BlocksCount == 0 || this.RsBlockGroup1.BytesInBlockData > this.RsBlockGroup2.BytesInBlockData ? this.RsBlockGroup1.BytesInBlockData : this.RsBlockGroup2.BytesInBlockData); } }
         /// <summary>
         /// Počet bytů EC v jednom maximálním RS bloku.
         /// </summary>
