@@ -386,8 +386,8 @@ namespace Velmetia.ELROLIA.AIDCCodes.QrCode
         /// <returns></returns>
         private QVersion GetVersion(PatternBuffer dataBuffer)
         {
-            // Množství dat pro výpočet: přidávají se 3 Byty na hlavičku
-            int sizeInByte = dataBuffer.SizeInByte + 3;
+            // Množství dat pro výpočet: přidávají se 3 Byty na hlavičku (4 Byty se znakovou sadou)
+            int sizeInByte = dataBuffer.SizeInByte + (this._CurrentEciMode != null ? 4 : 3);
             ErrorCorrectionLevel errorCorrectionLevel = this._CurrentQErrorCorrector.Level;
             // Verze se procházejí od nejmenší:
             foreach (QVersion versionItem in Versions.VersionList)
