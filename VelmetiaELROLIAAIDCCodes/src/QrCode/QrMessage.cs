@@ -123,7 +123,7 @@ namespace Velmetia.ELROLIA.AIDCCodes.QrCode
             // "0".
             string format = "################0";
             if (decimalPoints > 0)
-                format += ".".PadRight(decimalPoints, '0');
+                format += ".".PadRight(decimalPoints + 1, '0');
             // Math.Round on decimal uses banker's rounding: 2.5 with zero decimals gives 2, and
             // 3.5 gives 4.
             decimal round = Math.Round(number, decimalPoints);
