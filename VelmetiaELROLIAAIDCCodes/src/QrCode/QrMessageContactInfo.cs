@@ -96,10 +96,11 @@ namespace Velmetia.ELROLIA.AIDCCodes.QrCode
                              "VERSION:2.1" + crlf;
 
             //  Jméno se používá, i když jsou pole prázdná
+            content += @"N:";
             if (!string.IsNullOrEmpty(this.LastName)) content += RemoveChars(this.LastName, ",;:\r\n");
-            content += @",";
-            if (!string.IsNullOrEmpty(this.FirstName)) content += @":" + RemoveChars(this.FirstName, ",;:\r\n");
             content += @";";
+            if (!string.IsNullOrEmpty(this.FirstName)) content += RemoveChars(this.FirstName, ",;:\r\n");
+            content += crlf;
 
             // ADR always writes its separators, even when every address part is empty. The
             // postcode keeps digits only.
@@ -111,17 +112,17 @@ namespace Velmetia.ELROLIA.AIDCCodes.QrCode
             if (!string.IsNullOrEmpty(this.City)) content += @":" + RemoveChars(this.City, ",;:\r\n");
             content += @",ST";
             if (!string.IsNullOrEmpty(this.PostCode)) content += @":" + KeepOnlyChars(this.PostCode, "0123456789");
-            content += @";";
+            content += crlf;
 
             // Only PhoneNumber1 is written in this format, reduced to digits.
             content += @"TEL:+";
-            if (!string.IsNullOrEmpty(this.PhoneNumber1)) content += @":" + KeepOnlyChars(this.PhoneNumber1, "0123456789");
-            content += @";";
+            if (!string.IsNullOrEmpty(this.PhoneNumber1)) content += KeepOnlyChars(this.PhoneNumber1, "0123456789");
+            content += crlf;
 
             content += @"EMAIL:";
-            if (!string.IsNullOrEmpty(this.EMail)) content += @":" + RemoveChars(this.EMail, ",;:\r\n");
+            if (!string.IsNullOrEmpty(this.EMail)) content += RemoveChars(this.EMail, ",;:\r\n");
 
-            content += "END:VCARD";
+            content += crlf + "END:VCARD";
             return content;
         }
 
