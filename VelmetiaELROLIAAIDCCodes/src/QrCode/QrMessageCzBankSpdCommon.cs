@@ -381,6 +381,7 @@ namespace Velmetia.ELROLIA.AIDCCodes.QrCode
             string newText = text;
             // Filtering runs before escaping, so enabledChars sees the raw text.
             if (enabledChars != null) newText = KeepOnlyChars(newText, enabledChars);
+            CheckMaxLength(key, newText, maxLength);
 
             newText = ToMsgValue(newText);
 
@@ -548,9 +549,8 @@ namespace Velmetia.ELROLIA.AIDCCodes.QrCode
             /// <returns></returns>
             public static int CompareByKeyValue(SpdKeyValue a, SpdKeyValue b)
             {
-                // Compares the full "KEY:value*" strings with String.CompareTo, which is
-                // culture-sensitive.
-                return a.FormattedKeyValue.CompareTo(b.FormattedKeyValue);
+                // Compares the full "KEY:value*" strings ordinally, independent of culture.
+                return string.CompareOrdinal(a.FormattedKeyValue, b.FormattedKeyValue);
             }
         }
     }
