@@ -24,10 +24,10 @@ namespace Velmetia.ELROLIA.AIDCCodes.QrCode
         {
             get
             {
-                // Output is "latitude,longitude,altitude" with dot decimals in any culture, and
+                // Output is "geo:latitude,longitude,altitude" with dot decimals in any culture, and
                 // the altitude is rounded to a whole number. The documented ranges are not checked
                 // here.
-                string result = NumToString(this.GpsLatitude, 5) + "," + NumToString(this.GpsLongitude, 5) + "," + NumToString(this.GpsAltitude, 0);
+                string result = "geo:" + NumToString(this.GpsLatitude, 5) + "," + NumToString(this.GpsLongitude, 5) + "," + NumToString(this.GpsAltitude, 0);
                 return result;
             }
         }
