@@ -24,8 +24,8 @@ public class AnnotatedAuditProvider : AuditProviderBase
     /// </summary>
     public override bool IsEntityAuditEnabled<TEntity>()
     {
-        // A type without the attribute yields Disabled, so unannotated entities are never audited
-        // by this provider.
+        // A type without the attribute yields AttributeSettingsNotDetected, so unannotated entities
+        // defer to the base provider.
         var attribAnnotation = GetEntityAuditableState<TEntity>();
         return attribAnnotation switch
         {
@@ -57,5 +57,5 @@ public class AnnotatedAuditProvider : AuditProviderBase
            .GetCustomAttribute(typeof(AuditableEntityAttribute))
            is AuditableEntityAttribute annotation
            ? annotation.AuditableEntityType
-           : AuditableEntityType.Disabled;
+           : AuditableEntityType.AttributeSettingsNotDetected;
 }
