@@ -192,7 +192,7 @@ public abstract class AuditProviderBase : IAuditProvider
 
             // The matching records are read after the update has run, so each history entry holds
             // the updated state. If the filter matches nothing, no entry is added.
-            var find = collection.Find(filter);
+            var find = collection.Find(xSession, filter);
             var entries = find.ToEnumerable();
             foreach(var entry in entries)
             {
@@ -220,7 +220,7 @@ public abstract class AuditProviderBase : IAuditProvider
 
             // Snapshots are taken after the replace, one per record still matching the expression,
             // and are recorded with the Update reason.
-            var find = collection.Find(expression);
+            var find = collection.Find(xSession, expression);
             var entries = find.ToEnumerable();
             foreach (var item in entries)
             {
@@ -260,7 +260,7 @@ public abstract class AuditProviderBase : IAuditProvider
 
             // This does the same as the expression overload. Records matching the filter after the
             // replace are snapshotted as Update entries.
-            var find = collection.Find(filter);
+            var find = collection.Find(xSession, filter);
             var entries = find.ToEnumerable();
             foreach (var item in entries)
             {
