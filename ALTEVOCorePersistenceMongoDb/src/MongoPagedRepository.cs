@@ -61,6 +61,7 @@ public class MongoPagedRepository<T> : MongoRepository<T>, IPagedRepository<T> w
 	/// <param name="items">The items to add.</param>
 	public override void AddMany(IEnumerable<T> items)
 	{
+		items = items.ToList();
 		foreach (var l in items)
 		{
 			// Assigns a new identifier to each item before the batch insert, so any identifiers
@@ -68,8 +69,8 @@ public class MongoPagedRepository<T> : MongoRepository<T>, IPagedRepository<T> w
 			l.SequenceId = ObjectId.GenerateNewId();
 		}
 
-		// The same sequence is enumerated again here, so it has to yield the same item objects
-		// both times or the identifiers set above are lost.
+		// The list is enumerated again here and yields the same item objects, so they keep the
+		// identifiers set above.
 		base.AddMany(items);
 	}
 #pragma warning restore RCS1231
