@@ -30,6 +30,18 @@ public class MongoPolymorphicRepository<T> : MongoPagedRepository<T> where T : c
 		// the migrated schema.
 		this.DbContext.ExecuteOnDemandMigrationForApplication<T>();
 		item.SequenceId = ObjectId.GenerateNewId();
+		if (DbContext.IsAuditSupported && DbContext.AuditProvider.IsEntityAuditEnabled<T>())
+		{
+			bool Func(IClientSessionHandle session)
+			{
+				GetCollectionOfType().InsertOne(session, item);
+				return true;
+			}
+
+			DbContext.AuditProvider.AuditInsertEntity(item, Func);
+			return item;
+		}
+
 		GetCollectionOfType().InsertOne(item);
 
 		return item;
@@ -65,6 +77,7 @@ public class MongoPolymorphicRepository<T> : MongoPagedRepository<T> where T : c
 	{
 		DbContext.ExecuteOnDemandMigrationForApplication<T>();
 
+		items = items.ToList();
 		foreach (var l in items)
 		{
 			l.SequenceId = ObjectId.GenerateNewId();
@@ -87,8 +100,8 @@ public class MongoPolymorphicRepository<T> : MongoPagedRepository<T> where T : c
 		}
 		else
 		{
-			// This enumerates the items a second time, so the sequence has to yield the same
-			// objects that got identifiers above.
+			// This enumerates the list a second time and yields the same objects that got
+			// identifiers above.
 			GetCollectionOfType().InsertMany(items);
 		}
 	}
