@@ -411,8 +411,8 @@ public class ClaimsHelper
         foreach (var currentClaimType in ImpersonationClaimTypes)
         {
             // Each current claim is renamed with the new level's prefix and the unprefixed one
-            // removed, freeing the slot for the impersonated identity. Only the first claim of
-            // each type is kept; the others are dropped.
+            // removed, freeing the slot for the impersonated identity. Every claim of each type
+            // is kept.
             ImpersonateClaims(currentClaimType, impersonatedTypePrefix);
         }
     }
@@ -457,15 +457,19 @@ public class ClaimsHelper
 
     private bool ImpersonateClaims(string currentClaimType, string impersonationPrefix)
     {
-        var currentClaim = FindClaim(currentClaimType);
-        if (currentClaim != null)
+        var currentClaims = FindAllClaims(currentClaimType).ToArray();
+        if (currentClaims.Length != 0)
         {
-            // SetClaimValue drops the Claim's ValueType and properties; only type, value and
-            // issuer carry over.
-            SetClaimValue(impersonationPrefix + currentClaim.Type, currentClaim.Value, currentClaim.Issuer);
-            // Removes every claim of this type, including any others besides the one that was
-            // saved.
-            RemoveClaims(currentClaim.Type);
+            RemoveClaims(impersonationPrefix + currentClaimType);
+            foreach (var currentClaim in currentClaims)
+            {
+                // AddClaimValue drops the Claim's ValueType and properties; only type, value and
+                // issuer carry over.
+                AddClaimValue(impersonationPrefix + currentClaim.Type, currentClaim.Value, currentClaim.Issuer);
+            }
+
+            // Removes every claim of this type, now that all of them were saved.
+            RemoveClaims(currentClaimType);
             return true;
         }
 
@@ -474,12 +478,17 @@ public class ClaimsHelper
 
     private bool ReturnToOriginClaims(string originClaimType, string impersonationPrefix)
     {
-        var impersonatedClaim = FindClaim(impersonationPrefix + originClaimType);
-        if (impersonatedClaim != null)
+        var impersonatedClaims = FindAllClaims(impersonationPrefix + originClaimType).ToArray();
+        if (impersonatedClaims.Length != 0)
         {
             // The impersonated value for this type is replaced; if nothing was saved at this
             // level, the current claim is left as it is.
-            SetClaimValue(originClaimType, impersonatedClaim.Value, impersonatedClaim.Issuer);
+            RemoveClaims(originClaimType);
+            foreach (var impersonatedClaim in impersonatedClaims)
+            {
+                AddClaimValue(originClaimType, impersonatedClaim.Value, impersonatedClaim.Issuer);
+            }
+
             RemoveClaims(impersonationPrefix + originClaimType);
             return true;
         }
