@@ -222,7 +222,7 @@ public static class ClaimsPrincipalExtensions
     public static string? GetClientId(this ClaimsPrincipal user, ILogger? logger = null)
     {
         CheckAuthenticate(user, logger);
-        return GetClaimValue(user, logger, KnownClaimTypes.ClientId);
+        return user.Claims.FindClaimValue(KnownClaimTypes.ClientId);
     }
 
     public static bool IsUserContext(this ClaimsPrincipal user, ILogger? logger = null)
