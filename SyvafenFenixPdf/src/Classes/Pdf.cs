@@ -242,7 +242,7 @@ namespace Syvafen.Fenix.Pdf.Classes
 
             using (PdfDocumentProcessor processor = new PdfDocumentProcessor())
             {
-                processor.LoadDocument(pathNamePdf);
+                processor.LoadDocument(new MemoryStream(System.IO.File.ReadAllBytes(pathNamePdf)));
                 VysledekStatus vysl = new VysledekStatus();
                 vysl.Status = EnStatus.Error;
 
