@@ -28,6 +28,8 @@ public class IdentityManagerServiceBuilder : IIdentityManagerServiceBuilder
     public Assembly? BuiltInRoleAuthorizationsAssembly { get; set; }
 
     public Assembly? WorkerUnitsAssembly { get; set; }
+
+    public ApiAuthorizationMetadataBuilder? ApiAuthorizationMetadata { get; set; }
     public IIdentityManagerServiceBuilder SetTenantCreationParticipant(Assembly workerUnitsAssembly)
     {
         WorkerUnitsAssembly = workerUnitsAssembly;
@@ -74,6 +76,7 @@ public class IdentityManagerServiceBuilder : IIdentityManagerServiceBuilder
     {
         var metOptions = new ApiAuthorizationMetadataBuilder(serviceCode, apiLocalizationResourceName);
         options.Invoke(metOptions);
+        ApiAuthorizationMetadata = metOptions;
         return this;
     }
 }
