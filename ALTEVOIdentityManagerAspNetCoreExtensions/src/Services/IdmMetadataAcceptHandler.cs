@@ -103,10 +103,11 @@ public class IdmMetadataAcceptHandler : IMetadataAcceptHandler
                 var handler = scope.ScopeProvider.GetRequiredService<IMetadataImporterServiceHandler>();
                 var exchangeProvider = scope.ScopeProvider.GetRequiredService<IBuiltInAuthorizationMetadataExchangeProvider>();
 
-                // The right-objects assembly is left out of this check. A service that supplies
-                // only right objects does not get its application group created here.
+                // The right-objects assembly is part of this check. A service that supplies
+                // only right objects also gets its application group created here.
                 var anyMetadata =
                     Builder.ApiAuthorizationMetadataBuilder != null
+                    || Builder.BuiltInRightObjectsAssembly != null
                     || Builder.BuiltInRolesAssembly != null
                     || Builder.BuiltInRoleAuthorizationsAssembly != null;
 
