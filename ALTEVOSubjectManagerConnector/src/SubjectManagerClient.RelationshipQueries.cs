@@ -106,18 +106,22 @@ namespace ALTEVO.SubjectManager.Connector
 			var request = (await AddAuthenticationAndHeaders(Client.GetAsync(uri), ct))
 				.WithCancellationToken(ct);
 
+			// Allow passing optional parameter for controlling data access level.
+			request = request.WithArgument("accessLevel", accessLevel);
+
 			// Include paging and filter arguments
 			request = request.WithArguments(pagingFilter);
 
 			if (filter is not null)
 			{
-				// The caller's filter loses its ModifiedFrom value for good, because it is cleared
-				// here and never restored. This keeps WithArguments from sending it in its default
+				// The caller's filter has its ModifiedFrom value cleared here and restored right
+				// after WithArguments. This keeps WithArguments from sending it in its default
 				// format, so it is sent once, below, in a fixed UTC form.
 				var modifiedFrom = filter.ModifiedFrom;
 				filter.ModifiedFrom = null;
 
 				request = request.WithArguments(filter);
+				filter.ModifiedFrom = modifiedFrom;
 
 				// The value is converted to UTC and written with the round-trip "o" format, which
 				// ends in "Z", so the query does not depend on the client's local time zone.
@@ -143,26 +147,30 @@ namespace ALTEVO.SubjectManager.Connector
 		{
 			ct.ThrowIfCancellationRequested();
 
-			var uri = $"{ApiVersionPrefix}/OrganizationRelationships/solutionpartners";
+			var uri = $"{ApiVersionPrefix}/OrganizationRelationships/suppliers";
 
-			Logger?.LogInformation($"Retrieving Organization solutionpartner relationships from {CombineUri(uri)}");
+			Logger?.LogInformation($"Retrieving Organization supplier relationships from {CombineUri(uri)}");
 
 			// Build a request URL with authentication
 			var request = (await AddAuthenticationAndHeaders(Client.GetAsync(uri), ct))
 				.WithCancellationToken(ct);
+
+			// Allow passing optional parameter for controlling data access level.
+			request = request.WithArgument("accessLevel", accessLevel);
 
 			// Include paging and filter arguments
 			request = request.WithArguments(pagingFilter);
 
 			if (filter is not null)
 			{
-				// The caller's filter loses its ModifiedFrom value for good, because it is cleared
-				// here and never restored. This keeps WithArguments from sending it in its default
+				// The caller's filter has its ModifiedFrom value cleared here and restored right
+				// after WithArguments. This keeps WithArguments from sending it in its default
 				// format, so it is sent once, below, in a fixed UTC form.
 				var modifiedFrom = filter.ModifiedFrom;
 				filter.ModifiedFrom = null;
 
 				request = request.WithArguments(filter);
+				filter.ModifiedFrom = modifiedFrom;
 
 				// The value is converted to UTC and written with the round-trip "o" format, which
 				// ends in "Z", so the query does not depend on the client's local time zone.
