@@ -76,8 +76,9 @@ namespace ALTEVO.SubjectManager.Connector
                 request = request.WithArguments(baseEntityFilter);
             }
 
-            // Unlike the update and create calls, this request never receives an accessLevel
-            // argument, so the accessLevel parameter has no effect on it.
+            // Like the update and create calls, this request carries the caller's accessLevel
+            // argument.
+            request = request.WithArgument("accessLevel", accessLevel);
             var result = await request.As<CollectionResult<OrganizationRelationshipModel>>();
 
             return result;
