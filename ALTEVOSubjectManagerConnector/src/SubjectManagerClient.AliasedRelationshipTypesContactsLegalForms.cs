@@ -157,8 +157,12 @@ public partial class SubjectManagerClient :
             .WithArgument("accessLevel", accessLevel)
             .WithCancellationToken(ct);
         // Without a paging filter no Offset or Limit is sent and the server's default page
-        // applies. The filter argument is accepted but never added to the request, so it has no
-        // effect on the query.
+        // applies. The filter's public properties are added to the query as arguments.
+        if (filter != null)
+        {
+            request = request.WithArguments(filter);
+        }
+
         if (pagingFilter != null)
         {
             // The argument names "Offset" and "Limit" are the query keys the server reads;
