@@ -100,11 +100,12 @@ public partial class SubjectManagerClient : SecuredApiClientBase<SubjectManagerC
         var uri = $"{ApiVersionPrefix}/Persons";
         Logger.LogInformation("Create person on {uri}", CombineUri(uri));
 
-        // includeDefaultImages and accessLevel go in the query string, and the model goes in the
-        // body.
+        // applicationCode, includeDefaultImages and accessLevel go in the query string, and the
+        // model goes in the body.
         var request = await AddAuthenticationAndHeaders(Client
                 .PostAsync(uri), ct)
             .WithBody(model)
+            .WithArgument(nameof(applicationCode), applicationCode)
             .WithArgument(nameof(includeDefaultImages), includeDefaultImages)
             .WithArgument(nameof(accessLevel), accessLevel)
             .WithCancellationToken(ct);
@@ -171,9 +172,12 @@ public partial class SubjectManagerClient : SecuredApiClientBase<SubjectManagerC
         // Reads are logged at debug level, while creates and deletes are logged at information
         // level.
         Logger.LogDebug("Get countries on {uri}", CombineUri(uri));
-        // The request is sent with only authentication and headers; no query arguments are
-        // attached. A non-success status throws when the result is read.
-        var request = await AddAuthenticationAndHeaders(Client.GetRequest(uri), ct);
+        // The paging filter and sort flag are sent as query arguments. A non-success status
+        // throws when the result is read.
+        var request = await AddAuthenticationAndHeaders(Client.GetRequest(uri), ct)
+            .WithArguments(pagingFilter)
+            .WithArgument(nameof(sortByPosition), sortByPosition)
+            .WithCancellationToken(ct);
 
         var result = await request.As<CollectionResult<CountryModel>>();
         return result;
