@@ -202,6 +202,7 @@ public partial class SubjectManagerClient : SecuredApiClientBase<SubjectManagerC
 		var requestUri = ApiVersionPrefix + "/Healthcheck";
 		Logger.LogInformation($"Retrieving healthcheck from {CombineUri(requestUri)}");
 		var request = (await AddAuthenticationAndHeaders(Client.GetAsync(requestUri), ct))
+		.WithOptions(ignoreHttpErrors: true)
 		.WithCancellationToken(ct);
 
 		// Only the status code decides the result. Exceptions from the request or from
