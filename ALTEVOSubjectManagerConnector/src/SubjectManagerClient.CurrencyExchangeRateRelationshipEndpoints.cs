@@ -223,10 +223,11 @@ public partial class SubjectManagerClient : SecuredApiClientBase<SubjectManagerC
         {
             var upToLatestDate = filter.UpToLatestDate;
             // UpToLatestDate is cleared before the filter is turned into query arguments, so that
-            // it is sent only once, in the explicit format below. The caller's filter object still
-            // has UpToLatestDate set to null after this call returns.
+            // it is sent only once, in the explicit format below. The value is put back on the
+            // caller's filter object once the arguments have been added.
             filter.UpToLatestDate = null;
             request = request.WithArguments(filter);
+            filter.UpToLatestDate = upToLatestDate;
             // The date is converted to UTC and written in the round-trip "o" format. This keeps
             // the server's reading of it independent of this machine's time zone and culture. A
             // Kind of Unspecified is treated as local time by ToUniversalTime.
@@ -284,7 +285,7 @@ public partial class SubjectManagerClient : SecuredApiClientBase<SubjectManagerC
         if (model is null) throw new ArgumentNullException(nameof(model));
         ct.ThrowIfCancellationRequested();
 
-        var resource = $"{ApiVersionPrefix}/OrganizationRelationships/{Uri.UnescapeDataString(relationshipId)}/data";
+        var resource = $"{ApiVersionPrefix}/OrganizationRelationships/{Uri.EscapeDataString(relationshipId)}/data";
         Logger.LogInformation($"Create Organization relationship on {CombineUri(resource)}");
         var request = (await AddAuthenticationAndHeaders(Client.PostAsync(resource), ct))
             .WithBody(model)
@@ -301,7 +302,7 @@ public partial class SubjectManagerClient : SecuredApiClientBase<SubjectManagerC
         if (string.IsNullOrEmpty(solutionPartnerTenantId)) throw new ArgumentNullException(nameof(solutionPartnerTenantId));
         ct.ThrowIfCancellationRequested();
 
-        var resource = $"{ApiVersionPrefix}/OrganizationRelationships/federation/{Uri.UnescapeDataString(relationshipId)}";
+        var resource = $"{ApiVersionPrefix}/OrganizationRelationships/federation/{Uri.EscapeDataString(relationshipId)}";
         Logger.LogInformation($"Update Organization relationship standard federation data on {CombineUri(resource)}");
         // solutionPartnerTenantId is sent as a query argument, and this PUT has no request body.
         var request = (await AddAuthenticationAndHeaders(Client.PutAsync(resource), ct))
