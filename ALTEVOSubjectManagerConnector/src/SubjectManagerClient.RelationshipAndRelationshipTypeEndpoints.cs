@@ -154,6 +154,7 @@ namespace ALTEVO.SubjectManager.Connector
                 var modifiedFrom = filter.ModifiedFrom;
                 filter.ModifiedFrom = null;
                 request = request.WithArguments(filter);
+                filter.ModifiedFrom = modifiedFrom;
                 if (modifiedFrom != null)
                     request = request.WithArgument("modifiedFrom", modifiedFrom.Value.ToUniversalTime().ToString("o"));
             }
@@ -182,6 +183,7 @@ namespace ALTEVO.SubjectManager.Connector
                 var modifiedFrom = filter.ModifiedFrom;
                 filter.ModifiedFrom = null;
                 request = request.WithArguments(filter);
+                filter.ModifiedFrom = modifiedFrom;
                 if (modifiedFrom != null)
                     request = request.WithArgument("modifiedFrom", modifiedFrom.Value.ToUniversalTime().ToString("o"));
             }
@@ -210,6 +212,7 @@ namespace ALTEVO.SubjectManager.Connector
                 var modifiedFrom = filter.ModifiedFrom;
                 filter.ModifiedFrom = null;
                 request = request.WithArguments(filter);
+                filter.ModifiedFrom = modifiedFrom;
                 if (modifiedFrom != null)
                     request = request.WithArgument("modifiedFrom", modifiedFrom.Value.ToUniversalTime().ToString("o"));
             }
@@ -300,6 +303,10 @@ namespace ALTEVO.SubjectManager.Connector
             {
                 request = request.WithArgument("Offset", pagingFilter.Offset);
                 request = request.WithArgument("Limit", pagingFilter.Limit);
+            }
+            if (filter != null)
+            {
+                request = request.WithArguments(filter);
             }
 
             return await request.As<CollectionResult<OrganizationRelationshipTypeModelSummary>>();
