@@ -115,7 +115,7 @@ public partial class SubjectManagerClient : SecuredApiClientBase<SubjectManagerC
 
     public Task<OrganizationModel> GetOrganizationByIdentificationAsync(string organizationCode, bool includeDefaultImages = false, DataAccessLevel accessLevel = DataAccessLevel.Default, CancellationToken ct = default)
     {
-        return GetOrganizationByIdentificationAsync(organizationCode, string.Empty, includeDefaultImages, accessLevel, false, ct);
+        return GetOrganizationByIdentificationAsync(organizationCode, includeDefaultImages, accessLevel, acceptNotFound: false, ct: ct);
     }
 
     /// <summary>
