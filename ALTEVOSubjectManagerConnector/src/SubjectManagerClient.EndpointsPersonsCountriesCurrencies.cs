@@ -233,7 +233,7 @@ public partial class SubjectManagerClient : SecuredApiClientBase<SubjectManagerC
         var resource = $"{ApiVersionPrefix}/Countries";
         Logger.LogInformation($"Retrieving countries from {CombineUri(resource)}");
 
-        IRequest request = Client.GetAsync(resource)
+        IRequest request = (await AddAuthenticationAndHeaders(Client.GetAsync(resource), ct))
             .WithArgument(nameof(sortByPosition), sortByPosition)
             .WithCancellationToken(ct);
 
@@ -266,7 +266,7 @@ public partial class SubjectManagerClient : SecuredApiClientBase<SubjectManagerC
         var resource = $"{ApiVersionPrefix}/Countries/export";
         Logger.LogInformation($"Retrieving countries from {CombineUri(resource)}");
 
-        IRequest request = Client.GetAsync(resource)
+        IRequest request = (await AddAuthenticationAndHeaders(Client.GetAsync(resource), ct))
             .WithArgument(nameof(sortByPosition), sortByPosition)
             .WithCancellationToken(ct);
 
