@@ -77,9 +77,9 @@ namespace ALTEVO.SubjectManager.Connector
             Logger.LogInformation($"Retrieving Currency from {this.CombineUri(url)}");
             var request = (await this.AddAuthenticationAndHeaders(Client.GetAsync(url), ct))
                 .WithArgument(nameof(accessLevel), accessLevel)
-                .WithOptions(ignoreHttpErrors: false)
+                .WithOptions(ignoreHttpErrors: acceptNotFound)
                 .WithCancellationToken(ct);
-            CurrencyModel result = await request.As<CurrencyModel>();
+            CurrencyModel result = await this.GetSingleResultAsync<CurrencyModel>(request, acceptNotFound, ct);
 
             return result;
         }
@@ -95,9 +95,9 @@ namespace ALTEVO.SubjectManager.Connector
             Logger.LogInformation($"Retrieving Currency from {this.CombineUri(url)}");
             var request = (await this.AddAuthenticationAndHeaders(Client.GetAsync(url), ct))
                 .WithArgument(nameof(accessLevel), accessLevel)
-                .WithOptions(ignoreHttpErrors: false)
+                .WithOptions(ignoreHttpErrors: acceptNotFound)
                 .WithCancellationToken(ct);
-            CurrencyModel result = await request.As<CurrencyModel>();
+            CurrencyModel result = await this.GetSingleResultAsync<CurrencyModel>(request, acceptNotFound, ct);
 
             return result;
         }
