@@ -162,11 +162,12 @@ public partial class SubjectManagerClient
         {
             var modifiedFrom = filter.ModifiedFrom;
             // ModifiedFrom is cleared before the filter is serialized so it is not sent in its
-            // default format; it is re-added below as a UTC ISO 8601 round-trip string. This
-            // changes the caller's filter object, so the value is null after the call.
+            // default format; it is re-added below as a UTC ISO 8601 round-trip string. The
+            // caller's value is put back once the filter has been serialized.
             filter.ModifiedFrom = null;
 
             request = request.WithArguments(filter);
+            filter.ModifiedFrom = modifiedFrom;
 
             if (modifiedFrom.HasValue)
             {
@@ -186,7 +187,7 @@ public partial class SubjectManagerClient
     }
 
     /// <summary>
-    /// Returns null only when acceptNotFound is true and the error response has no usable body.
+    /// Returns null only when acceptNotFound is true and the server answers 404.
     /// </summary>
     public async Task<OrganizationRelationshipModel?> GetOrganizationRelationshipAsync(DataAccessLevel accessLevel,
                                                                                        string relationshipId,
@@ -203,14 +204,13 @@ public partial class SubjectManagerClient
 
         var request = await AddAuthenticationAndHeaders(Client.GetAsync(requestUri), ct).ConfigureAwait(false);
 
-        // When acceptNotFound is false, any error status throws. When it is true, every HTTP error
-        // is ignored, not only 404, and the result comes from whatever body the error response
-        // has, which may be null.
+        // When acceptNotFound is false, any error status throws. When it is true, a 404 gives
+        // null and every other error status still throws.
         request = request.WithOptions(ignoreHttpErrors: acceptNotFound)
                          .WithArgument(nameof(accessLevel), accessLevel)
                          .WithCancellationToken(ct);
 
-        var model = await request.As<OrganizationRelationshipModel?>()
+        var model = await GetSingleResultAsync<OrganizationRelationshipModel?>(request, acceptNotFound, ct)
                                  .ConfigureAwait(false);
 
         return model;
