@@ -32,10 +32,12 @@ namespace Syvafen.Fenix.Opravneni {
             inicialized = true;
         }
         internal void NacteniPrirazenychOpravneni() {   
-            // Repeated Initialize calls add to the existing list without clearing it, so codes
-            // from an earlier user or application stay.
+            // Repeated Initialize calls clear the existing list first, so codes from an earlier
+            // user or application do not stay.
             if (pridelenaOpravneni == null)
                 pridelenaOpravneni = new List<string>();
+            else
+                pridelenaOpravneni.Clear();
             using (OleDbConnection conn = new OleDbConnection(connectionString))
                 try {
                     conn.Open();
