@@ -416,6 +416,8 @@ namespace Syvafen.Fenix.OOU.Business.DB
                 this.cmdUlozAgendovyList.Parameters["tech_bezpecnost_opatreni"].Value = masterRow.tech_bezpecnost_opatreni;
             }
 
+            this.cmdUlozAgendovyList.Parameters["id_uzivatel"].Value = FenixClient.Instance.UserFenix.ID;
+            this.cmdUlozAgendovyList.Parameters["datumcas_zmeny"].Value = DateTime.Now;
             this.cmdUlozAgendovyList.Parameters["Original_id"].Value = masterRow.IdAgendovyList;
             this.cmdUlozAgendovyList.ExecuteNonQuery();
         }
