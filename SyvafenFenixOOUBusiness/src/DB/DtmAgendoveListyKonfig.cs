@@ -128,6 +128,8 @@ namespace Syvafen.Fenix.OOU.Business.DB
                 throw new Exception("Chybí data pro uložení konfigurace subjektů agendy.");
             }
             OleDbTransaction transaction = null;
+            List<DtsAgendoveListyKonfig.SubjektyAgendaRow> ulozeneRadky = new List<DtsAgendoveListyKonfig.SubjektyAgendaRow>();
+            List<object> puvodniId = new List<object>();
             try
             {
                 OpenDbConnection();
@@ -141,6 +143,8 @@ namespace Syvafen.Fenix.OOU.Business.DB
                 foreach (DataRowView dv in dvSubjektyAgendaMajitel)
                 {
                     DtsAgendoveListyKonfig.SubjektyAgendaRow subjektAgenda = (DtsAgendoveListyKonfig.SubjektyAgendaRow)dv.Row;
+                    ulozeneRadky.Add(subjektAgenda);
+                    puvodniId.Add(subjektAgenda["id"]);
                     // A row with id 0 is treated as new even when it is not marked Added.
                     if (subjektAgenda.RowState == DataRowState.Added || subjektAgenda.id == 0)
                     {
@@ -150,11 +154,15 @@ namespace Syvafen.Fenix.OOU.Business.DB
                     {
                         UlozSubjektAgendaUpdate(subjektAgenda, transaction);
                     }
-                    // Each row is accepted right after its statements run, before the commit.
-                    subjektAgenda.AcceptChanges();
                 }
 
                 transaction.Commit();
+
+                // The rows are accepted only after the commit succeeds.
+                foreach (DtsAgendoveListyKonfig.SubjektyAgendaRow ulozenyRadek in ulozeneRadky)
+                {
+                    ulozenyRadek.AcceptChanges();
+                }
 
                 // The commands are detached after commit so later use does not reference a
                 // finished transaction.
@@ -177,6 +185,10 @@ namespace Syvafen.Fenix.OOU.Business.DB
                 }
                 catch
                 {
+                }
+                for (int i = 0; i < ulozeneRadky.Count; i++)
+                {
+                    ulozeneRadky[i]["id"] = puvodniId[i];
                 }
                 throw;
             }
