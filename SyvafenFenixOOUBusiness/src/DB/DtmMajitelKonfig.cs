@@ -3,6 +3,7 @@ using Syvafen.Fenix.SpolecneKlient.LicensingII;
 using System;
 using System.Data;
 using System.Data.OleDb;
+using System.Collections.Generic;
 using System.Text;
 
 namespace Syvafen.Fenix.OOU.Business.DB
@@ -155,6 +156,9 @@ namespace Syvafen.Fenix.OOU.Business.DB
             }
 
             OleDbTransaction transaction = null;
+            List<DtsMajitelKonfig.SubjektyRow> zpracovaneRadky = new List<DtsMajitelKonfig.SubjektyRow>();
+            List<DtsMajitelKonfig.SubjektyRow> vlozeneRadky = new List<DtsMajitelKonfig.SubjektyRow>();
+            List<object> puvodniId = new List<object>();
 
             try
             {
@@ -173,6 +177,8 @@ namespace Syvafen.Fenix.OOU.Business.DB
                     // because it has no database id yet.
                     if (row.RowState == System.Data.DataRowState.Added || row.id == 0)
                     {
+                        vlozeneRadky.Add(row);
+                        puvodniId.Add(row[detailDataTable.idColumn]);
                         UlozSubjektMajiteleInsert(row, transaction);
                     }
                     else if (row.RowState == System.Data.DataRowState.Modified || row.RowState == System.Data.DataRowState.Unchanged)
@@ -180,15 +186,20 @@ namespace Syvafen.Fenix.OOU.Business.DB
                         UlozSubjektMajiteleUpdate(row, transaction);
                     }
 
-                    // Accepting each row marks it as saved, so a later save does not treat it as
-                    // new again.
-                    row.AcceptChanges();
+                    zpracovaneRadky.Add(row);
                 }
 
                 // The change stamp is written in the same transaction, so it is committed only
                 // together with the subject rows.
                 ZapisDatumZmenySubjektuMajitele(masteRow.ico, transaction);
                 transaction.Commit();
+
+                // Accepting each row after the commit marks it as saved, so a later save does not
+                // treat it as new again.
+                foreach (DtsMajitelKonfig.SubjektyRow row in zpracovaneRadky)
+                {
+                    row.AcceptChanges();
+                }
 
                 // Detaching the transaction leaves the shared commands usable after this
                 // transaction has ended.
@@ -206,6 +217,10 @@ namespace Syvafen.Fenix.OOU.Business.DB
                     }
                 }
                 catch { }
+                for (int i = vlozeneRadky.Count - 1; i >= 0; i--)
+                {
+                    vlozeneRadky[i][detailDataTable.idColumn] = puvodniId[i];
+                }
                 throw;
             }
             finally
