@@ -6,7 +6,7 @@ namespace ALTEVO.Core.Telemetry.Client.Logger.Serilog.Enrichers
 {
     /// <summary>
     /// A Serilog log event enricher that adds Elastic.Apm <see cref="Activity.TraceId"/> and
-    /// <see cref="Activity.Id"/> properties to the LogEvent if not already present
+    /// <see cref="Activity.SpanId"/> properties to the LogEvent if not already present
     /// to enable correlation of Elastic.Apm telemetry.
     /// </summary>
     public sealed class ElasticApmEnricher : ILogEventEnricher
@@ -26,10 +26,10 @@ namespace ALTEVO.Core.Telemetry.Client.Logger.Serilog.Enrichers
             if (Activity.Current == null)
                 return;
 
-            // Activity.Id is the full W3C id of the current activity, which holds the trace id as
-            // well as the span id; a property already set by the caller is kept.
+            // Activity.SpanId identifies the current activity within its trace; a property already
+            // set by the caller is kept.
             logEvent.AddPropertyIfAbsent(
-                propertyFactory.CreateProperty("ElasticApmTransactionId", Activity.Current.Id));
+                propertyFactory.CreateProperty("ElasticApmTransactionId", Activity.Current.SpanId.ToHexString()));
             // TraceId is a struct and is captured as a scalar; the names carry an ElasticApm
             // prefix while the values come from System.Diagnostics.Activity.
             logEvent.AddPropertyIfAbsent(
