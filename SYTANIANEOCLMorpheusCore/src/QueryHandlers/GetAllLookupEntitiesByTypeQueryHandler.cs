@@ -89,8 +89,8 @@ namespace SYTANIA.NEO.CL.Morpheus.Core.QueryHandlers
                 for (var cnt = 0; cnt < values.Length; cnt++)
                 {
                     var key = values.GetValue(cnt)!.ToString();
-                    // The code filter is a case-sensitive prefix match on the enum member name.
-                    if (string.IsNullOrEmpty(query.Code) || key!.StartsWith(query.Code!))
+                    // The code filter is a case-insensitive substring match on the enum member name.
+                    if (string.IsNullOrEmpty(query.Code) || key!.Contains(query.Code!, StringComparison.OrdinalIgnoreCase))
                     {
                         // Each generated entity gets a new random id on every call, so ids from
                         // enum-based lookups are not stable between requests.
