@@ -125,32 +125,32 @@ namespace Syvafen.Fenix.UpdateServiceControl {
 			this.OnListChanged(new ListChangedEventArgs(ListChangedType.Reset, -1));
 		}
 
-		protected bool SupportsSortingCore() {
-			return true;
+		protected override bool SupportsSortingCore {
+			get { return true; }
 		}
 
-		protected bool IsSortedCore() {
-			return sorted;
+		protected override bool IsSortedCore {
+			get { return sorted; }
 		}
 
-		protected void RemoveSortCore() {
+		protected override void RemoveSortCore() {
 			sorted = false;
 		}
 
-		protected ListSortDirection SortDirectionCore() {
-			return sortDirection;
+		protected override ListSortDirection SortDirectionCore {
+			get { return sortDirection; }
 		}
 
-		protected PropertyDescriptor SortPropertyCore() {
-			return sortProperty;
+		protected override PropertyDescriptor SortPropertyCore {
+			get { return sortProperty; }
 		}
 
 		#endregion
 
 		#region Finding
 
-		protected bool SupportsSearchingCore() {
-			return true;
+		protected override bool SupportsSearchingCore {
+			get { return true; }
 		}
 
 		protected override int FindCore(PropertyDescriptor prop, object key) {
