@@ -45,30 +45,30 @@ namespace Syvafen.Fenix.UpdateServiceControl
             this.OnListChanged(new ListChangedEventArgs(ListChangedType.Reset, -1));
         }
 
-        protected bool SupportsSortingCore()
+        protected override bool SupportsSortingCore
         {
-            return true;
+            get { return true; }
         }
-        protected bool IsSortedCore()
+        protected override bool IsSortedCore
         {
-            return sorted;
+            get { return sorted; }
         }
-        protected void RemoveSortCore()
+        protected override void RemoveSortCore()
         {
             this.sorted = false;
         }
-        protected ListSortDirection SortDirectionCore()
+        protected override ListSortDirection SortDirectionCore
         {
-            return this.sortDirection;
+            get { return this.sortDirection; }
         }
-        protected PropertyDescriptor SortPropertyCore()
+        protected override PropertyDescriptor SortPropertyCore
         {
-            return this.sortProperty;
+            get { return this.sortProperty; }
         }
 
-        protected bool SupportsSearchingCore()
+        protected override bool SupportsSearchingCore
         {
-            return true;
+            get { return true; }
         }
         protected override int FindCore(PropertyDescriptor prop, object key)
         {
