@@ -165,6 +165,9 @@ namespace Syvafen.Fenix.UpdateServiceControl {
 			if (e.ColumnIndex == 1) {
 				return;	// column without sorting
 			}
+			if (dgvDbLogView.DataSource == null) {
+				return;	// no list bound yet
+			}
 
 			var oldSortPosition = SortOrder.None;
 			foreach (DataGridViewColumn col in dgvDbLogView.Columns) {
