@@ -59,10 +59,10 @@ namespace ALTEVO.IdentityManager.AspNetCore.Authorization.HealthChecks
 
             var responseReadiness = await httpClient.SendAsync(requestReadiness, cancellationToken).ConfigureAwait(false);
 
-            // Any status other than 404 counts as healthy, including 500 or 503; only a missing
-            // readiness endpoint triggers the liveness probe.
+            // Any status other than 404 is judged by the readiness response itself: only 2xx is
+            // healthy. Only a missing readiness endpoint triggers the liveness probe.
             if (responseReadiness.StatusCode != HttpStatusCode.NotFound)
-                return HealthCheckResult.Healthy();
+                return responseReadiness.IsSuccessStatusCode ? HealthCheckResult.Healthy() : HealthCheckResult.Unhealthy();
 
             var responseLive = await httpClient.SendAsync(requestLive, cancellationToken).ConfigureAwait(false);
 
