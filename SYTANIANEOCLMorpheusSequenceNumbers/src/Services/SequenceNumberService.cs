@@ -129,7 +129,19 @@ public class SequenceNumberService : BaseService, ISequenceNumberService
 
         if (seqNumb is null)
         {
-            seqNumb = await AddSequenceNumberAsync(applicationCode, agendaId, subAgenda, year, initialSequenceNumber, mask, ct);
+            try
+            {
+                seqNumb = await AddSequenceNumberAsync(applicationCode, agendaId, subAgenda, year, initialSequenceNumber, mask, ct);
+            }
+            catch (Exception)
+            {
+                // Another request may have stored the counter for this key in the meantime.
+                seqNumb = await GetSequenceNumberAsync(applicationCode, agendaId, subAgenda, year, initialSequenceNumber, mask, ct);
+                if (seqNumb is null)
+                {
+                    throw;
+                }
+            }
         }
         return seqNumb;
     }
