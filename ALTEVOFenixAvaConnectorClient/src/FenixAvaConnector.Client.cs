@@ -5,6 +5,7 @@ using ALTEVO.FenixAvaConnector.Contracts.AvaModels;
 using Microsoft.Extensions.Options;
 using Microsoft.Extensions.Logging;
 using System;
+using System.Net;
 using System.Threading;
 using System.Threading.Tasks;
 using System.Collections.Generic;
@@ -31,7 +32,11 @@ namespace ALTEVO.FenixAvaConnector.Client
                 .WithBaseEntityFilter(baseEntityFilter)
                 .WithCancellationToken(ct);
             var response = await apiRequest
+                .WithOptions(ignoreHttpErrors: true)
                 .AsResponse();
+
+            if (acceptNotFound && response.Status == HttpStatusCode.NotFound)
+                return null;
 
             if (!response.IsSuccessStatusCode)
             {
@@ -105,7 +110,11 @@ namespace ALTEVO.FenixAvaConnector.Client
             var apiRequest = (await AddAuthentication(Client.GetAsync(request), ct))
                 .WithCancellationToken(ct);
             var response = await apiRequest
+                .WithOptions(ignoreHttpErrors: true)
                 .AsResponse();
+
+            if (acceptNotFound && response.Status == HttpStatusCode.NotFound)
+                return null;
 
             if (!response.IsSuccessStatusCode)
             {
@@ -129,7 +138,11 @@ namespace ALTEVO.FenixAvaConnector.Client
             var apiRequest = (await AddAuthentication(Client.GetAsync(request), ct))
                 .WithCancellationToken(ct);
             var response = await apiRequest
+                .WithOptions(ignoreHttpErrors: true)
                 .AsResponse();
+
+            if (acceptNotFound && response.Status == HttpStatusCode.NotFound)
+                return null;
 
             if (!response.IsSuccessStatusCode)
             {
