@@ -4,6 +4,7 @@ using ALTEVO.Core.Paging.Contracts;
 using ALTEVO.Core.Paging.Contracts.Filters;
 using ALTEVO.FenixAvaConnector.Client.Options;
 using ALTEVO.FenixAvaConnector.Contracts.AvaModels;
+using System.Net;
 using Microsoft.Extensions.Logging;
 using Microsoft.Extensions.Options;
 using Pathoschild.Http.Client;
@@ -56,8 +57,12 @@ public partial class FenixAvaConnectorClient : SecuredApiClientBase<FenixAvaConn
         Logger.LogInformation($"Retrieving legal form type from {CombineUri(uri)}");
 
         var requestMessage = (await AddAuthentication(Client.GetAsync(uri), ct))
+            .WithOptions(ignoreHttpErrors: true)
             .WithCancellationToken(ct);
         var responseMessage = await requestMessage.AsResponse();
+
+        if (acceptNotFound && responseMessage.Status == HttpStatusCode.NotFound)
+            return null;
 
         if (!responseMessage.IsSuccessStatusCode)
         {
@@ -65,8 +70,8 @@ public partial class FenixAvaConnectorClient : SecuredApiClientBase<FenixAvaConn
             throw new ApiException(responseMessage, responseBody);
         }
 
-        // Any non-success status, 404 included, has already thrown at line 62, so acceptNotFound
-        // only matters if GetSingleResultAsync itself treats a success response as not found.
+        // A 404 with acceptNotFound has already returned null and any other non-success status has
+        // already thrown, so GetSingleResultAsync only sees success responses here.
         return await GetSingleResultAsync<LegalFormTypeModel>(requestMessage, acceptNotFound, ct);
     }
 
@@ -125,8 +130,12 @@ public partial class FenixAvaConnectorClient : SecuredApiClientBase<FenixAvaConn
         Logger.LogInformation($"Retrieving files from {CombineUri(uri)}");
 
         var requestMessage = (await AddAuthentication(Client.GetAsync(uri), ct))
+            .WithOptions(ignoreHttpErrors: true)
             .WithCancellationToken(ct);
         var responseMessage = await requestMessage.AsResponse();
+
+        if (acceptNotFound && responseMessage.Status == HttpStatusCode.NotFound)
+            return null;
 
         if (!responseMessage.IsSuccessStatusCode)
         {
