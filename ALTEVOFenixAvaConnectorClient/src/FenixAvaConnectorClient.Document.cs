@@ -1,6 +1,7 @@
 #pragma warning disable CS8632
 
 using System;
+using System.Net;
 using ALTEVO.Core.ApiConnector;
 using ALTEVO.Core.Domain.Contracts;
 using ALTEVO.FenixAvaConnector.Contracts.AvaModels;
@@ -34,10 +35,16 @@ namespace ALTEVO.FenixAvaConnector.Client
             IRequest request = (await AddAuthentication(Client.PostAsJsonAsync(cUri, point), ct))
                 .WithArgument("recordId", recordId.ToString())
                 .WithArgument("fenixIco", fenixIco.ToString())
-                .WithOptions(false, acceptNotFound)
+                .WithOptions(true, acceptNotFound)
                 .WithCancellationToken(ct);
 
             var response = await request.AsResponse();
+
+            // Runs before the status check, so it also inspects not-found responses.
+            await AssertNotFoundByApiVersionMessage(response, acceptNotFound);
+
+            if (acceptNotFound && response.Status == HttpStatusCode.NotFound)
+                return default;
 
             if (!response.IsSuccessStatusCode)
             {
@@ -45,9 +52,6 @@ namespace ALTEVO.FenixAvaConnector.Client
                 throw new ApiException(response, errorContent);
             }
 
-
-            // Runs only after the status check passes, so it inspects successful responses only.
-            await AssertNotFoundByApiVersionMessage(response, acceptNotFound);
             
             return await response.As<DocumentModel>();
         }
@@ -67,13 +71,15 @@ namespace ALTEVO.FenixAvaConnector.Client
                 .WithArgument(nameof(recordId), recordId.ToString())
                 .WithArgument("fenixIco",fenixIco.ToString())
                 .WithArgument(nameof(baseEntityFilter), baseEntityFilter)
-                .WithOptions(false, acceptNotFound)
+                .WithOptions(true, acceptNotFound)
                 .WithCancellationToken(ct);
 
             var response = await request.AsResponse();
 
-            // A non-success status throws ApiException. The acceptNotFound flag reaches only
-            // WithOptions here, since this method has no separate not-found assertion.
+            if (acceptNotFound && response.Status == HttpStatusCode.NotFound)
+                return default;
+
+            // Any other non-success status throws ApiException.
             if (!response.IsSuccessStatusCode)
             {
                 var errorContent = await response.AsString();
