@@ -6,10 +6,13 @@ Public Class FormStateSaver
     Public Shared Sub Ulozit(ByVal frm As Form)
         With frm
             ' Size is stored only in Normal state, so maximized or minimized bounds are not
-            ' saved. The MDI container is always saved.
-            If (.WindowState = FormWindowState.Normal) Or (frm.IsMdiContainer) Then
+            ' saved. The MDI container always saves its normal (restore) size.
+            If (.WindowState = FormWindowState.Normal) Then
                 Fenix.SpolecneKlient.Registr.PisReg(My.Application.Info.AssemblyName, "Width", .Width.ToString(), Microsoft.Win32.RegistryValueKind.String, .Name)
                 Fenix.SpolecneKlient.Registr.PisReg(My.Application.Info.AssemblyName, "Height", .Height.ToString(), Microsoft.Win32.RegistryValueKind.String, .Name)
+            ElseIf frm.IsMdiContainer Then
+                Fenix.SpolecneKlient.Registr.PisReg(My.Application.Info.AssemblyName, "Width", .RestoreBounds.Width.ToString(), Microsoft.Win32.RegistryValueKind.String, .Name)
+                Fenix.SpolecneKlient.Registr.PisReg(My.Application.Info.AssemblyName, "Height", .RestoreBounds.Height.ToString(), Microsoft.Win32.RegistryValueKind.String, .Name)
             End If
 
             If frm.IsMdiContainer Then
