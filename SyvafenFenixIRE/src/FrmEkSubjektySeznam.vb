@@ -467,6 +467,7 @@ Public Class FrmEkSubjektySeznam
 
         ' Ošetřit zakázání/povolení výběru stavu v subjektu
         tscboStavIsir.Enabled = (Not chkJakykolivZaznam.Checked)
+        tscboStavIsir1.Enabled = (Not chkJakykolivZaznam.Checked)
 
         ' vyvolat přenačtení
         NaplnSeznam()
@@ -531,7 +532,7 @@ Public Class FrmEkSubjektySeznam
             ' zeros stay. Every grid row is exported, not just the selected ones.
             IoTools.ZapisRadekSouboru(" " & subjekt.Ico & sep _
                             & subjekt.Nazev & sep _
-                            & subjekt.TypOsoby & sep _
+                            & subjekt.TypOsobyStr & sep _
                             & subjekt.PlatceDphStr & sep _
                             & subjekt.StavKonkursuStr & sep _
                             & subjekt.StavKonkursuOdStr, _
