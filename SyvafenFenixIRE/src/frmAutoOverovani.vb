@@ -48,6 +48,12 @@ Public Class frmAutoOverovani
         lblZdrojNacteneKonfigurace.Text = "?"
 
         If leNacteniIni Then
+            For Each loItem As Object In cboProvider.Items
+                If CInt(loItem) = CInt(loProfil.Provider) Then
+                    cboProvider.SelectedItem = loItem
+                    Exit For
+                End If
+            Next
             txtServer.Text = loProfil.Server
             txtDatabase.Text = loProfil.Databaze
             txtDbLogin.Text = loProfil.Login
@@ -55,6 +61,12 @@ Public Class frmAutoOverovani
             lblZdrojNacteneKonfigurace.Text = "INI souboru."
 
         Else
+            For Each loItem As Object In cboProvider.Items
+                If CInt(loItem) = CInt(Val(Registr.CtiReg(_AppName, "Provider", "0", SUB_KEY))) Then
+                    cboProvider.SelectedItem = loItem
+                    Exit For
+                End If
+            Next
 
             txtServer.Text = Registr.CtiReg(_AppName, "Server", "", SUB_KEY)
             txtDatabase.Text = Registr.CtiReg(_AppName, "Database", "", SUB_KEY)
