@@ -8,7 +8,7 @@ Public Class frmStatistika
     ''' Day first, 24-hour clock.
     ''' </summary>
     Private Const DATUM_CAS_FMT As String = "dd.MM.yyyy HH:mm"
-    Private Const POCET_FMT As String = "# ### ### ### ### ###"
+    Private Const POCET_FMT As String = "# ### ### ### ### ##0"
 
 #End Region
 
