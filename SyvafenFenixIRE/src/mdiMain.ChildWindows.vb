@@ -285,9 +285,10 @@ Partial Public Class mdiMain
 					m_PipeForClientLibrary = Nothing
 				End If
 			End If
-			Me.Close()
 		Catch ex As Exception
 
+		Finally
+			Me.Close()
 		End Try
 	End Sub
 
