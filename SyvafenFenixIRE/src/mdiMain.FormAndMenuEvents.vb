@@ -160,7 +160,7 @@ Partial Public Class mdiMain
 
     Private Sub mdiMain_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 
-        If Not _NamedPipesCmdStart Then FormStateSaver.Ulozit(Me)
+        If Not _NamedPipesCmdStart AndAlso ConnInfo IsNot Nothing Then FormStateSaver.Ulozit(Me)
 
         ' Load can close the form before the connection string is set, so the exit is logged only
         ' once ConnectionKeeper holds a connection.
