@@ -416,7 +416,9 @@ Partial Public Class mdiMain
 
             ' Under CmdIRE the title goes to the launcher over the server pipe instead of into
             ' Me.Text, so the launcher shows it.
-            m_PipeForServerLibrary.SendNamedValue("MainWindowTitle", headerText)
+            If m_PipeForServerLibrary IsNot Nothing Then
+                m_PipeForServerLibrary.SendNamedValue("MainWindowTitle", headerText)
+            End If
         End If
 
     End Sub
