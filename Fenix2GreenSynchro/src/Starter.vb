@@ -160,6 +160,7 @@ Public Class Starter
         Catch ex As Exception
             If commandLineArguments.Length > 0 Then
                 EventLog.WriteEntry("GreenConnector", "Fatální výjimka:" & vbCrLf & ex.ToString & ", parametr " & commandLineArguments(0).ToString, EventLogEntryType.Error)
+                Return -1
             Else
                 MsgBox("Fatální výjimka:" & vbCrLf & ex.ToString, MsgBoxStyle.Critical)
             End If
