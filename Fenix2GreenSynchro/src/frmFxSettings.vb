@@ -174,7 +174,7 @@ Public Class frmFxSettings
         Me.Cursor = Cursors.WaitCursor
         SaveSettingsFx()
         If Starter.OveritUlozeneParametryPripojeniFx Then
-            LoadSettingsHeg()
+            If Not chkUpravitHeG.Checked Then LoadSettingsHeg()
             SaveSettingsHeg()
         End If
         Me.Cursor = Cursors.Default
