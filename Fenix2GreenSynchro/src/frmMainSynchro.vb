@@ -55,6 +55,7 @@ Public Class frmMainSynchro
         If withForm AndAlso list.Count > 0 Then
             Dim frm As New frmDuplicitniIca(list)
             frm.ShowDialog()
+            frm.Dispose()
         End If
         Return CBool(IIf(list.Count = 0, True, False))
     End Function
@@ -73,6 +74,7 @@ Public Class frmMainSynchro
             End If
             ZobrazitNastaveni()
         End If
+        Frm.Dispose()
 
         ' Kontrola HG připojení
         HGC.LoadSavedSettings(conStrFx)
@@ -172,6 +174,7 @@ Public Class frmMainSynchro
         Cursor = Cursors.Default
 
         About.ShowDialog()
+        About.Dispose()
     End Sub
 
 #Region " LOG Události o synchronizaci"
@@ -203,6 +206,7 @@ Public Class frmMainSynchro
         If ofd.ShowDialog() = DialogResult.OK Then
             System.Diagnostics.Process.Start(ofd.FileName)
         End If
+        ofd.Dispose()
         ofd = Nothing
     End Sub
 
