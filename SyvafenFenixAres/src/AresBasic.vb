@@ -518,9 +518,8 @@ Public Class AresBasic
 
                 mPomocneString = "IČ"
 
-                ' A Nothing ICO leaves mIcoNumber at 0. The String.Format call below then
-                ' raises ArgumentNullException, which is not one of the handled types and
-                ' propagates to the caller.
+                ' A Nothing ICO leaves mIcoNumber at 0, so the query below is then reported
+                ' as empty.
                 If Not aIco Is Nothing Then
                     If aIco.Trim <> "" Then
                         ' Non-numeric text raises InvalidCastException and a value too large
@@ -541,7 +540,7 @@ Public Class AresBasic
                 ' convert it back to Integer, so leading zeros do not matter when comparing:
                 ' "00012345" matches 12345.
                 Dim mPolozka(0) As String
-                mPolozka(0) = String.Format(aIco, "00000000")
+                mPolozka(0) = String.Format("{0:00000000}", mIcoNumber)
                 .Items = mPolozka
 
                 If DotazJePrazdny(mAresDotaz) Then
