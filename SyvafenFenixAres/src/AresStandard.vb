@@ -328,6 +328,10 @@ Public Class AresStandard
                         End If
                     End If
                 End With
+
+                If vStejneIco And vStejnyNazev And vStejneRodneCislo Then
+                    Return True
+                End If
             Next
         Catch ex As Exception
             Throw ex
