@@ -41,6 +41,8 @@ Public Class FileFromWeb
         Catch ex As Exception
             ' chyba pri stahování souboru nebo pri zapisu na disk
             Me.mErrMessage = ex.Message
+        Finally
+            _WebClient.Dispose()
         End Try
         Return _return
     End Function
