@@ -173,7 +173,7 @@ Public Class Converter
                 Dim pr As Process
                 pr = Process.Start(res)
                 ' This blocks the caller until the viewer process exits.
-                pr.WaitForExit()
+                If pr IsNot Nothing Then pr.WaitForExit()
             End If
         End If
         Return res
@@ -239,32 +239,39 @@ Public Class Converter
             Select Case Soub_Typ
                 Case "DOC", "RTF"
                     WordApp = CreateObject("Word.Application")
-                    WordApp_Dokument = WordApp.Documents.Open(FullFileName)
-                    SavePrinterName = WordApp.ActivePrinter
-                    WordApp.ActivePrinter = PrtName
-                    WordApp.ActiveDocument.PrintOut(False)
-                    ' Busy-wait until Word has no background print jobs left. Closing the document
-                    ' or quitting Word before this could cut off the job sent to the printer.
-                    Do
-                    Loop While WordApp.BackgroundPrintingStatus > 0
-                    WordApp_Dokument.Close(0)
-                    ' Word's ActivePrinter is an application-wide setting, so the previous printer
-                    ' is put back before quitting.
-                    WordApp.ActivePrinter = SavePrinterName
-                    WordApp.Quit(0)
-                    WordApp = Nothing
+                    Try
+                        WordApp_Dokument = WordApp.Documents.Open(FullFileName)
+                        SavePrinterName = WordApp.ActivePrinter
+                        WordApp.ActivePrinter = PrtName
+                        WordApp.ActiveDocument.PrintOut(False)
+                        ' Busy-wait until Word has no background print jobs left. Closing the document
+                        ' or quitting Word before this could cut off the job sent to the printer.
+                        Do
+                        Loop While WordApp.BackgroundPrintingStatus > 0
+                        WordApp_Dokument.Close(0)
+                    Finally
+                        ' Word's ActivePrinter is an application-wide setting, so the previous printer
+                        ' is put back before quitting.
+                        If SavePrinterName IsNot Nothing Then WordApp.ActivePrinter = SavePrinterName
+                        WordApp.Quit(0)
+                        WordApp = Nothing
+                    End Try
                 Case "XLS"
                     ExcelApp = CreateObject("Excel.Application")
-                    ExcelApp_Sesit = ExcelApp.Workbooks.Open(FullFileName)
-                    SavePrinterName = ExcelApp.ActivePrinter
-                    ' Excel receives the printer as a PrintOut argument, so its active printer is
-                    ' not switched.
-                    ExcelApp.ActiveWorkbook.PrintOut(ActivePrinter:=PrtName)
-                    ExcelApp.ActiveWorkbook.Close(SaveChanges:=False)
-                    ExcelApp.Quit()
-                    ExcelApp = Nothing
+                    Try
+                        ExcelApp_Sesit = ExcelApp.Workbooks.Open(FullFileName)
+                        SavePrinterName = ExcelApp.ActivePrinter
+                        ' Excel receives the printer as a PrintOut argument, so its active printer is
+                        ' not switched.
+                        ExcelApp.ActiveWorkbook.PrintOut(ActivePrinter:=PrtName)
+                        ExcelApp.ActiveWorkbook.Close(SaveChanges:=False)
+                    Finally
+                        ExcelApp.Quit()
+                        ExcelApp = Nothing
+                    End Try
                 Case Else
                     MsgBox("Nepodporovaný fomát - proveďte konverzi ručním odesláním souboru na tiskárnu Print2PDF", MsgBoxStyle.Exclamation, "Pozor")
+                    If Not IO.File.Exists(PotomekJmeno) Then Return ""
             End Select
             PDF_FullName = ""
             If IO.File.Exists(PotomekJmeno) Then
@@ -335,7 +342,10 @@ Public Class Converter
             If Sifrovani <> ESifrovani.Nesifrovat Then Registr.PisReg602SDK("SecurePDF_Level", IIf(Sifrovani = ESifrovani.RC4_40bit, "0", "1"), Microsoft.Win32.RegistryValueKind.DWord)
         End If
         'konverze souboru
-        Dim res As String = KonvertujSoubor(FullFileName)
+        Dim res As String = ""
+        Try
+            res = KonvertujSoubor(FullFileName)
+        Finally
         'presteni konvertoru do puvodniho stavu
         If (OutputFolder <> "") Then Registr.PisReg602SDK("SavePath", VychOutputFolder, RegistryValueKind.String)
         ' VychShowDialog holds the raw registry number and not an enum position, so it is written
@@ -353,6 +363,7 @@ Public Class Converter
             ' The level is restored under the same condition under which it was written.
             If Sifrovani <> ESifrovani.Nesifrovat Then Registr.PisReg602SDK("SecurePDF_Level", VychSifrovaciAlgoritmus, RegistryValueKind.DWord)
         End If
+        End Try
 
         Return res
     End Function
@@ -383,19 +394,23 @@ Public Class Converter
         ' example, PDFA_2b is written as 9 and PDF_X as 10.
         If FormatVystupu <> EFormatVystupuPdfCreator.PouzitVychozi Then Registr.PisRegCreator("OutputFormat", CStr(FormatVystupu), RegistryValueKind.DWord)
         'konverze souboru
-        Dim res As String = KonvertujByPdfCreator(FullFileName, BezMsgboxu, OutputName)
+        Dim res As String = ""
+        Try
+            res = KonvertujByPdfCreator(FullFileName, BezMsgboxu, OutputName)
         'podepsani vytvoreneho souboru
         If PodepsatBySecureBlackBox Then
             Dim sign As New Signer
             sign.PodepsatPDF(res, BezMsgboxu)
         End If
         System.Windows.Forms.Cursor.Current = Cursors.Default
+        Finally
         'presteni konvertoru do puvodniho stavu
         If OutputFolder <> "" Then Registr.PisRegCreator("SavePath", VychOutputFolder, RegistryValueKind.String)
         ' The saved text is converted to Boolean as in KonvertujSouborDleParametru, so any
         ' non-zero number is restored as "1".
         Registr.PisRegCreator("PDF_Signature", IIf(VychPodepsat, "1", "0"), Microsoft.Win32.RegistryValueKind.DWord)
         If FormatVystupu <> EFormatVystupuPdfCreator.PouzitVychozi Then Registr.PisRegCreator("OutputFormat", CStr(VychFormatVystupu), RegistryValueKind.DWord)
+        End Try
         'vratime nazev v promenne res
         Return res
     End Function
