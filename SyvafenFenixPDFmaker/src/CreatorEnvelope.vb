@@ -44,9 +44,9 @@ Friend Class CreatorEnvelope
 
         pWorkDocType = "/NoProcessingAtStartup:1"
 
-        If _PDFCreator.cStart(pWorkDocType, True) = False AndAlso Err.Number <> 0 Then
+        If _PDFCreator.cStart(pWorkDocType, True) = False Then
             If Err.Number <> 0 Then 'vypsat chybu pouze tehdy, objeví-li se
-                MsgBox("Chyba: " & pErr.Number & " - " & pErr.Description, MsgBoxStyle.Exclamation, "Pozor")
+                MsgBox("Chyba: " & Err.Number & " - " & Err.Description, MsgBoxStyle.Exclamation, "Pozor")
             Else
                 Shell("taskkill /f /im PDFCreator.exe", AppWinStyle.Hide) 'protože jinak se zasekne
                 System.Threading.Thread.Sleep(1000) ' aby creator smazal procesy
@@ -129,7 +129,16 @@ Friend Class CreatorEnvelope
             Dim FullTempFileName As String = ptrVyvojovaFolder & (IIf(Right(ptrVyvojovaFolder, 1) = "\", "", "\")) & ShortFileName & ".pdf"
             ' Removes the old output, even a read-only one, so a file found later can only come
             ' from this print.
-            SmazatSoubor(FullTempFileName, True)
+            If SmazatSoubor(FullTempFileName, True) = Converter.EDeleteResult.JinaChyba Then
+                System.Windows.Forms.Cursor.Current = Cursors.Default
+                ErrTxt = "Starý soubor '" & FullTempFileName & "' nelze smazat - nelze převést do PDF"
+                If BezMsgboxu = False Then
+                    MsgBox(ErrTxt, MsgBoxStyle.Exclamation, "Pozor")
+                Else
+                    Throw New Exception(ErrTxt)
+                End If
+                Return outName
+            End If
             With _PDFCreator ' Nastavení parametrů vlastního objektu
                 .cOptions = cOptions
                 .cClearCache()
@@ -166,6 +175,14 @@ Friend Class CreatorEnvelope
                 ' On timeout the conversion still counts as done if the PDF exists. The file was
                 ' deleted before printing.
                 If System.IO.File.Exists(FullTempFileName) = False Then
+                    With cOptions
+                        .UseAutosave = 0
+                        .UseAutosaveDirectory = 0
+                        .AutosaveFilename = ("")
+                        .AutoSaveDirectory = ("")
+                    End With
+                    _PDFCreator.cOptions = cOptions
+                    _PDFCreator.cDefaultPrinter = DEFAULT_PRINTER
                     System.Windows.Forms.Cursor.Current = Cursors.Default
                     outName = ""
                     ErrTxt = "Při konverzi do <" & FullTempFileName & "> nastala chyba" & vbNewLine & "Vypršel časový limit"
@@ -201,11 +218,6 @@ Friend Class CreatorEnvelope
             Exit Try
         Catch ex As Exception
             ErrTxt = "Chyba při konverzi PDF Creatorem "
-            If BezMsgboxu = False Then
-                MsgBox(ErrTxt & vbNewLine & ex.ToString, MsgBoxStyle.Exclamation, "Pozor")
-            Else
-                Throw New Exception(ErrTxt, ex)
-            End If
             If _PDFCreator IsNot Nothing Then
                 Dim cOptions = _PDFCreator.cOptions
                 With cOptions
@@ -215,13 +227,21 @@ Friend Class CreatorEnvelope
                     .AutoSaveDirectory = ("")
                 End With
                 _PDFCreator.cOptions = cOptions
+                If DEFAULT_PRINTER <> "" Then _PDFCreator.cDefaultPrinter = DEFAULT_PRINTER
+            End If
+            If BezMsgboxu = False Then
+                MsgBox(ErrTxt & vbNewLine & ex.ToString, MsgBoxStyle.Exclamation, "Pozor")
+            Else
+                Throw New Exception(ErrTxt, ex)
             End If
         Finally
-            IsWorking = True
+            If _PDFCreator IsNot Nothing Then
+                _PDFCreator.cClose()
+                _PDFCreator = Nothing
+            End If
+            IsWorking = False
         End Try
         System.Windows.Forms.Cursor.Current = Cursors.Default
-        IsWorking = True
-        System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         Return outName
     End Function
 

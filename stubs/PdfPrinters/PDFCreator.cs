@@ -18,6 +18,8 @@ namespace PdfPrinters
 
         public void cClearCache() { }
 
+        public void cClose() { }
+
         public void cPrintFile(string fileName)
         {
             if (cOptions.UseAutosave == 0 || cOptions.UseAutosaveDirectory == 0) return;
