@@ -37,6 +37,7 @@ Public Class frmVyberCert
             End If
             Cert = Nothing
         End While
+        Store.Close()
 
         ' Row order follows store enumeration, and the remembered index points into this order,
         ' not at a particular certificate.
@@ -75,6 +76,10 @@ Public Class frmVyberCert
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
+        If dgvCertifikaty.CurrentRow Is Nothing Then
+            DialogResult = Windows.Forms.DialogResult.Cancel
+            Exit Sub
+        End If
         JmenoCert = dgvCertifikaty.CurrentRow.Cells(0).Value
 
         Registr.PisReg602SDK("SignedPDF_Signer_Name", txtPodpisAutor.Text)
