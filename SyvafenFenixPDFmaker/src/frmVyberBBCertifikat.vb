@@ -118,6 +118,7 @@ Public Class frmVyberBBCertifikat
 
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        If dgvCertifikaty.CurrentRow Is Nothing Then Exit Sub
         _VybranyCertIndex = dgvCertifikaty.CurrentRow.Index
 
         Registr.PisRegFx("bbMisto", txtPodpisMisto.Text, Microsoft.Win32.RegistryValueKind.String)
@@ -144,8 +145,16 @@ Public Class frmVyberBBCertifikat
         ' raises this event. CanFocus is false until the form is shown, so that early call is
         ' skipped.
         If Me.CanFocus = True Then
+            Dim lMisto As String = txtPodpisMisto.Text
+            Dim lAutor As String = txtPodpisAutor.Text
+            Dim lDuvod As String = cboPodpisDuvod.Text
+            Dim lViditelny As Boolean = chkPodpisViditelny.Checked
             NaplnitSeznamCertifikatu()
             NacistZapamatovane()
+            txtPodpisMisto.Text = lMisto
+            txtPodpisAutor.Text = lAutor
+            cboPodpisDuvod.Text = lDuvod
+            chkPodpisViditelny.Checked = lViditelny
         End If
     End Sub
 End Class
