@@ -93,13 +93,29 @@ Public Class frmMain
 
     End Sub
 
+    ''' <summary>
+    ''' An empty or non-numeric text box shows a message and returns False, so the action stops.
+    ''' </summary>
+    Private Function CisloDokladu(txt As TextBox, ByRef idDokladu As Integer) As Boolean
+        Try
+            idDokladu = CInt(txt.Text)
+            Return True
+        Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+            MsgBox("Zadejte platné číslo dokladu", MsgBoxStyle.Exclamation, "Pozor")
+            Return False
+        End Try
+    End Function
+
     Private Sub btnZalozitPRK_PO_VZ_Click(sender As Object, e As EventArgs) Handles btnZalozitPRK_PO_VZ.Click
-        ' CInt throws when the text box is empty or not numeric.
-        Me._cros.ZalozitAktualizovatDoklad_PRK_PO_VZ(CInt(txtPRK_PO_VZ.Text), True, Nothing, Nothing, Nothing, Nothing, Nothing, True)
+        Dim idDokladu As Integer
+        If Not CisloDokladu(txtPRK_PO_VZ, idDokladu) Then Exit Sub
+        Me._cros.ZalozitAktualizovatDoklad_PRK_PO_VZ(idDokladu, True, Nothing, Nothing, Nothing, Nothing, Nothing, True)
     End Sub
 
     Private Sub btnZalozitPRK_PO_VN_Click(sender As Object, e As EventArgs) Handles btnZalozitPRK_PO_VN.Click
-        Me._cros.ZalozitAktualizovatDoklad_PRK_PO_VN(CInt(txtPRK_PO_VN.Text), True, Nothing, Nothing, Nothing, Nothing, Nothing, True)
+        Dim idDokladu As Integer
+        If Not CisloDokladu(txtPRK_PO_VN, idDokladu) Then Exit Sub
+        Me._cros.ZalozitAktualizovatDoklad_PRK_PO_VN(idDokladu, True, Nothing, Nothing, Nothing, Nothing, Nothing, True)
     End Sub
 
     Private Sub btnPRK_Pred_VN_Click(sender As Object, e As EventArgs) Handles btnPRK_Pred_VN.Click
@@ -109,11 +125,15 @@ Public Class frmMain
         nazvyKodu(0) = "I:Su|I:Au|I:Od|I:Pa|I:Sp|I:Po|I:Zj|I:Uz|I:Np|I:OrJ|I:Ka|I:OrgC|I:Odb|I:Proj|I:AuPAP|I:TZ|I:IcoAP|I:IcoTr|M:Částka"
         nazvyKodu(1) = "231|11|61|71|51|39|0|0|0|200|0|0|0|0|0|801|121314|0|16333.00"
 
-        Me._cros.ZalozitAktualizovatDoklad_PRK_PO_VN(CInt(txtPRK_Pred_VN.Text), True, nazvyKodu, Nothing, Nothing, Nothing, Nothing, True)
+        Dim idDokladu As Integer
+        If Not CisloDokladu(txtPRK_Pred_VN, idDokladu) Then Exit Sub
+        Me._cros.ZalozitAktualizovatDoklad_PRK_PO_VN(idDokladu, True, nazvyKodu, Nothing, Nothing, Nothing, Nothing, True)
     End Sub
 
     Private Sub btnPRK_Pred_VZ_Click(sender As Object, e As EventArgs) Handles btnPRK_Pred_VZ.Click
-        Me._cros.ZalozitAktualizovatDoklad_PRK_PRED_VZ(CInt(txtPRK_Pred_VZ.Text), True, Nothing, Nothing, Nothing, Connector.ETypPrislibu.FD, True)
+        Dim idDokladu As Integer
+        If Not CisloDokladu(txtPRK_Pred_VZ, idDokladu) Then Exit Sub
+        Me._cros.ZalozitAktualizovatDoklad_PRK_PRED_VZ(idDokladu, True, Nothing, Nothing, Nothing, Connector.ETypPrislibu.FD, True)
     End Sub
 
 
