@@ -53,12 +53,13 @@ Public Class ContractReferenceType
 
     ''' <summary>
     ''' Holds either a Date or a LastValidDateUnboundedType, matching the two element names listed,
-    ''' which are chosen by the value's runtime type. Friend scope keeps it off the COM interface,
+    ''' which are chosen by the value's runtime type. ComVisible(False) keeps it off the COM interface,
     ''' so COM clients cannot set it.
     ''' </summary>
     <XmlElement("LastValidDate", GetType(Date), DataType:="date"),  _
-     XmlElement("LastValidDateUnbounded", GetType(LastValidDateUnboundedType))>  _
-     Friend Property Item() As Object
+     XmlElement("LastValidDateUnbounded", GetType(LastValidDateUnboundedType)),  _
+     System.Runtime.InteropServices.ComVisibleAttribute(False)>  _
+     Public Property Item() As Object
         Get
             Return Me.itemField
         End Get
