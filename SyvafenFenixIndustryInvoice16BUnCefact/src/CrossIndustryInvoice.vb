@@ -97,6 +97,7 @@ End Class
 
 <XmlType(Namespace:=Ns.Ram)>
 Public Class UniversalCommunicationType
+    Public Property URIID As IDType
     Public Property CompleteNumber As TextType
 End Class
 

@@ -371,6 +371,7 @@ Public Class EFaktura
                     .LegalMonetaryTotal.TaxExclusiveAmount = aInvoiceObj.LegalMonetaryTotal.TaxExclusiveAmount.Value
                 Else
                     .LegalMonetaryTotal.TaxExclusiveAmountCurr = aInvoiceObj.LegalMonetaryTotal.TaxExclusiveAmount.Value
+                    .LegalMonetaryTotal.TaxExclusiveAmountCurrSpecified = True
                 End If
             End If
             If aInvoiceObj.LegalMonetaryTotal.PayableRoundingAmount IsNot Nothing Then
@@ -474,8 +475,10 @@ Public Class EFaktura
                         .InvoicedQuantity.Value = aInvoiceObj.InvoiceLine(invoiceLoop).InvoicedQuantity.Value
                         .InvoicedQuantity.unitCode = aInvoiceObj.InvoiceLine(invoiceLoop).InvoicedQuantity.unitCode
 
-                        If Not (aInvoiceObj.InvoiceLine(invoiceLoop).Item.ClassifiedTaxCategory(0) Is Nothing _
-                            Or aInvoiceObj.InvoiceLine(invoiceLoop).Item.ClassifiedTaxCategory(0).Percent Is Nothing _
+                        If Not (aInvoiceObj.InvoiceLine(invoiceLoop).Item.ClassifiedTaxCategory Is Nothing _
+                            OrElse aInvoiceObj.InvoiceLine(invoiceLoop).Item.ClassifiedTaxCategory.Length = 0 _
+                            OrElse aInvoiceObj.InvoiceLine(invoiceLoop).Item.ClassifiedTaxCategory(0) Is Nothing _
+                            OrElse aInvoiceObj.InvoiceLine(invoiceLoop).Item.ClassifiedTaxCategory(0).Percent Is Nothing _
                             ) Then
                             d_sazba_dph = aInvoiceObj.InvoiceLine(invoiceLoop).Item.ClassifiedTaxCategory(0).Percent.Value
                         End If
@@ -483,8 +486,10 @@ Public Class EFaktura
                         If .ClassifiedTaxCategory Is Nothing Then .ClassifiedTaxCategory = New ClassifiedTaxCategoryType
                         ' The line Percent is set only for CZK documents. Foreign lines keep the
                         ' default of a new ClassifiedTaxCategory.
-                        If UCase(Trim(aInvoiceObj.DocumentCurrencyCode.Value)) = "CZK" AndAlso Not (aInvoiceObj.InvoiceLine(invoiceLoop).Item.ClassifiedTaxCategory(0) Is Nothing _
-                                            Or aInvoiceObj.InvoiceLine(invoiceLoop).Item.ClassifiedTaxCategory(0).Percent Is Nothing _
+                        If UCase(Trim(aInvoiceObj.DocumentCurrencyCode.Value)) = "CZK" AndAlso Not (aInvoiceObj.InvoiceLine(invoiceLoop).Item.ClassifiedTaxCategory Is Nothing _
+                                            OrElse aInvoiceObj.InvoiceLine(invoiceLoop).Item.ClassifiedTaxCategory.Length = 0 _
+                                            OrElse aInvoiceObj.InvoiceLine(invoiceLoop).Item.ClassifiedTaxCategory(0) Is Nothing _
+                                            OrElse aInvoiceObj.InvoiceLine(invoiceLoop).Item.ClassifiedTaxCategory(0).Percent Is Nothing _
                                             ) Then .ClassifiedTaxCategory.Percent = d_sazba_dph
 
 
@@ -493,6 +498,7 @@ Public Class EFaktura
                                 .LineExtensionAmount = aInvoiceObj.InvoiceLine(invoiceLoop).LineExtensionAmount.Value
                             Else
                                 .LineExtensionAmountCurr = aInvoiceObj.InvoiceLine(invoiceLoop).LineExtensionAmount.Value
+                                .LineExtensionAmountCurrSpecified = True
                             End If
                         End If
 
@@ -520,6 +526,7 @@ Public Class EFaktura
                                 .LineExtensionAmountTaxInclusive = aInvoiceObj.InvoiceLine(invoiceLoop).LineExtensionAmount.Value + d_dph_suma
                             Else
                                 .LineExtensionAmountTaxInclusiveCurr = aInvoiceObj.InvoiceLine(invoiceLoop).LineExtensionAmount.Value + d_dph_suma
+                                .LineExtensionAmountTaxInclusiveCurrSpecified = True
                             End If
                         End If
 
@@ -587,15 +594,19 @@ Public Class EFaktura
                         .InvoicedQuantity.Value = aCreditNoteObj.CreditNoteLine(invoiceLoop).CreditedQuantity.Value
                         .InvoicedQuantity.unitCode = aCreditNoteObj.CreditNoteLine(invoiceLoop).CreditedQuantity.unitCode
 
-                        If Not (aCreditNoteObj.CreditNoteLine(invoiceLoop).Item.ClassifiedTaxCategory(0) Is Nothing _
-                            Or aCreditNoteObj.CreditNoteLine(invoiceLoop).Item.ClassifiedTaxCategory(0).Percent Is Nothing _
+                        If Not (aCreditNoteObj.CreditNoteLine(invoiceLoop).Item.ClassifiedTaxCategory Is Nothing _
+                            OrElse aCreditNoteObj.CreditNoteLine(invoiceLoop).Item.ClassifiedTaxCategory.Length = 0 _
+                            OrElse aCreditNoteObj.CreditNoteLine(invoiceLoop).Item.ClassifiedTaxCategory(0) Is Nothing _
+                            OrElse aCreditNoteObj.CreditNoteLine(invoiceLoop).Item.ClassifiedTaxCategory(0).Percent Is Nothing _
                             ) Then
                             d_sazba_dph = aCreditNoteObj.CreditNoteLine(invoiceLoop).Item.ClassifiedTaxCategory(0).Percent.Value
                         End If
 
                         If .ClassifiedTaxCategory Is Nothing Then .ClassifiedTaxCategory = New ClassifiedTaxCategoryType
-                        If UCase(Trim(aCreditNoteObj.DocumentCurrencyCode.Value)) = "CZK" AndAlso Not (aCreditNoteObj.CreditNoteLine(invoiceLoop).Item.ClassifiedTaxCategory(0) Is Nothing _
-                                            Or aCreditNoteObj.CreditNoteLine(invoiceLoop).Item.ClassifiedTaxCategory(0).Percent Is Nothing _
+                        If UCase(Trim(aCreditNoteObj.DocumentCurrencyCode.Value)) = "CZK" AndAlso Not (aCreditNoteObj.CreditNoteLine(invoiceLoop).Item.ClassifiedTaxCategory Is Nothing _
+                                            OrElse aCreditNoteObj.CreditNoteLine(invoiceLoop).Item.ClassifiedTaxCategory.Length = 0 _
+                                            OrElse aCreditNoteObj.CreditNoteLine(invoiceLoop).Item.ClassifiedTaxCategory(0) Is Nothing _
+                                            OrElse aCreditNoteObj.CreditNoteLine(invoiceLoop).Item.ClassifiedTaxCategory(0).Percent Is Nothing _
                                             ) Then .ClassifiedTaxCategory.Percent = d_sazba_dph
 
 
@@ -604,6 +615,7 @@ Public Class EFaktura
                                 .LineExtensionAmount = aCreditNoteObj.CreditNoteLine(invoiceLoop).LineExtensionAmount.Value
                             Else 'JINA MENA
                                 .LineExtensionAmountCurr = aCreditNoteObj.CreditNoteLine(invoiceLoop).LineExtensionAmount.Value
+                                .LineExtensionAmountCurrSpecified = True
                             End If
 
                         End If
@@ -624,6 +636,7 @@ Public Class EFaktura
                                 .LineExtensionAmountTaxInclusive = aCreditNoteObj.CreditNoteLine(invoiceLoop).LineExtensionAmount.Value + d_dph_suma
                             Else
                                 .LineExtensionAmountTaxInclusiveCurr = aCreditNoteObj.CreditNoteLine(invoiceLoop).LineExtensionAmount.Value + d_dph_suma
+                                .LineExtensionAmountTaxInclusiveCurrSpecified = True
                             End If
                         End If
 
@@ -687,6 +700,7 @@ Public Class EFaktura
                                 .LineExtensionAmount = d_slevaNaplsDPH
                             Else 'jina mena
                                 .LineExtensionAmountCurr = d_slevaNaplsDPH
+                                .LineExtensionAmountCurrSpecified = True
                             End If
                         End If
 
@@ -706,6 +720,7 @@ Public Class EFaktura
                                 .LineExtensionAmountTaxInclusive = d_slevaNaplsDPHSDPH
                             Else
                                 .LineExtensionAmountTaxInclusiveCurr = d_slevaNaplsDPHSDPH
+                                .LineExtensionAmountTaxInclusiveCurrSpecified = True
                             End If
                         End If
                     End With
@@ -1098,6 +1113,7 @@ Public Class EFaktura
                                 End If
                             End If
                             'jeden z obou minus u srazky
+                            d_slevaDPH = 0D
                             If _
                             Not aInvoiceObj.SupplyChainTradeTransaction.ApplicableHeaderTradeSettlement.SpecifiedTradeAllowanceCharge(i).CalculationPercent Is Nothing And _
                                d_sazba_dph <> 0 And d_slevaNaplsDPH <> 0 _
@@ -1294,8 +1310,8 @@ Public Class EFaktura
                             bankovniPolozka.TaxCategory.VATApplicable = False
                         End If
 
-                        .TaxTotal.TaxAmount = 0
-                        .TaxTotal.TaxAmountCurr = 0
+                        .TaxTotal.TaxAmount += bankovniPolozka.TaxAmount
+                        .TaxTotal.TaxAmountCurr += bankovniPolozka.TaxAmountCurr
                         .TaxTotal.TaxAmountCurrSpecified = aCiziMena
 
                         bankovniPolozka.AlreadyClaimedTaxableAmount = 0
@@ -1533,8 +1549,9 @@ Public Class EFaktura
                     nameText = New Syvafen.Fenix.IndustryInvoice16BUnCefact.TextType
                     nameText = aInvoiceObj.SupplyChainTradeTransaction.ApplicableHeaderTradeAgreement.SellerTradeParty.Name
                     If retInvoice60.AccountingSupplierParty.Party.PartyName Is Nothing Then retInvoice60.AccountingSupplierParty.Party.PartyName = New PartyNameType
-                    ' Appended to any TradingBusinessName set above, with no separator: "X" and
-                    ' "Y" give "XY".
+                    ' Appended to any TradingBusinessName set above, separated by a space: "X" and
+                    ' "Y" give "X Y".
+                    If Not String.IsNullOrEmpty(retInvoice60.AccountingSupplierParty.Party.PartyName.Name) Then retInvoice60.AccountingSupplierParty.Party.PartyName.Name &= " "
                     retInvoice60.AccountingSupplierParty.Party.PartyName.Name &= nameText.Value
                 End If
 
@@ -1623,7 +1640,7 @@ Public Class EFaktura
                 If Not aInvoiceObj.SupplyChainTradeTransaction.ApplicableHeaderTradeAgreement.SellerTradeParty.DefinedTradeContact Is Nothing Then
                     Dim delegateInfo As New Syvafen.Fenix.IndustryInvoice16BUnCefact.TradeContactType
                     ' Only the first contact is used. CompleteNumber must be present whenever the
-                    ' email or telephone block exists.
+                    ' telephone block exists.
                     delegateInfo = aInvoiceObj.SupplyChainTradeTransaction.ApplicableHeaderTradeAgreement.SellerTradeParty.DefinedTradeContact(0)
                     retInvoice60.AccountingSupplierParty.Party.Contact = New ContactType
                     If Not delegateInfo Is Nothing AndAlso Not delegateInfo.PersonName Is Nothing Then
@@ -1631,7 +1648,11 @@ Public Class EFaktura
                     End If
 
                     If Not delegateInfo Is Nothing AndAlso Not delegateInfo.EmailURIUniversalCommunication Is Nothing Then
-                        retInvoice60.AccountingSupplierParty.Party.Contact.ElectronicMail = delegateInfo.EmailURIUniversalCommunication.CompleteNumber.Value
+                        If Not delegateInfo.EmailURIUniversalCommunication.CompleteNumber Is Nothing Then
+                            retInvoice60.AccountingSupplierParty.Party.Contact.ElectronicMail = delegateInfo.EmailURIUniversalCommunication.CompleteNumber.Value
+                        ElseIf Not delegateInfo.EmailURIUniversalCommunication.URIID Is Nothing Then
+                            retInvoice60.AccountingSupplierParty.Party.Contact.ElectronicMail = delegateInfo.EmailURIUniversalCommunication.URIID.Value
+                        End If
                     End If
                     If Not delegateInfo Is Nothing AndAlso Not delegateInfo.TelephoneUniversalCommunication Is Nothing Then
                         retInvoice60.AccountingSupplierParty.Party.Contact.Telephone = delegateInfo.TelephoneUniversalCommunication.CompleteNumber.Value
