@@ -95,11 +95,12 @@ Public Partial Class Invoice
 
         Try
             ' FileMode.Create creates the file or truncates an existing one.
-            Dim targetStream As FileStream = New FileStream(aPathAndName, FileMode.Create)
-            ' Encoding.UTF8 writes a byte-order mark before the XML declaration.
-            Dim xmlWriter As XmlTextWriter = New XmlTextWriter(targetStream, System.Text.Encoding.UTF8)
-            xmlSer.Serialize(xmlWriter, Me)
-            targetStream.Close()
+            Using targetStream As FileStream = New FileStream(aPathAndName, FileMode.Create)
+                ' Encoding.UTF8 writes a byte-order mark before the XML declaration.
+                Dim xmlWriter As XmlTextWriter = New XmlTextWriter(targetStream, System.Text.Encoding.UTF8)
+                xmlSer.Serialize(xmlWriter, Me)
+                targetStream.Close()
+            End Using
             Return True
         Catch ex As Exception
             ' aZprava is set only on failure; a successful save leaves it unchanged.
@@ -178,10 +179,10 @@ Public Partial Class Invoice
             Loop
         Catch e As Exception
             'Ošetření chybové zprávy z validace 
-            If aZprava <> String.Empty Then
-                aZprava = aZprava & Environment.NewLine
+            If validateErrorString <> String.Empty Then
+                validateErrorString = validateErrorString & Environment.NewLine
             End If
-            aZprava = aZprava & e.Message
+            validateErrorString = validateErrorString & "   Chyba: " & e.Message
         Finally
             xmlValidatingReader.Close()
             xmlTeReadSettings = Nothing
@@ -258,7 +259,7 @@ Public Partial Class Invoice
                     invoiceSoub = CType(EFaktura.DeserializaceCrossIndustryInvoice(aPathAndName), Invoice)
                 Case Else
                     ' FileMode.Open requires the file to exist already.
-                    Using sourceStream As New FileStream(aPathAndName, FileMode.Open)
+                    Using sourceStream As New FileStream(aPathAndName, FileMode.Open, FileAccess.Read)
                         invoiceSoub = CType(xmlDeSer.Deserialize(sourceStream), Invoice)
                         sourceStream.Close()
                     End Using
