@@ -196,11 +196,10 @@ Public Class DetailsType
         ' ItemsElementNameFieldAdd right after it with the matching name so the two arrays
         ' stay in step.
         ItemsFieldAdd = False
-        ' This relies on countItemsField equalling the current length of itemsField, because
-        ' ReDim Preserve resizes to the counter, not to the array. Replacing Items through the
-        ' property does not update the counter; only GetItemField resyncs it. Example: with a
-        ' counter of 2 and an assigned array of 5, the next add shrinks the array to 3.
-        countItemsField += 1
+        ' countItemsField is taken from the current length of itemsField before each add,
+        ' because ReDim Preserve resizes to the counter, not to the array. Entries assigned
+        ' through the Items property are therefore kept.
+        countItemsField = GetLengthItemsField() + 1
         Try
             ReDim Preserve itemsField(countItemsField - 1)
             itemsField(countItemsField - 1) = aItemsField
@@ -219,9 +218,9 @@ Public Class DetailsType
     ''' <remarks></remarks>
     Public Function ItemsElementNameFieldAdd(ByVal aItemsElementNameField As ItemsChoiceType1) As Boolean
         ItemsElementNameFieldAdd = False
-        ' This relies on the same counter rule as ItemsFieldAdd. A counter behind the real
-        ' array length truncates the array on the next add.
-        countItemsElementNameField += 1
+        ' The counter is taken from the current array length, as in ItemsFieldAdd, so the new
+        ' name is appended after the last real entry.
+        countItemsElementNameField = GetLengthItemsElementNameField() + 1
         Try
             ReDim Preserve itemsElementNameField(countItemsElementNameField - 1)
             itemsElementNameField(countItemsElementNameField - 1) = aItemsElementNameField
@@ -455,10 +454,10 @@ Public Class PaymentMeansType
     Public Function PaymentFieldAdd(ByVal aPaymentField As PaymentType) As Boolean
         ' This function returns True or throws. False is never returned to the caller.
         PaymentFieldAdd = False
-        ' The counter is raised before the Try, so it stays raised even if ReDim fails. It
-        ' must equal the paymentField length, or ReDim Preserve cuts or pads the array.
-        ' Assigning Payment through the property does not update it.
-        countPaymentField += 1
+        ' The counter is set before the Try from the current paymentField length, so ReDim
+        ' Preserve appends after the last real entry, also when Payment was assigned through
+        ' the property.
+        countPaymentField = GetLengthPaymentField() + 1
         Try
             ReDim Preserve paymentField(countPaymentField - 1)
             paymentField(countPaymentField - 1) = aPaymentField
@@ -477,10 +476,9 @@ Public Class PaymentMeansType
     ''' <remarks></remarks>
     Public Function AlternateBankAccountsFieldAdd(ByVal aAlternateBankAccountsField As AlternateBankAccountType) As Boolean
         AlternateBankAccountsFieldAdd = False
-        ' This follows the same counter rule as PaymentFieldAdd. Assigning
-        ' AlternateBankAccounts through the property leaves the counter unchanged until
-        ' GetItemAlternateBankAccountsField resyncs it.
-        countAlternateBankAccountsField += 1
+        ' This follows the same counter rule as PaymentFieldAdd. The counter is taken from the
+        ' current array length, so entries assigned through AlternateBankAccounts are kept.
+        countAlternateBankAccountsField = GetLengthAlternateBankAccountsField() + 1
         Try
             ReDim Preserve alternateBankAccountsField(countAlternateBankAccountsField - 1)
             alternateBankAccountsField(countAlternateBankAccountsField - 1) = aAlternateBankAccountsField
