@@ -289,9 +289,8 @@ Imports System.Security.Cryptography
                 ' 32 SHA-256 bytes give 44 Base64 characters: 11 groups of 3 bytes with the last
                 ' one byte short, so the text ends with one "=".
                 Me._SoucetSha2 = Convert.ToBase64String(Me._SHA2Manager.Hash)
-                ' PathFileName is filled only while still empty. After an earlier success it keeps
-                ' the first file's name, even when a later call hashes another file.
-                If Me._PathFileName.Length = 0 Then
+                ' PathFileName follows the file whose checksum was just computed.
+                If Me._PathFileName <> aPathFileName Then
                     Me._PathFileName = aPathFileName
                 End If
             Catch ex As System.IO.FileNotFoundException
@@ -346,11 +345,8 @@ Imports System.Security.Cryptography
 
         Public Function DejPoleBytesServiceProvider(ByVal aPathFileName As String) As Byte()
             Try
-                ' The file is hashed only while no hex checksum exists. After that, aPathFileName
-                ' is ignored and the earlier file's digest is returned.
-                If Me._SoucetSha2CSP = String.Empty Then
-                    Me.VytvorSoucetSha2String(aPathFileName)
-                End If
+                ' The given file is hashed on every call, so the digest belongs to aPathFileName.
+                Me.VytvorSoucetSha2String(aPathFileName)
                 Return Me._Sha2ServiceProvider.Hash()
             Catch ex As Exception
                 Throw ex
@@ -359,11 +355,10 @@ Imports System.Security.Cryptography
 
         Public Function DejPoleBytesManager(ByVal aPathFileName As String) As Byte()
             Try
-                ' Skips hashing whenever SoucetSha2 is not empty, even when it holds
-                ' "FileNotFoundException". The call then ignores aPathFileName and returns
-                ' whatever digest the manager computed last.
-                If Me._SoucetSha2 = String.Empty Then
-                    Me.VytvorSoucetSha2(aPathFileName)
+                ' The given file is hashed on every call; a missing file is reported as an
+                ' exception rather than returning an earlier digest.
+                If Me.VytvorSoucetSha2(aPathFileName) = "FileNotFoundException" Then
+                    Throw New FileNotFoundException(Nothing, aPathFileName)
                 End If
                 Return Me._SHA2Manager.Hash()
             Catch ex As Exception
@@ -495,8 +490,8 @@ Imports System.Security.Cryptography
                 ' 20 SHA-1 bytes give 28 Base64 characters: 7 groups with the last one byte short,
                 ' ending with one "=".
                 Me._SoucetSha1 = Convert.ToBase64String(Me._SHA1Manager.Hash)
-                ' Set only on the first success; later calls with another file keep this name.
-                If Me._PathFileName.Length = 0 Then
+                ' Follows the file whose checksum was just computed.
+                If Me._PathFileName <> aPathFileName Then
                     Me._PathFileName = aPathFileName
                 End If
             Catch ex As System.IO.FileNotFoundException
@@ -546,10 +541,8 @@ Imports System.Security.Cryptography
 
         Public Function DejPoleBytesServiceProvider(ByVal aPathFileName As String) As Byte()
             Try
-                ' Hashes only while no hex checksum exists; afterwards aPathFileName is ignored.
-                If Me._SoucetSha1CSP = String.Empty Then
-                    Me.VytvorSoucetSha1String(aPathFileName)
-                End If
+                ' Hashes the given file on every call.
+                Me.VytvorSoucetSha1String(aPathFileName)
                 Return Me._Sha1ServiceProvider.Hash()
             Catch ex As Exception
                 Throw ex
@@ -558,10 +551,9 @@ Imports System.Security.Cryptography
 
         Public Function DejPoleBytesManager(ByVal aPathFileName As String) As Byte()
             Try
-                ' Skips hashing whenever SoucetSha1 is not empty, even after a
-                ' "FileNotFoundException" result, and then ignores aPathFileName.
-                If Me._SoucetSha1 = String.Empty Then
-                    Me.VytvorSoucetSha1(aPathFileName)
+                ' Hashes the given file on every call; a missing file is reported as an exception.
+                If Me.VytvorSoucetSha1(aPathFileName) = "FileNotFoundException" Then
+                    Throw New FileNotFoundException(Nothing, aPathFileName)
                 End If
                 Return Me._SHA1Manager.Hash()
             Catch ex As Exception
