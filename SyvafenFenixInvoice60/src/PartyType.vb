@@ -34,8 +34,8 @@ Imports System.Xml.Serialization
     Private contactField As ContactType
 
     ''' <summary>
-    ''' Only PartyTaxSchemeFieldAdd and GetItemPartyTaxSchemeField write this counter. Add sizes the
-    ''' array from it, not from the current array length.
+    ''' Only PartyTaxSchemeFieldAdd and GetItemPartyTaxSchemeField write this counter. Add first
+    ''' resets it to the current array length, then sizes the array from it.
     ''' </summary>
     Private countPartyTaxSchemeField As Int32
 
@@ -109,6 +109,7 @@ Imports System.Xml.Serialization
     Public Function PartyTaxSchemeFieldAdd(ByVal aPartyTaxSchemeField As PartyTaxSchemeType) As Boolean
         Dim vysledek As Boolean = False
 
+        If Me.partyTaxSchemeField IsNot Nothing Then countPartyTaxSchemeField = Me.partyTaxSchemeField.Length Else countPartyTaxSchemeField = 0
         countPartyTaxSchemeField += 1
         Try
             ReDim Preserve Me.partyTaxSchemeField(countPartyTaxSchemeField - 1)
