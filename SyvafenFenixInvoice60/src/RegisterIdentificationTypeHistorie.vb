@@ -73,7 +73,7 @@ Imports System.Xml.Serialization
     Public Function ItemsFieldAdd(ByVal aItemsField As Object) As Boolean
         Dim vysledek As Boolean = False
 
-        countItemsField += 1
+        countItemsField = GetLengthItemsField() + 1
         Try
             ReDim Preserve Me.itemsField(countItemsField - 1)
             Me.itemsField(countItemsField - 1) = aItemsField
@@ -92,7 +92,7 @@ Imports System.Xml.Serialization
     Public Function ItemsElementNameFieldAdd(ByVal aItemsElementNameField As ItemsChoiceType) As Boolean
         Dim vysledek As Boolean = False
 
-        countItemsElementNameField += 1
+        countItemsElementNameField = GetLengthItemsElementNameField() + 1
         Try
             ReDim Preserve Me.itemsElementNameField(countItemsElementNameField - 1)
             Me.itemsElementNameField(countItemsElementNameField - 1) = aItemsElementNameField
