@@ -69,7 +69,7 @@ Public Class manifestMaindocument
     ''' </summary>
     Public Function anyAttrFieldAdd(ByVal aXmlAttribute As System.Xml.XmlAttribute) As Boolean
         Dim aResult As Boolean = false
-        Me.countAnyAttrField += 1
+        Me.countAnyAttrField = Me.GetLengthAnyAttrField() + 1
         Try
             ' Each call copies the array into one a slot longer; with a count of 2 before the
             ' call, the array becomes 0 To 2 and the new attribute goes to index 2.
