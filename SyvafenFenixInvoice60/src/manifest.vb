@@ -102,10 +102,11 @@ Public Class manifest
         If Me.SouborJizExistuje(aPathAndName) Then Return False
         Try
             'Nejprve data (dokument) z objektu XML do souboru'
-            Dim s As New FileStream(aPathAndName, FileMode.Create)
-            Dim xtw As New XmlTextWriter(s, System.Text.Encoding.UTF8)
-            x.Serialize(xtw, Me)
-            s.Close()
+            Using s As New FileStream(aPathAndName, FileMode.Create)
+                Dim xtw As New XmlTextWriter(s, System.Text.Encoding.UTF8)
+                x.Serialize(xtw, Me)
+                s.Close()
+            End Using
             'Pak odstranění nevyužitých deklarací jmenných prostorů z kořenového elementu '
             System.Threading.Thread.Sleep(300)
             Dim fileReader As String
@@ -161,7 +162,7 @@ Public Class manifest
     Public Function NactiZeSouboruXML(ByVal aPathAndName As String) As manifest
         'Serializer a textový stream (soubor) pro načtení '
         Dim x As New XmlSerializer(GetType(manifest))
-        Using s As New FileStream(aPathAndName, FileMode.Open)
+        Using s As New FileStream(aPathAndName, FileMode.Open, FileAccess.Read)
             Dim i As manifest
             i = CType(x.Deserialize(s), manifest)
             s.Close()
@@ -174,9 +175,9 @@ Public Class manifest
 #Region " Methods for AnyAttr Arrays "
     Public Function anyAttrFieldAdd(ByVal aXmlAttribute As XmlAttribute) As Boolean
         Dim result As Boolean = False
-        Me.countAnyAttrField += 1
+        Me.countAnyAttrField = Me.GetLengthAnyAttrField() + 1
         Try
-            ' The count, not the array length, gives the new size, and each call copies the
+            ' The count, taken from the array length, gives the new size, and each call copies the
             ' existing elements into a one-longer array.
             ReDim Preserve anyAttrField(countAnyAttrField - 1)
             Me.anyAttrField(countAnyAttrField - 1) = aXmlAttribute
