@@ -29,7 +29,7 @@ Public Class PisemnostKontrola
     
     
     ''' <summary>
-    ''' Counts the elements added through AnyFieldAdd; it sets the array length at the next call.
+    ''' Holds the array length, read again at each AnyFieldAdd call; it sets the array length at the next call.
     ''' </summary>
     Private countAnyField As Integer
     
@@ -66,6 +66,7 @@ Public Class PisemnostKontrola
         AnyFieldAdd = False
         ' The counter is raised before resizing, so it equals the new length: after the third call
         ' it is 3, the array holds indices 0 to 2, and the item goes in slot 2.
+        If Me.anyField Is Nothing Then Me.countAnyField = 0 Else Me.countAnyField = Me.anyField.Length
         Me.countAnyField += 1
         Try
             ' Each call copies the whole array into one a single slot longer.
@@ -81,6 +82,7 @@ Public Class PisemnostKontrola
     
     Public Function AnyAttrFieldAdd(ByVal aAnyAttrField As System.Xml.XmlAttribute) As Boolean
         AnyAttrFieldAdd = False
+        If Me.anyAttrField Is Nothing Then Me.countAnyAttrField = 0 Else Me.countAnyAttrField = Me.anyAttrField.Length
         Me.countAnyAttrField += 1
         Try
             ReDim Preserve Me.anyAttrField(Me.countAnyAttrField - 1)
