@@ -12,6 +12,10 @@ Public Class Aktualizator
     ''' progress always finishes first.
     ''' </summary>
     Private Shared _Abort As Boolean = False
+    ''' <summary>
+    ''' True when the last batch request brought back no data, so the same start id is requested again.
+    ''' </summary>
+    Private Shared _BezDat As Boolean = False
     Private Shared Function dejUdalost(ByVal xmlPoznamka As String) As udalostComplexType
         Dim udalost As New udalostComplexType
         Dim xmlDoc As New XmlDocument
@@ -48,8 +52,11 @@ Public Class Aktualizator
         Do
             Pocet = NactiDavkuZIsir(IdReference)
             ' The next batch starts one past the returned id, e.g. a batch ending at 5000 gives a
-            ' next request from 5001. A return of -1 for an empty batch ends the loop.
-            IdReference = Pocet + 1
+            ' next request from 5001. A return of -1 for an empty batch ends the loop. When no data
+            ' came back, the same start id is requested again.
+            If Not _BezDat Then
+                IdReference = Pocet + 1
+            End If
             ' Lets the form process its events, which is how SetAbort can run during the update.
             System.Windows.Forms.Application.DoEvents()
         Loop Until ((Pocet <= 0) Or _Abort)
@@ -96,6 +103,7 @@ Public Class Aktualizator
 
         End Using
 
+        _BezDat = (Data Is Nothing)
         Udalost = Nothing
 
         Dim i As Integer
