@@ -404,13 +404,13 @@ Public Class Dluznik
                 NastavStavDleIsir(StavKonkursu.EStavIsir.Nejednoznačné, Nothing, Now)
             End If
         ElseIf dataIsir.Length = 0 Then
-            ' An empty result stores NEMÁ_ZÁPIS, but idStavu stays 0, so the next step may
-            ' still overwrite it.
+            ' An empty result stores NEMÁ_ZÁPIS. idStavu stays 0, but the next step skips an
+            ' empty result.
             NastavStavDleIsir(StavKonkursu.EStavIsir.NEMÁ_ZÁPIS, Nothing, Now)
         End If
-        ' Me.StavIsir is still the state loaded before this check. When nothing matched and
-        ' that state was positive, NEZJIŠTĚNO is stored, even right after NEMÁ_ZÁPIS.
-        If (idStavu = 0) And (Me.StavIsir > 0) Then
+        ' Me.StavIsir is still the state loaded before this check. When a non-empty result had
+        ' no match and that state was positive, NEZJIŠTĚNO is stored.
+        If (idStavu = 0) And (Me.StavIsir > 0) And (dataIsir.Length > 0) Then
             NastavStavDleIsir(StavKonkursu.EStavIsir.NEZJIŠTĚNO, Nothing, Now)
         End If
         ' The return value is idStavu, which can differ from the state just stored.
