@@ -713,7 +713,7 @@ Imports System.Data.OleDb
                     If (Ico IsNot Nothing And .ic IsNot Nothing) Then jeShoda = (Ico = .ic)
                     ' A record matches on IČ or on RČ. The register's birth number is compared
                     ' with its slash removed, so "123456/7890" matches a stored "1234567890".
-                    If (RcProIsir IsNot Nothing) And (.rc IsNot Nothing) Then jeShoda = jeShoda Or (RcProIsir = Replace(.rc, "/", ""))
+                    If (RcProIsir <> "") And (.rc IsNot Nothing) Then jeShoda = jeShoda Or (RcProIsir = Replace(.rc, "/", ""))
 
                     If jeShoda Then
                         'ziskani id stavu konkursu
