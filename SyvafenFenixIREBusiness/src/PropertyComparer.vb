@@ -30,10 +30,10 @@ Friend Class PropertyComparer(Of T)
         Dim x_Value As IComparable = left.GetType().GetProperty(_Descriptor.Name).GetValue(left, Nothing)
         Dim y_Value As IComparable = right.GetType().GetProperty(_Descriptor.Name).GetValue(right, Nothing)
 
-        ' Ascending compares the text forms through RusoCollator; descending compares the
-        ' values themselves with the arguments swapped.
+        ' Ascending compares the values themselves; descending compares them with the
+        ' arguments swapped.
         If _Direction = ListSortDirection.Ascending Then
-            Return RusoCollator.RusoStringCompare(x_Value.ToString(), y_Value.ToString())
+            Return x_Value.CompareTo(y_Value)
         Else
             Return y_Value.CompareTo(x_Value)
         End If
