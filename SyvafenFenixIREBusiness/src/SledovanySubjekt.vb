@@ -523,6 +523,7 @@ Public Class SledovanySubjekt
         If (TypExtSubjektu = ETypExtSubjektu.Ek_subjekt And String.IsNullOrEmpty(IcoSubjektu)) Then
             ' Rešení je aby se sem pro subjekty ktere jsou ek_subjekt a nemaj ICO nevpoštelo a rovnou se vratilo
             ' E-Kniha subjekt nemá IČO (nenajdu v ISIRU) => "4   žádný konkurs", proto vracím EStavIsir.Nezjištěno
+            datum = Now
             Return vratStav
         End If
 
