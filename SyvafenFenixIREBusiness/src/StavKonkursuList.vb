@@ -101,10 +101,13 @@ Public Class StavKonkursuList
             spojeni.Open()
             Using prikaz As New OleDbCommand(CMD_TEXT, spojeni)
                 prikaz.Parameters.Add(New OleDbParameter("stav_konkursu", OleDbType.VarChar)).Value = stav
-                ' ExecuteScalar returns Nothing when no row matches, and CInt of Nothing is 0,
-                ' so the result is then 0 rather than the initial -1. A NULL id raises
+                ' ExecuteScalar returns Nothing when no row matches, and the result then stays
+                ' at the initial -1. A NULL id raises
                 ' InvalidCastException.
-                id = CInt(prikaz.ExecuteScalar)
+                Dim vysledek As Object = prikaz.ExecuteScalar
+                If vysledek IsNot Nothing Then
+                    id = CInt(vysledek)
+                End If
             End Using
             spojeni.Close()
         End Using
