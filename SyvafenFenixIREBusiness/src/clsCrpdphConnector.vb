@@ -179,6 +179,7 @@ Public Class PlatceDphInfo
             ' The array is sized for every returned account, before filtering. Entries for dropped
             ' accounts stay Nothing at the end.
             ReDim _ZverejneneUcty(InformaceOPlatci.zverejneneUcty.Count - 1)
+            _PocetZverejnenychUctu = 0
             For Each ucet In InformaceOPlatci.zverejneneUcty
                 ' An account is kept if it has no end of publication or if that end is after
                 ' today. An account whose end date is today is dropped.
@@ -209,7 +210,7 @@ Public Class PlatceDphInfo
                     End If
                     _ZverejneneUcty(ii).DatumZverejneni = ucet.datumZverejneni
                     ii = ii + 1
-                    ' This is set only when at least one account passes the filter.
+                    ' The count starts at 0 and rises only for accounts that pass the filter.
                     _PocetZverejnenychUctu = ii
                 End If
             Next
