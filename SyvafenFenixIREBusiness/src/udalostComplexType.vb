@@ -631,7 +631,7 @@ Public Class udalostComplexType
                             .Add(New OleDbParameter("bcVecVsNs", OleDbType.Integer)).Value = IIf(Me.bcVecVsNsSpecified, Me.bcVecVsNs, DBNull.Value)
                             .Add(New OleDbParameter("druhVecVsNs", OleDbType.VarChar)).Value = Me.druhVecVsNs
                             .Add(New OleDbParameter("rocnikVsNs", OleDbType.Integer)).Value = IIf(Me.rocnikVsNsSpecified, Me.rocnikVsNs, DBNull.Value)
-                            .Add(New OleDbParameter("senatVsNs", OleDbType.VarChar)).Value = Me.senatVsNs
+                            .Add(New OleDbParameter("senatVsNs", OleDbType.VarChar)).Value = IIf(Me.senatVsNsSpecified, Me.senatVsNs, DBNull.Value)
                             .Add(New OleDbParameter("bcVecICm", OleDbType.Integer)).Value = IIf(Me.bcVecICmSpecified, Me.bcVecICm, DBNull.Value)
                             .Add(New OleDbParameter("druhVecICm", OleDbType.VarChar)).Value = Me.druhVecICm
                             .Add(New OleDbParameter("rocnikICm", OleDbType.Integer)).Value = IIf(Me.rocnikICmSpecified, Me.rocnikICm, DBNull.Value)
