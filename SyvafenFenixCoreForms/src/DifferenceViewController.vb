@@ -531,7 +531,11 @@ Public Class DifferenceViewController(Of T)
     Private Sub showContextMenu(list As ListView)
         Dim listItem As ListViewItem = getCurrentListItem(list)
         Dim menu As ContextMenuStrip = buildContextMenu(listItem)
+        Dim previousMenu As ContextMenuStrip = list.ContextMenuStrip
         list.ContextMenuStrip = menu
+        If previousMenu IsNot Nothing Then
+            previousMenu.Dispose()
+        End If
         list.ContextMenuStrip.Show()
     End Sub
 
