@@ -49,9 +49,9 @@ Public Class TwoSynchronizedListViewScrollingController
 #Region "Synchronizace scrollování"
     Private Sub makeScrollByList(ByVal sourceList As System.Windows.Forms.ListView, ByVal synchronizedList As System.Windows.Forms.ListView)
         If _isBind AndAlso Not _eventHandlingStopped Then
-            _eventHandlingStopped = True
             If sourceList Is Nothing Then Throw New ArgumentNullException("sourcelist")
             If synchronizedList Is Nothing Then Throw New ArgumentNullException("synchronizedList")
+            _eventHandlingStopped = True
 
             ' With nothing selected, neither the selection nor the top row is copied.
             If sourceList.SelectedIndices.Count > 0 Then
@@ -77,6 +77,7 @@ Public Class TwoSynchronizedListViewScrollingController
                         sourceList.SelectedItems.Item(0).EnsureVisible()
                     End With
                 Finally
+                    _eventHandlingStopped = False
                     sourceList.EndUpdate()
                     synchronizedList.EndUpdate()
                 End Try
@@ -101,15 +102,21 @@ Public Class TwoSynchronizedListViewScrollingController
         ' is still running.
         If Not _listOneIsScroling Then
             _listOneIsScroling = True
-            makeScrollByList(_listOne, _listTwo)
-            _listOneIsScroling = False
+            Try
+                makeScrollByList(_listOne, _listTwo)
+            Finally
+                _listOneIsScroling = False
+            End Try
         End If
     End Sub
     Private Sub scrollByListTwo()
         If Not _listTwoIsScroling Then
             _listTwoIsScroling = True
-            makeScrollByList(_listTwo, _listOne)
-            _listTwoIsScroling = False
+            Try
+                makeScrollByList(_listTwo, _listOne)
+            Finally
+                _listTwoIsScroling = False
+            End Try
         End If
     End Sub
 #End Region
