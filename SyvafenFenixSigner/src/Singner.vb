@@ -164,7 +164,14 @@ Public Class Singner
         Dim SoubReader = New BinaryReader(SoubItem)
 
         ' Vypocteme podpis
-        Dim SIG As Byte() = DejPodpisDat(SoubReader.ReadBytes(CInt(SoubItem.Length)), X509CA, HashAlgoritmusOid, OdpojenyPodpis)
+        Dim SIG As Byte() = Nothing
+        Try
+            SIG = DejPodpisDat(SoubReader.ReadBytes(CInt(SoubItem.Length)), X509CA, HashAlgoritmusOid, OdpojenyPodpis)
+        Catch
+            SoubReader.Close()
+            SoubItem.Close()
+            Throw
+        End Try
 
         Dim SigLength As Integer
 
@@ -258,11 +265,19 @@ Public Class Singner
 
 
                     Dim rsaClient As System.Security.Cryptography.RSACryptoServiceProvider
-                    rsaClient = CType(CertifikatProPodpis.PrivateKey, System.Security.Cryptography.RSACryptoServiceProvider)
-                    Dim rsaAlgoritmus = rsaClient.SignatureAlgorithm
-                    Dim w2 = rsaClient.CspKeyContainerInfo.ProviderName
-                    Dim w1 = rsaClient.CspKeyContainerInfo.ProviderType
-                    Dim w3 = rsaClient.CspKeyContainerInfo.KeyContainerName
+                    Dim rsaAlgoritmus As String = ""
+                    Dim w2 As String = ""
+                    Dim w1 As String = ""
+                    Dim w3 As String = ""
+                    Try
+                        rsaClient = CType(CertifikatProPodpis.PrivateKey, System.Security.Cryptography.RSACryptoServiceProvider)
+                        rsaAlgoritmus = rsaClient.SignatureAlgorithm
+                        w2 = rsaClient.CspKeyContainerInfo.ProviderName
+                        w1 = rsaClient.CspKeyContainerInfo.ProviderType.ToString
+                        w3 = rsaClient.CspKeyContainerInfo.KeyContainerName
+                    Catch exKlic As Exception
+                        ' Údaje o klíči nejsou dostupné, zobrazí se zbylé informace
+                    End Try
 
                     MsgBox("Certifikát:" & vbNewLine & a & vbNewLine & "Verze certifikátu: " & x & vbNewLine & "Algoritmus pro vytvoření podpisu: " & o & " (" & n & ")" & vbNewLine & "CmsSigner.SignerIdentifierType: " & t & " (" & t2 & ")" & vbNewLine & "CSP: " & w2 & vbNewLine & "Typ CSP: " & w1 & vbNewLine & "RSA CSP algoritmus:" & rsaAlgoritmus & vbNewLine & vbNewLine & "Prostředí:" & vbNewLine & "Jméno počítače: " & System.Environment.MachineName & vbNewLine & "Verze OS: " & System.Environment.OSVersion.VersionString & vbNewLine & "Platforma: " & System.Environment.OSVersion.Platform.ToString & vbNewLine & "64 bitový systém: " & System.Environment.Is64BitOperatingSystem.ToString & vbNewLine & ".NET framework: " & System.Runtime.InteropServices.RuntimeEnvironment.GetSystemVersion & vbNewLine & "Doména: " & System.Environment.UserDomainName & vbNewLine & "Uživatel: " & System.Environment.UserName & vbNewLine & "Paměť: " & System.Environment.WorkingSet.ToString & vbNewLine & "Příkaz: " & System.Environment.CommandLine.ToString, MsgBoxStyle.Information, "Další informace")
                 End If
