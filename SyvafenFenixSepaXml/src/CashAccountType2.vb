@@ -41,7 +41,7 @@ Public Class CashAccountType2
 
         ' The count is raised first, so after two adds it is 2 and the items sit at indexes 0 and
         ' 1.
-        Me.itemFieldCount += 1
+        Me.itemFieldCount = Me.GetLengthItemsField() + 1
         Try
             ReDim Preserve itemField(Me.itemFieldCount - 1)
             itemField(Me.itemFieldCount - 1) = aItemField
