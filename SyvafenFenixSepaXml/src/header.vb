@@ -340,13 +340,14 @@ Public Class Party6Choice
     
     ''' <summary>
     ''' Appends one identifier and grows the backing array by exactly one slot per call. The
-    ''' count field, not the array length, chooses the slot, so it has to equal the array length
-    ''' before the call.
+    ''' count field is first resynchronised with the array length, so items assigned through
+    ''' Item are kept.
     ''' </summary>
     Public Function ItemFieldAdd(ByVal aItemField As Object) As Boolean
         Dim lResult As Boolean = False
         ' The count is raised before the resize so that count - 1 is the new last index. For
         ' example, with 2 items stored the count becomes 3 and the new item lands at index 2.
+        Me.itemFieldCount = Me.GetLengthItemsField()
         Me.itemFieldCount+=1
         Try 
             ' Preserve keeps the items already stored; without it the resize would clear them.
