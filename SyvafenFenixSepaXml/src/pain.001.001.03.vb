@@ -465,6 +465,9 @@ Public Class ChequeDeliveryMethod1Choice
             Return CType(Me.itemField,Object())
         End Get
         Set
+            If (Not (value) Is Nothing) AndAlso (value.Length <> 1) Then
+                Throw New System.ArgumentException("DlvryMtd holds exactly one Cd or Prtry entry.", "value")
+            End If
             Me.itemField = value
         End Set
     End Property
