@@ -388,6 +388,7 @@ Friend Class CGinisConnector
             Dim oStream As New FileStream(soubor, FileMode.Open, FileAccess.Read, FileShare.Read)
             Dim oInfo As New FileInfo(soubor)
             Dim bData() As Byte
+            Try
             ' Convert.ToInt32 throws for files of 2 GB or more. An empty file gives a
             ' zero-length array.
             ReDim bData(Convert.ToInt32(oStream.Length) - 1)
@@ -403,7 +404,9 @@ Friend Class CGinisConnector
                 nPrecteno += nCast
             Loop
 
-            oStream.Close()
+            Finally
+                oStream.Close()
+            End Try
 
             wsRequest.Data = bData
             ' Only the file name is sent, without its folder.
