@@ -87,6 +87,7 @@ Public Class FrmDluznikDetail
         Me.Cursor = Cursors.WaitCursor
         dialog = New FrmStavSubjektuISIR(Me._dluznik)
         dialog.ShowDialog(CType(Me, IWin32Window))
+        dialog.Dispose()
         Me.Cursor = Cursors.WaitCursor
         Me.Refresh()
 
@@ -94,8 +95,9 @@ Public Class FrmDluznikDetail
         _dluznik.NaplnSeDleId(_dluznik.Id)
 
         'po zpetnem navratu z editace ulozit nove hodnoty 
-        Me.txtStavIsir.Text = _dluznik.StavIsir.ToString
-        Me.txtStavIsirOd.Text = _dluznik.DatumOvereniStr
+        Me.txtStavIsir.Text = _dluznik.StavIsirStr
+        Me.txtStavIsirOd.Text = _dluznik.StavIsirOdStr
+        ObarviStav()
 
         Me.Refresh()
         Me.Cursor = Cursors.Default
@@ -104,6 +106,7 @@ Public Class FrmDluznikDetail
     Private Sub txtStavIsir_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtStavIsir.DoubleClick
         Dim dialogStav As New FrmStavKonkursuDetail(_dluznik.StavIsir)
         dialogStav.ShowDialog()
+        dialogStav.Dispose()
         ' None keeps this dialog open once the status detail closes.
         Me.DialogResult = DialogResult.None
     End Sub
