@@ -48,7 +48,7 @@ Public Class FrmPredplatiteleNotifikaciDetail
         txtEmail.Text = ""
         txtPoznamka.Text = ""
         lblNeaktivni.Visible = False
-        cboUzivatelFenix.SelectedIndex = 0
+        If (_loginUzivatele.Length <= 0) Then cboUzivatelFenix.SelectedIndex = 0
 
         NactiSledovaneSubjekty()
 
