@@ -224,6 +224,7 @@ Public Class FrmPredplatiteleNotifikaciSeznam
         If dgvSledovaneSubjekty.CurrentRow IsNot Nothing Then
             Dim form As New FrmSledovanySubjektDetail(CType(dgvSledovaneSubjekty.CurrentRow.DataBoundItem, SledovanySubjekt).Id)
             form.ShowDialog()
+            form.Dispose()
 
             ' Reloads after the dialog closes so edits made there show in the grid.
             ZobrazSledovaneSubjekty()
