@@ -270,11 +270,13 @@ Public Class FrmSledovaneSubjektySeznam
         tsbDetail.Enabled = False
         If dgvSledovaneSubjekty.CurrentRow IsNot Nothing Then
             Dim ss As SledovanySubjekt = CType(dgvSledovaneSubjekty.CurrentRow.DataBoundItem, SledovanySubjekt)
+            tsbDetail.Enabled = ss IsNot Nothing
         End If
     End Sub
 
     Private Sub chkJakykolivZaznam_CheckedChanged(sender As Object, e As EventArgs) Handles chkJakykolivZaznam.CheckedChanged
         tscboStavKonkursu.Enabled = Not chkJakykolivZaznam.Checked
+        tscboStavKonkursu1.Enabled = Not chkJakykolivZaznam.Checked
         NaplnSeznam()
     End Sub
 
