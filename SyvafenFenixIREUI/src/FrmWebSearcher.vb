@@ -53,10 +53,10 @@ Public Class FrmWebSearcher
     Private Function GetUrlForSearch() As String
         ' The name goes in only when the checkbox is ticked. The case number and year placeholders
         ' are always emptied.
-        Return URL_BASE.Replace(MASK_ICO, txtIco.Text) _
-                        .Replace(MASK_NAZEV_OSOBY, IIf(chkHledatDleNazvu.Checked, txtNazev.Text, "").ToString) _
-                        .Replace(MASK_JMENO_OSOBY, txtJmeno.Text) _
-                        .Replace(MASK_RC, txtRc.Text) _
+        Return URL_BASE.Replace(MASK_ICO, System.Uri.EscapeDataString(txtIco.Text)) _
+                        .Replace(MASK_NAZEV_OSOBY, System.Uri.EscapeDataString(IIf(chkHledatDleNazvu.Checked, txtNazev.Text, "").ToString)) _
+                        .Replace(MASK_JMENO_OSOBY, System.Uri.EscapeDataString(txtJmeno.Text)) _
+                        .Replace(MASK_RC, System.Uri.EscapeDataString(txtRc.Text)) _
                         .Replace(MASK_BC_VEC, "") _
                         .Replace(MASK_ROCNIK, "")
     End Function
