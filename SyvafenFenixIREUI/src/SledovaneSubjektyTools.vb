@@ -69,6 +69,7 @@ Public Class SledovaneSubjektyTools
         frm.rptViewer.RefreshReport()
 
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 End Class
