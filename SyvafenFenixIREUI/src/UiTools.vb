@@ -141,7 +141,7 @@ Public Class UiTools
             For Each radek As DataGridViewRow In dgv.Rows
                 ' Culture-aware prefix match, ignoring case. Only the first matching row is
                 ' marked. Earlier selections are not cleared.
-                If (radek.Cells(polozka_mista).Value.ToString.StartsWith(hledat, StringComparison.CurrentCultureIgnoreCase)) Then
+                If (radek.Cells(polozka_mista).Value IsNot Nothing AndAlso radek.Cells(polozka_mista).Value.ToString.StartsWith(hledat, StringComparison.CurrentCultureIgnoreCase)) Then
                     radek.Selected = True
                     dgv.CurrentCell = radek.Cells(idxSloupecStringovy)
                     dgv.FirstDisplayedScrollingRowIndex = radek.Index
