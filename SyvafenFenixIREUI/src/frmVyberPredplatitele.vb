@@ -48,13 +48,14 @@ Public Class frmVyberPredplatitele
   End Sub
 
   Private Sub btnNovy_Click(sender As System.Object, e As System.EventArgs) Handles btnNovy.Click
-    Dim frm As frmPredplatitelNovy = New frmPredplatitelNovy
+    Using frm As frmPredplatitelNovy = New frmPredplatitelNovy
     frm.StartPosition = FormStartPosition.CenterScreen
     frm.ShowDialog()
     ' On cancel the grid keeps its rows and selection.
     If frm.DialogResult = DialogResult.OK Then
       NaplnitPredplatitele()
     End If
+    End Using
   End Sub
 
   Private Sub btnDetail_Click(sender As System.Object, e As System.EventArgs) Handles btnDetail.Click
