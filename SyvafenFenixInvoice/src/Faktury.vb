@@ -187,10 +187,9 @@ MyBase.New
   ''' </summary>
   Public Function ItemsFieldAdd(aItemsField As Object) As Boolean
     Dim lResult As Boolean = False
-    ' The counter counts only what this method and the getters have seen, not what the Items
-    ' setter or the deserializer assigned. Until a getter resyncs it, an Add after such an
-    ' assignment resizes to the counter's own value.
-    countItemsField += 1
+    ' The counter is first resynced to the real array length, so entries assigned through the
+    ' Items setter or the deserializer are kept.
+    countItemsField = GetLengthItemsField() + 1
     Try
       ReDim Preserve itemsField(countItemsField - 1) 
       itemsField(countItemsField - 1)=aItemsField 
@@ -204,7 +203,7 @@ MyBase.New
   Private countItemsElementNameField As Integer
   Public Function ItemsElementNameFieldAdd(aItemsElementNameField As ItemsChoiceType1) As Boolean
     Dim lResult As Boolean = False
-    countItemsElementNameField += 1
+    countItemsElementNameField = GetLengthItemsElementNameField() + 1
     Try
       ReDim Preserve itemsElementNameField(countItemsElementNameField - 1) 
       itemsElementNameField(countItemsElementNameField - 1)=aItemsElementNameField 
@@ -390,7 +389,7 @@ End Sub
   ''' </summary>
   Public Function PaymentFieldAdd(aPaymentField As PaymentType) As Boolean
     Dim lResult As Boolean = False
-    countPaymentField += 1
+    countPaymentField = GetLengthPaymentField() + 1
     Try
       ReDim Preserve paymentField(countPaymentField - 1) 
       paymentField(countPaymentField - 1)=aPaymentField 
@@ -403,12 +402,12 @@ End Sub
 
   Private countAlternateBankAccountsField As Integer
   ''' <summary>
-  ''' Same growth rule as PaymentFieldAdd, with its own counter. Arrays assigned through the
-  ''' property are not counted until a getter resyncs the counter.
+  ''' Same growth rule as PaymentFieldAdd, with its own counter. The counter is resynced to the
+  ''' real array length first, so arrays assigned through the property are kept.
   ''' </summary>
   Public Function AlternateBankAccountsFieldAdd(aAlternateBankAccountsField As AlternateBankAccountType) As Boolean
     Dim lResult As Boolean = False
-    countAlternateBankAccountsField += 1
+    countAlternateBankAccountsField = GetLengthAlternateBankAccountsField() + 1
     Try
       ReDim Preserve alternateBankAccountsField(countAlternateBankAccountsField - 1) 
       alternateBankAccountsField(countAlternateBankAccountsField - 1)=aAlternateBankAccountsField 
@@ -426,8 +425,7 @@ End Sub
   Public Function GetItemPaymentField(aIndex As Integer) As PaymentType
     Dim lResult As PaymentType = Nothing
     Try
-      ' Reading resets the counter to the real length, which decides where the next
-      ' PaymentFieldAdd writes.
+      ' Reading resets the counter to the real length.
       countPaymentField = paymentField.Length
       If aIndex > (countPaymentField - 1) Then
         Throw New Exception("Dotaz na prvek " & aIndex & " ze seznamu paymentField je mimo rozsah. Maximální index v seznamu paymentField je " & (countPaymentField - 1) & ".")
@@ -442,7 +440,7 @@ End Sub
   Public Function GetItemAlternateBankAccountsField(aIndex As Integer) As AlternateBankAccountType
     Dim lResult As AlternateBankAccountType = Nothing
     Try
-      ' Resyncing here decides where the next AlternateBankAccountsFieldAdd appends.
+      ' Resyncs the counter to the real array length.
       countAlternateBankAccountsField = alternateBankAccountsField.Length
       If aIndex > (countAlternateBankAccountsField - 1) Then
         Throw New Exception("Dotaz na prvek " & aIndex & " ze seznamu alternateBankAccountsField je mimo rozsah. Maximální index v seznamu alternateBankAccountsField je " & (countAlternateBankAccountsField - 1) & ".")
