@@ -528,13 +528,14 @@ Imports Syvafen.Fenix.SpolecneKlient
         End If
         Try
             ' Create a new file stream to write to.
-            Dim tmpWriter As New System.IO.FileStream(aPathAndName, System.IO.FileMode.Create)
-            ' Declared As Object, so the Serialize call on the next line is late bound and its
-            ' overload is chosen at run time.
-            Dim tmpXmlWriter As Object = New XmlTextWriter(tmpWriter, Encoding.UTF8)
-            tmpSerializer.Serialize(tmpXmlWriter, Me)
-            tmpWriter.Close()
-            Return True
+            Using tmpWriter As New System.IO.FileStream(aPathAndName, System.IO.FileMode.Create)
+                ' Declared As Object, so the Serialize call on the next line is late bound and its
+                ' overload is chosen at run time.
+                Dim tmpXmlWriter As Object = New XmlTextWriter(tmpWriter, Encoding.UTF8)
+                tmpSerializer.Serialize(tmpXmlWriter, Me)
+                tmpWriter.Close()
+                Return True
+            End Using
         Catch ex As Exception
             aZprava = ex.ToString
             Return False
@@ -593,18 +594,18 @@ Imports Syvafen.Fenix.SpolecneKlient
             ' appended on a new line.
             If aZprava <> String.Empty Then aZprava &= Environment.NewLine
             aZprava &= ex.Message
+            Return False
         Finally
             ' Gracefully close the reader
             validator.Close()
             rs = Nothing
         End Try
-        ' Only messages collected by ValidationCallBack decide the result. An exception caught
-        ' above leaves its message in aZprava, but that alone does not make the result False.
+        ' Only messages collected by ValidationCallBack decide the result here. An exception caught
+        ' above leaves its message in aZprava and has already returned False.
         If Me.validateErrorString = String.Empty Then
             Return True
         Else
-            ' This replaces aZprava, so an exception message appended above is lost when
-            ' validation messages also exist.
+            ' This replaces aZprava.
             aZprava = "Při kontrole souboru " & aPathAndNameXML & " byly nalezeny nedostatky: " & Environment.NewLine
             aZprava &= Me.validateErrorString
             Return False
@@ -659,7 +660,7 @@ Imports Syvafen.Fenix.SpolecneKlient
     ''' </summary>
     Public Function NactiZeSouboruXML(ByVal aPathAndName As String) As Invoice
         Dim tmpSerializer As New XmlSerializer(GetType(Invoice))
-        Using tmpReader As New System.IO.FileStream(aPathAndName, System.IO.FileMode.Open)
+        Using tmpReader As New System.IO.FileStream(aPathAndName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
             Dim tmpInvoice As Invoice = CType(tmpSerializer.Deserialize(tmpReader), Invoice)
             tmpReader.Close()
             Return tmpInvoice
@@ -682,7 +683,7 @@ Imports Syvafen.Fenix.SpolecneKlient
 
     Public Function OrderReferencesFieldAdd(ByVal aOrderReferencesField As OrderReferenceType) As Boolean
         Dim tmpResult As Boolean = False
-        Me.countOrderReferencesField += 1
+        Me.countOrderReferencesField = GetLengthOrderReferencesField() + 1
         Try
             ' Grows the array by one and keeps the earlier items. After the call its length equals
             ' countOrderReferencesField and the new item is last.
@@ -697,7 +698,7 @@ Imports Syvafen.Fenix.SpolecneKlient
 
     Public Function DeliveryNoteReferencesFieldAdd(ByVal aDeliveryNoteReferencesField As DeliveryNoteReferenceType) As Boolean
         Dim tmpResult As Boolean = False
-        Me.countDeliveryNoteReferencesField += 1
+        Me.countDeliveryNoteReferencesField = GetLengthDeliveryNoteReferencesField() + 1
         Try
             ' Same growth rule as OrderReferencesFieldAdd: the array length ends equal to the
             ' raised count.
@@ -712,7 +713,7 @@ Imports Syvafen.Fenix.SpolecneKlient
 
     Public Function SupplementsListFieldAdd(ByVal aSupplementsListField As SupplementType) As Boolean
         Dim tmpResult As Boolean = False
-        Me.countSupplementsListField += 1
+        Me.countSupplementsListField = GetLengthSupplementsListField() + 1
         Try
             ' Same growth rule as OrderReferencesFieldAdd.
             ReDim Preserve Me.supplementsListField(countSupplementsListField - 1)
@@ -726,7 +727,7 @@ Imports Syvafen.Fenix.SpolecneKlient
 
     Public Function InvoiceLineTypeAdd(ByVal aInvoiceLineType As InvoiceLineType) As Boolean
         Dim tmpResult As Boolean = False
-        Me.countInvoiceLineType += 1
+        Me.countInvoiceLineType = GetLengthInvoiceLineType() + 1
         Try
             ' Same growth rule as OrderReferencesFieldAdd. Here the counter is
             ' countInvoiceLineType and the array is invoiceLinesField.
@@ -741,7 +742,7 @@ Imports Syvafen.Fenix.SpolecneKlient
 
     Public Function NonTaxedDepositsFieldAdd(ByVal aNonTaxedDepositsField As NonTaxedDepositType) As Boolean
         Dim tmpResult As Boolean = False
-        Me.countNonTaxedDepositsField += 1
+        Me.countNonTaxedDepositsField = GetLengthNonTaxedDepositsField() + 1
         Try
             ' Same growth rule as OrderReferencesFieldAdd.
             ReDim Preserve Me.nonTaxedDepositsField(countNonTaxedDepositsField - 1)
@@ -755,7 +756,7 @@ Imports Syvafen.Fenix.SpolecneKlient
 
     Public Function TaxedDepositsFieldAdd(ByVal aTaxedDepositsField As TaxedDepositType) As Boolean
         Dim tmpResult As Boolean = False
-        Me.countTaxedDepositsField += 1
+        Me.countTaxedDepositsField = GetLengthTaxedDepositsField() + 1
         Try
             ' Same growth rule as OrderReferencesFieldAdd.
             ReDim Preserve Me.taxedDepositsField(countTaxedDepositsField - 1)
