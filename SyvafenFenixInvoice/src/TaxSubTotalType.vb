@@ -391,7 +391,7 @@ Public Class TaxTotalType
     
     ''' <summary>
     ''' This field is private, so XmlSerializer ignores it and it stays 0 after reading XML
-    ''' until GetItemTaxSubTotalField resyncs it. Binary serialization under Serializable keeps
+    ''' until GetItemTaxSubTotalField or TaxSubTotalFieldAdd resyncs it. Binary serialization under Serializable keeps
     ''' it with the array.
     ''' </summary>
     Private countTaxSubTotalField As Integer
@@ -456,7 +456,7 @@ Public Class TaxTotalType
         ' The count is raised first, and the new item is placed at count - 1. For example,
         ' with two subtotals the count becomes 3, the array is resized to indexes 0 to 2, and
         ' the item goes to index 2.
-        Me.countTaxSubTotalField = (Me.countTaxSubTotalField + 1)
+        Me.countTaxSubTotalField = (Me.GetLengthTaxSubTotalField + 1)
         Try 
             ' ReDim Preserve also works while the array is still Nothing, creating a
             ' one-element array on the first add. The slot position relies on
