@@ -106,16 +106,17 @@ Namespace DirectoryServices
             Using searcher As System.DirectoryServices.DirectorySearcher = New System.DirectoryServices.DirectorySearcher()
                 If My.MySettings.Default.DirectoryRoot <> "" Then searcher.SearchRoot = New System.DirectoryServices.DirectoryEntry(My.MySettings.Default.DirectoryRoot)
                 searcher.Filter = directoryFilter
-                Dim searchResults As System.DirectoryServices.SearchResultCollection = searcher.FindAll()
+                Using searchResults As System.DirectoryServices.SearchResultCollection = searcher.FindAll()
 
-                For Each searchResult As System.DirectoryServices.SearchResult In searchResults
-                    ' A worker returns Nothing to reject an entry, and that entry is not added.
-                    Dim canBeAdded As Object = worker.ProcessSearchResult(searchResult)
+                    For Each searchResult As System.DirectoryServices.SearchResult In searchResults
+                        ' A worker returns Nothing to reject an entry, and that entry is not added.
+                        Dim canBeAdded As Object = worker.ProcessSearchResult(searchResult)
 
-                    If canBeAdded IsNot Nothing Then
-                        result.Add(canBeAdded)
-                    End If
-                Next
+                        If canBeAdded IsNot Nothing Then
+                            result.Add(canBeAdded)
+                        End If
+                    Next
+                End Using
 
             End Using
             ' Sorting uses each item's own comparison, so every object a worker returns must be
