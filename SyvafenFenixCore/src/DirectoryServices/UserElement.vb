@@ -92,7 +92,10 @@ Namespace DirectoryServices
         End Function
 
         Public Overrides Function GetHashCode() As Integer
-            Return UserDirectoryPrincipalName.GetHashCode()
+            If PrincipalName Is Nothing Then
+                Return 0
+            End If
+            Return System.StringComparer.CurrentCultureIgnoreCase.GetHashCode(PrincipalName)
         End Function
 
         ''' <summary>
