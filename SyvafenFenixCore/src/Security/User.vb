@@ -80,7 +80,7 @@ Namespace Security
 #Region "Public Methods"
 
         Public Overrides Function GetHashCode() As Integer
-            Return PrincipalName.GetHashCode()
+            Return System.StringComparer.CurrentCultureIgnoreCase.GetHashCode(PrincipalName)
         End Function
 
         Public Overrides Function Equals(ByVal obj As Object) As Boolean
