@@ -364,6 +364,7 @@ Public Class IreTests
         Assert.Contains(_smtp.Messages.Skip(pred), Function(m) m.To.Contains("odberatel@ire.test"))
         Assert.Equal(zaznamu + 1, CInt(Scalar("SELECT COUNT(*) FROM ire_log WHERE typ = 5")))
     End Sub
+
     <Fact>
     Public Sub AutomaticCheckSetupStoresTheConnectionTheUnattendedRunsUse()
         Try
@@ -379,5 +380,48 @@ Public Class IreTests
         Finally
             File.Delete(SpojeniDb.IniFileName)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub AutomaticCheckSetupKeepsTheStoredProviderOnTheNextSave()
+        Try
+            Using frm As New Syvafen.Fenix.IRE.frmAutoOverovani()
+                frm.Show()
+                frm.cboProvider.SelectedItem = SpojeniDb.ESupportedProviders.OleDb
+                frm.txtServer.Text = "(local)"
+                frm.txtDatabase.Text = "fenix"
+                frm.txtDbLogin.Text = "fenix"
+                frm.txtDbHeslo.Text = "fenix"
+                SDialogem(Sub() frm.cmuiUlozitIni.PerformClick(), Sub(okno) Return)
+            End Using
+            Using frm As New Syvafen.Fenix.IRE.frmAutoOverovani() ' opened again and saved unchanged
+                frm.Show()
+                SDialogem(Sub() frm.cmuiUlozitIni.PerformClick(), Sub(okno) Return)
+            End Using
+            Assert.Contains("Provider=" & CInt(SpojeniDb.ESupportedProviders.OleDb), File.ReadAllLines(SpojeniDb.IniFileName))
+        Finally
+            File.Delete(SpojeniDb.IniFileName)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SubscriberDetailForOneLoginSavesANewSubscriberWithThatUser()
+        Dim p As PredplatitelNotifikaci = PredplatitelSeSubjektem()
+        Using frm As New FrmPredplatiteleNotifikaciDetail(p.Id, "ire_admin")
+            frm.Show()
+            frm.tsbNovy.PerformClick()
+            frm.txtNazev.Text = "Nový odběratel"
+            frm.txtEmail.Text = "novy@ire.test"
+            frm.tsbUlozit.PerformClick()
+        End Using
+        Assert.Equal(4201, CInt(Scalar("SELECT id_uziv FROM ire_predplatitel WHERE email = 'novy@ire.test'")))
+    End Sub
+
+    <Fact>
+    Public Sub DebtorCheckWithoutRecordReplacesAnEarlierPositiveState()
+        Run("DELETE FROM poh_dluznik_ire WHERE id_dluznik = 4202",
+            "INSERT INTO poh_dluznik_ire (id_dluznik, insolvencni_rejstrik_stav, insolvencni_rejstrik_datum) VALUES (4202, 7, '2025-01-01')")
+        Call New Dluznik(4202).OveritVIsir()
+        Assert.Equal(0, CInt(Scalar("SELECT insolvencni_rejstrik_stav FROM poh_dluznik_ire WHERE id_dluznik = 4202")))
     End Sub
 End Class
