@@ -77,6 +77,35 @@ Public Class ConverterTests
     End Sub
 
     <Fact>
+    Public Sub KonvertujSouborDleParametruRestoresTheSettingsWhenTheConversionFails()
+        Registry.SetValue(Fx, "UseCreator", "0")
+        Registry.SetValue(Sdk, "PDFprinter", "")
+        Dim jinam = Path.Combine(dir, "jinam")
+        Directory.CreateDirectory(jinam)
+        Assert.ThrowsAny(Of Exception)(Function() conv.KonvertujSouborDleParametru(Soubor("smlouva.rtf", "{\rtf1\ansi Smlouva\par}"), jinam))
+        Assert.Equal(dir, conv.CurrentOutputFolder)
+        Assert.ThrowsAny(Of Exception)(Function() conv.KonvertujSouborDleParametruByPdfCreator(Soubor("data.bin", "x"), jinam))
+        Assert.Equal(dir, Registry.GetValue(Creator, "SavePath", Nothing))
+    End Sub
+
+    <Fact>
+    Public Sub KonvertujSouborByPrint2PdfReturnsNoOldPdfForAnUnsupportedFile()
+        Registry.SetValue(Fx, "UseCreator", "0")
+        Soubor("poznamka.pdf", "%PDF-1.4")
+        ' closes the message about the unsupported format
+        Dim timer As New Windows.Forms.Timer With {.Interval = 300}
+        AddHandler timer.Tick,
+            Sub()
+                Dim f = Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form)().FirstOrDefault()
+                If f Is Nothing Then Return
+                timer.Stop()
+                f.Close()
+            End Sub
+        timer.Start()
+        Assert.Equal("", conv.KonvertujSoubor(Soubor("poznamka.txt", "text")))
+    End Sub
+
+    <Fact>
     Public Sub KonvertujByPdfCreatorRefusesAFileItCannotPrint()
         Dim ex = Assert.ThrowsAny(Of Exception)(Function() conv.KonvertujByPdfCreator(Soubor("data.bin", "x"), True))
         Assert.Contains("není tisknutelný", ex.ToString())
