@@ -63,6 +63,67 @@ public class CodeManagerTests
     }
 
     [Fact]
+    public void OneDimensionalCodesReadBackWithTheirSpecialCharacters()
+    {
+        var reader = new BarcodeReader { Options = { TryHarder = true, ReturnCodabarStartEnd = true, UseCode39ExtendedMode = true } };
+        using (var bitmap = CodeManager.EncodeToBitmap("B123+45C", 3, "Codabar"))
+            Assert.Equal("B123+45C", reader.Decode(bitmap)?.Text);
+        using (var bitmap = CodeManager.EncodeToBitmap("Cena $5 + 10%/ks", 3, "Code39Ext"))
+            Assert.Equal("Cena $5 + 10%/ks", reader.Decode(bitmap)?.Text);
+        // UPC-E is read from a white page, as its reader wants more quiet zone after the end guard than the image has.
+        using (var bitmap = CodeManager.EncodeToBitmap("01234565", 3, "UPC_E"))
+        using (var page = new Bitmap(bitmap.Width + 60, bitmap.Height))
+        {
+            using (var graphics = Graphics.FromImage(page))
+            {
+                graphics.Clear(Color.White);
+                graphics.DrawImage(bitmap, 30, 0, bitmap.Width, bitmap.Height);
+            }
+            Assert.Equal("01234565", reader.Decode(page)?.Text);
+        }
+    }
+
+    static string Svg(string content, CodeType codeType) =>
+        System.Text.Encoding.UTF8.GetString(CodeManager.EncodeToBuffer(content, codeType, 0, 0, ImageType.Svg));
+
+    [Fact]
+    public void Standard2of5BarsCarryTheDigits()
+    {
+        // Bars only: wide bars weigh 1, 2, 4, 7 and parity; 4 + 7 stands for 0. Start and stop have three bars each.
+        var bars = Regex.Matches(Svg("0123456789", CodeType.Standard2of5), "<rect x=\"\\d+\" y=\"\\d+\" width=\"(\\d+)\" height=\"\\d+\" />")
+            .Cast<Match>().Select(m => int.Parse(m.Groups[1].Value)).ToList();
+        int narrow = bars.Min();
+        var wide = bars.Skip(3).Take(bars.Count - 6).Select(w => w > narrow * 3 / 2).ToList();
+        string digits = "";
+        for (int i = 0; i < wide.Count; i += 5)
+        {
+            int value = new[] { 1, 2, 4, 7 }.Where((weight, k) => wide[i + k]).Sum();
+            digits += value == 11 ? 0 : value;
+        }
+        Assert.Equal("0123456789", digits);
+    }
+
+    [Fact]
+    public void Code11AddsTheCheckDigitWeightedFromTheRight()
+    {
+        // 3*1 + 2*2 + 1*3 = 10, which is written as '-'.
+        var label = Regex.Matches(Svg("123", CodeType.Code11), "<text [^>]*>([^<]*)</text>").Cast<Match>().Select(m => m.Groups[1].Value);
+        Assert.Equal("123-", string.Concat(label));
+    }
+
+    [Fact]
+    public void SvgLabelWithAnAmpersandIsWellFormedXml()
+    {
+        string svg = Svg("R&D-7", CodeType.Code128);
+        var settings = new System.Xml.XmlReaderSettings { DtdProcessing = System.Xml.DtdProcessing.Ignore };
+        using (var xml = System.Xml.XmlReader.Create(new StringReader(svg), settings))
+        {
+            var document = System.Xml.Linq.XDocument.Load(xml);
+            Assert.Equal("R&D-7", string.Concat(document.Descendants().Where(e => e.Name.LocalName == "text").Select(e => e.Value)));
+        }
+    }
+
+    [Fact]
     public void EncodeToFileWritesTheImageAndReportsAMissingTarget()
     {
         string file = Path.Combine(Path.GetTempPath(), "AIDCCodesTests" + Guid.NewGuid().ToString("N") + ".png");
@@ -102,6 +163,35 @@ public class CodeManagerTests
     {
         var spd = new QrMessageCzBankSpdCommon { AccountIBAN = "CZ5855000000001265098001", Amount = 480.5m, CurrencyCode = "CZK", UseCrc32 = true };
         Assert.Equal("SPD*1.0*ACC:CZ5855000000001265098001*AM:480.50*CC:CZK*CRC32:94903D76", spd.QrContent);
+    }
+
+    [Fact]
+    public void SpdPaymentRefusesAnOverlongMessage()
+    {
+        var spd = new QrMessageCzBankSpdCommon { AccountIBAN = "CZ5855000000001265098001", Message = new string('x', 61) };
+        Assert.Throws<System.FormatException>(() => spd.QrContent);
+    }
+
+    [Fact]
+    public void QrCodeCarriesCzechTextFillingTheVersion()
+    {
+        // 271 UTF-8 bytes fill version 10-L (274 data bytes) only if the 4-byte ECI header is counted.
+        string content = "ř" + new string('a', 269);
+        using (var bitmap = CodeManager.EncodeToBitmap(content, 3, (CodeType)CodeType.QrCode, new QrCodeSetting { ErrorLevel = ErrorCorrectionLevel.Low }))
+            Assert.Equal(content, Read(bitmap, BarcodeFormat.QR_CODE)?.Text);
+    }
+
+    [Fact]
+    public void QrMessagesAreReadAsLocationAndContact()
+    {
+        var geo = new QrMessageGpsLocation { GpsLatitude = 49.19522m, GpsLongitude = 16.60796m, GpsAltitude = 237m };
+        Assert.Equal("geo:49.19522,16.60796,237", geo.QrContent);
+
+        var contact = new QrMessageContactInfo { ContactFormat = QrMessageContactFormat.VCard2, FirstName = "Jan", LastName = "Novák", PhoneNumber1 = "+420 777 123 456", EMail = "jan@example.com" };
+        var card = (ZXing.Client.Result.AddressBookParsedResult)ZXing.Client.Result.ResultParser.parseResult(new Result(contact.QrContent, null, null, BarcodeFormat.QR_CODE));
+        Assert.Equal("Jan Novák", card.Names.Single());
+        Assert.Equal("+420777123456", card.PhoneNumbers.Single());
+        Assert.Equal("jan@example.com", card.Emails.Single());
     }
 
     [Fact]
