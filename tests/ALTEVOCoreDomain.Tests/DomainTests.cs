@@ -16,6 +16,11 @@ public class Empty : ValueObject
     protected override IEnumerable<object> GetAtomicValues() { yield break; }
 }
 
+public class Tags(params string[] tags) : ValueObject
+{
+    protected override IEnumerable<object> GetAtomicValues() => tags;
+}
+
 public class DomainTests
 {
     private static readonly ClaimsPrincipal Alice = new(new ClaimsIdentity(new[] { new Claim(ClaimTypes.Name, "alice") }, "test"));
@@ -80,6 +85,14 @@ public class DomainTests
     public void A_value_object_without_values_has_a_hash()
     {
         Assert.Equal(new Empty().GetHashCode(), new Empty().GetHashCode());
+    }
+
+    [Fact]
+    public void Value_objects_with_one_more_component_are_not_equal()
+    {
+        Assert.False(new Tags("a", "b") == new Tags("a"));
+        Assert.False(new Tags("a") == new Tags("a", "b"));
+        Assert.True(new Tags("a", "b") == new Tags("a", "b"));
     }
 
     [Fact]

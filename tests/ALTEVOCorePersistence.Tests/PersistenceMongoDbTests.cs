@@ -84,6 +84,18 @@ public class PersistenceMongoDbTests : IClassFixture<MongoHost>
     }
 
     [Fact]
+    public void Lazily_projected_batches_are_stored_with_paging_ids()
+    {
+        var sp = _mongo.Services("lazy").AddScoped<MongoPagedRepository<Line>>().BuildServiceProvider();
+        sp.GetRequiredService<MongoPagedRepository<Line>>().AddMany(Enumerable.Range(1, 3).Select(i => new Line { Id = $"l{i}", No = i }));
+        var shapes = new MongoPolymorphicRepository<Shape>(sp.GetRequiredService<IDbContext>());
+        shapes.Add(Enumerable.Range(1, 2).Select(i => new Circle { Id = $"c{i}", Radius = i }));
+
+        Assert.All(sp.GetRequiredService<MongoPagedRepository<Line>>().GetAll().ToList(), l => Assert.NotNull(l.SequenceId));
+        Assert.All(shapes.GetAll().ToList(), s => Assert.NotNull(s.SequenceId));
+    }
+
+    [Fact]
     public async Task Audited_entities_leave_their_history()
     {
         var services = _mongo.Services("audit").AddScoped<MongoRepository<Invoice, string>>();

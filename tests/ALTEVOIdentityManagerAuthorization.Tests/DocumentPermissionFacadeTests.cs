@@ -50,7 +50,7 @@ public class DocumentPermissionFacadeTests
     {
         public int FlagUpdates;
         protected override (IProtectedEntity, string) CheckIfDocumentExistsAndGetInstance(string applicationCode, DataAccessLevel accessLevel, string documentId)
-            => documentId == contract.DocumentId ? (contract, documentId) : throw new KeyNotFoundException(documentId);
+            => documentId == contract.DocumentId ? (contract, documentId) : (null, documentId);
         protected override Task UpdateProtectedFlagOnDocumentAsync(DataAccessLevel accessLevel, (IProtectedEntity Instance, string Id) entity, CancellationToken ct) { FlagUpdates++; return Task.CompletedTask; }
         public override Task<bool> CheckDocumentPermissionAsync(ClaimsPrincipal user, string applicationCode, DataAccessLevel accessLevel, string documentId, Permission permission, CancellationToken ct = default)
             => Task.FromResult(!contract.Protected);
@@ -90,5 +90,20 @@ public class DocumentPermissionFacadeTests
         await facade.AddDocumentPermissionAsync(User, "FENIX", DataAccessLevel.Default, "c-2", new DocumentPermissionModelAdd { RoleCode = "auditor", Permissions = { Permission.Read } });
         await facade.AddDocumentPermissionAsync(User, "FENIX", DataAccessLevel.Default, "c-2", new DocumentPermissionModelAdd { RoleCode = "auditor", Permissions = { Permission.Delete } });
         Assert.Equal(new[] { Permission.Delete }, Assert.Single(rows.List).Permissions);
+    }
+
+    [Fact]
+    public async Task Role_codes_match_in_any_case_and_a_missing_document_reads_as_empty()
+    {
+        var rows = new Rows();
+        var facade = new ContractPermissions(rows, new Contract { DocumentId = "c-3" });
+        await facade.AddDocumentPermissionAsync(User, "FENIX", DataAccessLevel.Default, "c-3", new DocumentPermissionModelAdd { RoleCode = "Auditor", Permissions = { Permission.Read } });
+        await facade.AddDocumentPermissionAsync(User, "FENIX", DataAccessLevel.Default, "c-3", new DocumentPermissionModelAdd { RoleCode = "Auditor", Permissions = { Permission.Delete } });
+        Assert.Equal(new[] { Permission.Delete }, Assert.Single(rows.List).Permissions);
+
+        Assert.True(await facade.RemoveDocumentPermissionAsync(User, "FENIX", DataAccessLevel.Default, "c-3", new DocumentPermissionModelRemove { RoleCode = "Auditor" }));
+        Assert.Empty(rows.List);
+
+        Assert.Empty((await facade.GetDocumentPermissionsAsync(User, "FENIX", DataAccessLevel.Default, "missing")).Items);
     }
 }
