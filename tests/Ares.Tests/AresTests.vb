@@ -55,6 +55,20 @@ Public Class AresTests
     End Sub
 
     <Fact>
+    Public Sub Queries_carry_the_ico_padded_to_eight_digits_and_a_repeated_query_is_refused()
+        Dim basic As New AresBasic(1, 10, "obec@example.cz", 30)
+        Assert.Equal(Result.ENavratKod.OK, basic.PridejDotazDoSeznamu("12345").ID)
+        Assert.Contains("hodnota položky = 00012345", basic.AresDotazyToString())
+
+        Dim ares As New AresStandard(1, 10, "obec@example.cz", 30)
+        Assert.Equal(Result.ENavratKod.OK, ares.PridejDotazDoSeznamu("27074358", "", "").ID)
+        ares.PomocneID = 2
+        Assert.Equal(Result.ENavratKod.OK, ares.PridejDotazDoSeznamu("71234567", "", "").ID)
+        ares.PomocneID = 3
+        Assert.Equal(Result.ENavratKod.NeplatneParametry, ares.PridejDotazDoSeznamu("27074358", "", "").ID)
+    End Sub
+
+    <Fact>
     Public Sub Proxy_bypasses_the_register_addresses()
         Dim p As New Proxy("http://127.0.0.1:3128", "uzivatel", "heslo", "")
         Dim wp = p.DejNastavenouProxy()

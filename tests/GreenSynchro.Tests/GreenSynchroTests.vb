@@ -215,6 +215,19 @@ Public Class GreenSynchroTests
     End Sub
 
     <Fact>
+    Public Sub Settings_dialog_OK_stores_the_Green_fields_the_user_unlocked_and_edited()
+        Nastaveni(Sub(f)
+                      Pole(Of Button)(f, "btnTestSpojeniFx").PerformClick()
+                      Pole(Of CheckBox)(f, "chkUpravitHeG").Checked = True
+                      Pole(Of TextBox)(f, "txtLoginHeg").Text = "jiny"
+                      Pole(Of Button)(f, "btnOk").PerformClick()
+                  End Sub)
+        Dim hc As New HegConnection()
+        hc.LoadSavedSettings(ConStr)
+        Assert.Equal({Adresa, "jiny"}, {hc.AppServer, hc.Login})
+    End Sub
+
+    <Fact>
     Public Sub Settings_dialog_Fenix_test_with_a_wrong_password_says_so()
         Dim chyba = ""
         Dim zpravy = Nastaveni(Sub(f)
@@ -264,6 +277,12 @@ Public Class GreenSynchroTests
         Assert.False(c.HegConnection.VerifyHeGConnect(msg))
         Assert.Contains("401", msg)
         Assert.Throws(Of InvalidOperationException)(Sub() c.Synchronize(Nothing))
+    End Sub
+
+    <Fact>
+    Public Sub A_failed_unattended_run_ends_with_an_error_code()
+        Nastav(Adresa, "green", "spatne", "1")
+        Assert.Equal(-1, Starter.Main({"/s"}))
     End Sub
 
     <Fact>

@@ -268,6 +268,37 @@ Public Class OouTests
     End Sub
 
     <Fact>
+    Public Sub AfterAFailedSubjectSaveTheNextSaveStillInsertsEveryNewSubject()
+        Dim majitele As New DtsMajitelKonfig()
+        Dim dtmMajitel As New DtmMajitelKonfig()
+        dtmMajitel.NactiPrehledMajiteluSubjektu(majitele)
+        Dim majitel = majitele.MajitelSubjektZmena.FindByico(46000001D)
+        For Each typ In {1, 5}
+            Dim r = majitele.Subjekty.NewSubjektyRow()
+            r.id = 0 : r.ico_majitel = 46000001D : r.id_typ_subjektu = typ : r.kontakt_email = If(typ = 1, "spravce@test.example", New String("e"c, 60))
+            majitele.Subjekty.AddSubjektyRow(r)
+        Next
+        Assert.ThrowsAny(Of Exception)(Sub() dtmMajitel.UlozKonfiguraciSubjektuMajitele(majitel, majitele.Subjekty))
+        majitele.Subjekty.Single(Function(r) r.ico_majitel = 46000001D AndAlso r.id_typ_subjektu = 5).kontakt_email = "eva@test.example"
+        dtmMajitel.UlozKonfiguraciSubjektuMajitele(majitel, majitele.Subjekty)
+        Assert.Equal(2L, Convert.ToInt64(Scalar("SELECT COUNT(*) FROM oou_subjekt WHERE ico_majitel = 46000001")))
+
+        Dim dts As New DtsAgendoveListyKonfig()
+        Dim dtm As New DtmAgendoveListyKonfig()
+        dtm.NactiAgendoveListy(dts, majitel)
+        For Each typ In {1, 2}
+            Dim r = dts.SubjektyAgenda.NewSubjektyAgendaRow()
+            r.id_agendovy_list = 4601 : r.id = 0 : r.ico_majitel = 46000001D : r.id_typ_subjektu = typ
+            r.kontakt_email = If(typ = 1, "spravce@test.example", New String("e"c, 60))
+            dts.SubjektyAgenda.AddSubjektyAgendaRow(r)
+        Next
+        Assert.ThrowsAny(Of Exception)(Sub() dtm.UlozKonfiguraciSubjektyAgendaMajitel(dts.AgendoveListy.FindByIdAgendovyList(4601), dts.SubjektyAgenda))
+        dts.SubjektyAgenda.Single(Function(r) r.id = 0 AndAlso r.id_typ_subjektu = 2).kontakt_email = "zpracovatel@test.example"
+        dtm.UlozKonfiguraciSubjektyAgendaMajitel(dts.AgendoveListy.FindByIdAgendovyList(4601), dts.SubjektyAgenda)
+        Assert.Equal(2L, Convert.ToInt64(Scalar("SELECT COUNT(*) FROM oou_subjekt_al WHERE id_agendovy_list = 4601")))
+    End Sub
+
+    <Fact>
     Public Sub LegislationCodeIsSavedAsTextWithTheUser()
         Dim dts As New DtsCiselniky()
         Dim dtm As New DtmCiselniky()

@@ -47,6 +47,17 @@ public class OpravneniFxITests {
     }
 
     [Fact]
+    public void Initialize_ForAnotherUser_DropsTheCodesOfTheEarlierUser() {
+        var opravneni = new OpravneniFxI();
+        opravneni.Initialize(ConnString, "T55A", 5501);
+        opravneni.Initialize(ConnString, "T55A", 5502);
+
+        Assert.True(opravneni.DejPrideleneOpravneni("MAZANI"));
+        Assert.False(opravneni.DejPrideleneOpravneni("CTENI"));
+        Assert.False(opravneni.DejPrideleneOpravneni("ZAPIS"));
+    }
+
+    [Fact]
     public void DejPrideleneOpravneni_TrimsTheCodeButMatchesCase() {
         var opravneni = new OpravneniFxI();
         opravneni.Initialize(ConnString, "T55A", 5501);

@@ -150,6 +150,15 @@ Public Class CroseusTests
     End Sub
 
     <Fact>
+    Public Sub An_empty_or_wrong_document_number_is_asked_for_and_nothing_is_sent()
+        Pole(Of TextBox)(Frm, "txtPRK_PO_VZ").Text = ""
+        Assert.Equal({"Zadejte platné číslo dokladu"}, Klik("btnZalozitPRK_PO_VZ"))
+        Pole(Of TextBox)(Frm, "txtPRK_Pred_VZ").Text = "309a"
+        Assert.Equal({"Zadejte platné číslo dokladu"}, Klik("btnPRK_Pred_VZ"))
+        Assert.Equal("", Eid("FD", 2040) & Eid("OBJ", 309))
+    End Sub
+
+    <Fact>
     Public Sub Code_lists_of_unequal_length_and_a_wrong_password_are_refused()
         Dim c As New Connector()
         c.SetParams(12345678)

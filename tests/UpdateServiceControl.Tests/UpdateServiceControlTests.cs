@@ -2,6 +2,7 @@ using System;
 using System.Data.OleDb;
 using System.IO;
 using System.Linq;
+using System.Reflection;
 using System.Windows.Forms;
 using Syvafen.Fenix.UpdateServiceControl;
 using Xunit;
@@ -110,6 +111,43 @@ public class UpdateServiceControlTests
         Assert.Equal("Záloha DB;Přehled", records);
         Assert.True(Directory.Exists(openedFile), "Otevřít wrote no log file");
         Assert.Contains("Záloha DB", File.ReadAllText(Directory.GetFiles(openedFile)[0]));
+    }
+
+    [Fact]
+    public void Install_log_viewer_without_batches_takes_a_header_click_on_the_empty_files_grid()
+    {
+        Sql("DELETE FROM usv_log_instal");
+        var usc = new UpdateServiceControl();
+        Assert.True(usc.ConnectToDatabase(Db));
+        Exception error = null;
+
+        var timer = new Timer { Interval = 300 };
+        int step = 0;
+        timer.Tick += (s, e) =>
+        {
+            var form = Application.OpenForms.Cast<Form>().FirstOrDefault(f => f.Name == "frmDbLogView");
+            if (form == null) return;
+            switch (step++)
+            {
+                case 0:
+                    Find<TabControl>(form)[0].SelectedIndex = 1;
+                    break;
+                case 1:
+                    var list = Find<DataGridView>(form).First(g => g.Name == "dgvDbLogView");
+                    var click = new DataGridViewCellMouseEventArgs(0, -1, 5, 5, new MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0));
+                    try { typeof(DataGridView).GetMethod("OnColumnHeaderMouseClick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(list, new object[] { click }); }
+                    catch (TargetInvocationException ex) { error = ex.InnerException; }
+                    break;
+                default:
+                    timer.Stop();
+                    form.Close();
+                    break;
+            }
+        };
+        timer.Start();
+        usc.ShowInstallLogListView();
+
+        Assert.Null(error);
     }
 
     static System.Collections.Generic.List<T> Find<T>(Control parent) where T : Control
