@@ -171,10 +171,6 @@ namespace ALTEVO.IdentityProvider.Connector
             {
                 // The filter object's properties are turned into query arguments.
                 request = request.WithArguments(tenantFilter);
-                if (!string.IsNullOrEmpty(tenantFilter.Id))
-                {
-                    request = request.WithArguments(tenantFilter);
-                }
             }
 
             return await request

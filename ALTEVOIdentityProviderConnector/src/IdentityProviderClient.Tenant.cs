@@ -24,12 +24,12 @@ namespace ALTEVO.IdentityProvider.Connector
 
             var response = await request.AsResponse();
 
-            // Only 404 means absent; any other status that gets past the request pipeline counts
-            // as present.
+            // Only 404 means absent; any other success status counts as present, while a failing
+            // status throws.
             return response.Status switch
             {
                 System.Net.HttpStatusCode.NotFound => false,
-                _ => true,// .NoContent
+                _ => response.Message.EnsureSuccessStatusCode() is not null,// .NoContent
             };
         }
 

@@ -157,10 +157,6 @@ public partial class IdentityProviderClient : SecuredApiClientBase<IdentityProvi
         if (tenantFilter != null)
         {
             request = request.WithArguments(tenantFilter);
-            if (!string.IsNullOrEmpty(tenantFilter.Id))
-            {
-                request = request.WithArguments(tenantFilter);
-            }
         }
         var result = await request.As<CollectionResult<TenantModel>>();
         return result;
@@ -182,10 +178,6 @@ public partial class IdentityProviderClient : SecuredApiClientBase<IdentityProvi
         if (tenantFilter != null)
         {
             request = request.WithArguments(tenantFilter);
-            if (!string.IsNullOrEmpty(tenantFilter.Id))
-            {
-                request = request.WithArguments(tenantFilter);
-            }
         }
         var result = await request.As<CollectionResult<TenantModel2>>();
         return result;
