@@ -150,9 +150,8 @@ public partial class SubjectManagerClient
 
         Logger.LogInformation($"Retrieving countries from {CombineUri(requestUri)}");
 
-        // Unlike the other endpoints, this request is never passed through
-        // AddAuthenticationAndHeaders, so it goes out with only the client's default headers.
-        IRequest request = Client.GetAsync(requestUri).WithArgument(nameof(sortByPosition), sortByPosition)
+        // Like the other endpoints, this request is passed through AddAuthenticationAndHeaders.
+        IRequest request = (await AddAuthenticationAndHeaders(Client.GetAsync(requestUri), ct).ConfigureAwait(false)).WithArgument(nameof(sortByPosition), sortByPosition)
                                  .WithCancellationToken(ct);
 
         if (pagingFilter is not null)

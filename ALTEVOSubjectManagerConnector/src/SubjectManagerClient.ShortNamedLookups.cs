@@ -28,8 +28,7 @@ public partial class SubjectManagerClient : SecuredApiClientBase<SubjectManagerC
 {
     #region ISubjectManagerClientCountryEndpoint
     /// <summary>
-    /// Countries are fetched without AddAuthenticationAndHeaders, so this call carries no access
-    /// token or extra headers, unlike every other endpoint here.
+    /// Countries are fetched through AddAuthenticationAndHeaders, like every other endpoint here.
     /// </summary>
     public async Task<CollectionResult<CountryModel>> List(
         PagingFilter pagingFilter = null,
@@ -41,8 +40,8 @@ public partial class SubjectManagerClient : SecuredApiClientBase<SubjectManagerC
         ct.ThrowIfCancellationRequested();
         var url = $"{ApiVersionPrefix}/Countries/export";
         Logger.LogInformation($"Retrieving countries from {CombineUri(url)}");
-        var request = Client
-            .GetAsync(url)
+        var request = (await AddAuthenticationAndHeaders(Client
+            .GetAsync(url), ct))
             .WithArgument("sortByPosition", sortByPosition)
             .WithCancellationToken(ct);
         // With no filter, Offset and Limit are left off the query and the server's own paging
