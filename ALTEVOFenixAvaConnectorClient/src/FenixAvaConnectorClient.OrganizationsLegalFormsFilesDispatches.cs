@@ -106,8 +106,7 @@ public partial class FenixAvaConnectorClient
 	}
 
 	/// <summary>
-	/// With acceptNotFound, the caller asks for a missing code to be tolerated. The success check
-	/// at 104 still runs first, on the same request.
+	/// With acceptNotFound, the caller asks for a missing code to be tolerated.
 	/// </summary>
 	public async Task<LegalFormTypeModel> GetLegalFormTypeByCodeAsync(string code, decimal fenixIco, bool acceptNotFound = false, CancellationToken ct = default)
 	{
@@ -119,15 +118,7 @@ public partial class FenixAvaConnectorClient
 
 		var request = (await AddAuthentication(Client.GetAsync(resource), ct)).WithCancellationToken(ct);
 
-		var response = await request.AsResponse();
-		if (!response.IsSuccessStatusCode)
-		{
-			string content = await response.AsString();
-			throw new ApiException(response, content);
-		}
-
-		// The request is passed on rather than the response, so GetSingleResultAsync works from
-		// the request object. It does not reuse the body already read above.
+		// The request is sent once, by the single-result helper, which honours acceptNotFound.
 		var result = await GetSingleResultAsync<LegalFormTypeModel>(request, acceptNotFound, ct);
 
 		return result;
@@ -233,8 +224,8 @@ public partial class FenixAvaConnectorClient
 	}
 
 	/// <summary>
-	/// Returns the external-storage view of the ESS file. Any error status, including not found,
-	/// throws before acceptNotFound is applied.
+	/// Returns the external-storage view of the ESS file. With acceptNotFound, a missing file
+	/// gives null; any other error status throws.
 	/// </summary>
 	public async Task<ExternalFileModel> GetExternalFileByIdAsync(int idFenixEssSoubor, decimal fenixIco, bool acceptNotFound = false, CancellationToken ct = default)
 	{
@@ -247,13 +238,7 @@ public partial class FenixAvaConnectorClient
 
 		var request = (await AddAuthentication(Client.GetAsync(resource), ct)).WithCancellationToken(ct);
 
-		var response = await request.AsResponse();
-		if (!response.IsSuccessStatusCode)
-		{
-			string content = await response.AsString();
-			throw new ApiException(response, content);
-		}
-
+		// The request is sent once, by the single-result helper, which honours acceptNotFound.
 		var result = await GetSingleResultAsync<ExternalFileModel>(request, acceptNotFound, ct);
 
 		return result;
