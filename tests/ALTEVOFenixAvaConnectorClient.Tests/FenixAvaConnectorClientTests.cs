@@ -63,6 +63,12 @@ public class FenixAvaConnectorClientTests : IAsyncLifetime
     }
 
     [Fact]
+    public async Task Unknown_legal_form_type_is_null_when_not_found_is_accepted()
+    {
+        Assert.Null(await client.GetLegalFormTypeByCodeAsync("nope", FenixIco, acceptNotFound: true));
+    }
+
+    [Fact]
     public async Task Dispatch_is_created_for_a_published_document_and_published()
     {
         var document = await client.PublishDocumentDataAsync(11, new FenixDocumentPublishRequestModel { FenixIco = FenixIco });

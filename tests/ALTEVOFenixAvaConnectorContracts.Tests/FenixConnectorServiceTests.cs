@@ -26,6 +26,18 @@ public class FenixConnectorServiceTests
     }
 
     [Fact]
+    public void Folder_without_agenda_task_maps()
+    {
+        var folder = new Folder();
+        var record = new EssSpis { Id = 5, Nazev = "Spis", Popis = "Popis", EssSpisovaZnacka = "SZ-5" };
+
+        FenixConnectorService.MappingFolder(folder, record, "src");
+
+        Assert.Equal("SZ-5", folder.Code);
+        Assert.Contains("FENIX", folder.Metadata);
+    }
+
+    [Fact]
     public void External_id_joins_entity_record_mandant_and_source()
     {
         var source = Guid.NewGuid();

@@ -51,6 +51,26 @@ public class IdentityProviderClientTests : IAsyncLifetime
     }
 
     [Fact]
+    public async Task Child_tenants_are_found_by_id()
+    {
+        var alfa = await client.Tenants.CreateTenantAsync(new TenantModelCreate2 { Name = "Alfa" });
+        await client.Tenants.CreateTenantAsync(new TenantModelCreate2 { Name = "Beta" });
+        var page = await client.GetChildTenants2Async(new TenantFilter { Id = alfa.Id }, false);
+        Assert.Equal("Alfa", Assert.Single(page.Items).Name);
+    }
+
+    [Fact]
+    public async Task Owner_check_answers_owned_unknown_and_fails_when_refused()
+    {
+        await client.Tenants.CreateTenantAsync(new TenantModelCreate2 { Name = "Alfa", Organizations = new List<OrganizationModel> { new() { Code = "12345678|CZ", Name = "Alfa s.r.o." } } });
+        Assert.True(await client.Tenants.CheckTenantOwnerOrganizationAsync("12345678|CZ"));
+        Assert.False(await client.Tenants.CheckTenantOwnerOrganizationAsync("87654321|CZ"));
+        var unsigned = new IdentityProviderClient(new IdentityProviderClientOptions { BaseUrl = server.BaseUrl },
+            NullLogger<IdentityProviderClient>.Instance, null, Array.Empty<IRequestHeaderProvider>());
+        await Assert.ThrowsAsync<HttpRequestException>(() => unsigned.Tenants.CheckTenantOwnerOrganizationAsync("12345678|CZ"));
+    }
+
+    [Fact]
     public async Task Api_client_is_created_and_found_by_its_client_id()
     {
         await client.Clients.CreateClientAsync(new ClientModelCreate { ClientId = "erp", ClientName = "ERP" });

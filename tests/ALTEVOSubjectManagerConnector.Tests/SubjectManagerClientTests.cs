@@ -42,6 +42,20 @@ public class SubjectManagerClientTests : IAsyncLifetime
     }
 
     [Fact]
+    public async Task Organization_is_found_by_its_combined_identification_code()
+    {
+        var org = await client.CreateOrganizationAsync(new OrganizationModelCreate { Name = "Alfa", OrganizationIdentification = new OrganizationIdentificationModel { Number = "12345678", CountryCode = "CZ" } });
+        Assert.Equal(org.Id, (await client.GetOrganizationByIdentificationAsync("12345678|CZ", false, DataAccessLevel.Default, CancellationToken.None)).Id);
+    }
+
+    [Fact]
+    public async Task Countries_are_listed_and_exported()
+    {
+        Assert.Empty((await client.GetCountriesAsync(new PagingFilter(), false, "cs-CZ")).Items);
+        Assert.Empty((await client.ExportCountriesAsync(new PagingFilter(), false)).Items);
+    }
+
+    [Fact]
     public async Task Persons_are_created_and_found_by_filter()
     {
         var person = await client.CreatePersonAsync(new PersonModelCreate { Code = "P-1", Name = new PersonNameModel { FirstName = "Jana", Surname = "Nová" }, Email = "jana@example.test" });
@@ -83,6 +97,27 @@ public class SubjectManagerClientTests : IAsyncLifetime
         var updated = await client.CurrencyExchangeRates.UpdateAsync(DataAccessLevel.Default, rate.Id, new CurrencyModelUpdate { Name = new ALTEVO.Core.Localization.LocalizedValue<string>(("en-US", "Euro")) });
         Assert.Equal(rate.Id, updated.Id);
         Assert.True(await client.CurrencyExchangeRates.DeleteAsync(DataAccessLevel.Default, rate.Id));
+    }
+
+    [Fact]
+    public async Task Relationship_types_are_listed_by_the_filter()
+    {
+        await client.OrganizationRelationshipTypes.CreateNewAsync(DataAccessLevel.Default, new OrganizationRelationshipTypeModelCreate { Code = "Supplier" });
+        await client.OrganizationRelationshipTypes.CreateNewAsync(DataAccessLevel.Default, new OrganizationRelationshipTypeModelCreate { Code = "Partner" });
+        var page = await client.OrganizationRelationshipTypes.GetTypesAsync(DataAccessLevel.Default, new PagingFilter(), new OrganizationRelationshipTypeFilter { Code = "Partner" });
+        Assert.Equal("Partner", Assert.Single(page.Items).Code);
+    }
+
+    [Fact]
+    public async Task Reused_list_filters_keep_their_dates()
+    {
+        var from = new DateTime(2024, 1, 1, 0, 0, 0, DateTimeKind.Utc);
+        var suppliers = new OrganizationRelationshipSupplierFilter { ModifiedFrom = from };
+        await client.OrganizationRelationships.GetSupplierRelationshipsAsync(new PagingFilter(), null, suppliers);
+        Assert.Equal(from, suppliers.ModifiedFrom);
+        var rates = new CurrencyExchangeRateFilter { UpToLatestDate = from };
+        await client.CurrencyExchangeRates.GetCurrencyExchangeRatesAsync(DataAccessLevel.Default, new PagingFilter(), rates);
+        Assert.Equal(from, rates.UpToLatestDate);
     }
 
     [Fact]
