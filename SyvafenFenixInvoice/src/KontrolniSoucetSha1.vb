@@ -92,8 +92,8 @@ Public Class KontrolniSoucetSha1
 		Try
 			_SHA1Manager.ComputeHash(File.ReadAllBytes(aPathFileName))
 			_SoucetSha1 = Convert.ToBase64String(_SHA1Manager.Hash)
-			' Only the first path used is recorded.
-			If _PathFileName.Length = 0 Then
+			' Follows the file whose sum was just computed.
+			If _PathFileName <> aPathFileName Then
 				_PathFileName = aPathFileName
 			End If
 		Catch exs As IO.FileNotFoundException
@@ -137,10 +137,8 @@ Public Class KontrolniSoucetSha1
 
 	Public Function DejPoleBytesServiceProvider(ByVal aPathFileName As String) As Byte()
 		Try
-			' Once a hex sum exists, aPathFileName is ignored and the earlier digest is returned.
-			If _SoucetSha1CSP = String.Empty Then
-				VytvorSoucetSha1String(aPathFileName)
-			End If
+			' The given file is hashed on every call.
+			VytvorSoucetSha1String(aPathFileName)
 			Return _Sha1ServiceProvider.Hash
 		Catch ex As Exception
 			Throw ex
@@ -149,10 +147,9 @@ Public Class KontrolniSoucetSha1
 
 	Public Function DejPoleBytesManager(ByVal aPathFileName As String) As Byte()
 		Try
-			' Same rule for the Base64 sum. The missing-file text also counts as set, so no
-			' recompute follows it.
-			If _SoucetSha1 = String.Empty Then
-				VytvorSoucetSha1(aPathFileName)
+			' Same rule for the Base64 sum; a missing file is reported as an exception.
+			If VytvorSoucetSha1(aPathFileName) = "FileNotFoundException" Then
+				Throw New IO.FileNotFoundException(Nothing, aPathFileName)
 			End If
 			Return _SHA1Manager.Hash
 		Catch ex As Exception
