@@ -105,4 +105,40 @@ Public Class InvoiceTests
         Assert.Contains("FileNotFoundException", chyba)
     End Sub
 
+    <Fact>
+    Public Sub Line_added_to_a_loaded_invoice_keeps_the_loaded_lines()
+        Dim nactena = New Invoice().NactiZeSouboruXML(Uloz("FV-4", "radky.isdoc"))
+        nactena.InvoiceLineTypeAdd(New InvoiceLineType With {.ID = "2", .LineExtensionAmount = 50})
+
+        Assert.Equal(2, nactena.GetLengthInvoiceLineType())
+        Assert.Equal("Lavice", nactena.GetItemInvoiceLineType(0).Item.Description)
+    End Sub
+
+    <Fact>
+    Public Sub Validation_refuses_a_file_that_is_not_well_formed()
+        Dim xsd = Path.Combine(_dir, "isdoc5-min.xsd")
+        File.WriteAllText(xsd,
+            "<xs:schema xmlns:xs='http://www.w3.org/2001/XMLSchema' targetNamespace='http://isdoc.cz/namespace/invoice' elementFormDefault='qualified'>" &
+            "<xs:element name='Invoice'><xs:complexType><xs:sequence><xs:any processContents='skip' minOccurs='0' maxOccurs='unbounded'/></xs:sequence></xs:complexType></xs:element></xs:schema>")
+        Dim soubor = Path.Combine(_dir, "rozbity.isdoc")
+        File.WriteAllText(soubor, "<Invoice xmlns='http://isdoc.cz/namespace/invoice'><ID>1</Invoice>")
+        Dim zprava As String = ""
+
+        Assert.False(New Invoice().ValidaceSouboruXML(soubor, xsd, zprava))
+    End Sub
+
+    <Fact>
+    Public Sub Sha1_bytes_belong_to_the_file_asked_for()
+        Dim prvni = Path.Combine(_dir, "abc.txt")
+        Dim druhy = Path.Combine(_dir, "xyz.txt")
+        File.WriteAllText(prvni, "abc")
+        File.WriteAllText(druhy, "xyz")
+        Dim sha1 As New KontrolniSoucetSha1(prvni)
+        sha1.DejPoleBytesServiceProvider(prvni)
+
+        Assert.Equal("ZrJ0F9N+AkxGUmwvbTWKdU/FUvM=", Convert.ToBase64String(sha1.DejPoleBytesServiceProvider(druhy)))
+        Assert.Equal("ZrJ0F9N+AkxGUmwvbTWKdU/FUvM=", Convert.ToBase64String(sha1.DejPoleBytesManager(druhy)))
+        Assert.Equal(druhy, sha1.PathFileName)
+    End Sub
+
 End Class

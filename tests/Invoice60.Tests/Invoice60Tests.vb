@@ -197,4 +197,77 @@ Public Class Invoice60Tests
         Assert.Contains(" je 0.", ex.Message)
     End Sub
 
+    <Fact>
+    Public Sub Validation_refuses_a_file_that_is_not_well_formed()
+        Dim soubor = Path.Combine(_dir, "rozbity.isdoc")
+        File.WriteAllText(soubor, "<Invoice xmlns='http://isdoc.cz/namespace/2013'><DocumentType>1</DocumentType><ID>1</Invoice>")
+        Dim zprava As String = ""
+
+        Assert.False(New Invoice().ValidaceSouboruXML(soubor, Xsd(), zprava))
+        Assert.Contains("Chyba:", zprava)
+    End Sub
+
+    <Fact>
+    Public Sub Loaded_invoice_keeps_its_payments_and_contract_validity_when_saved_again()
+        Dim inv = NovaFaktura("FV-6")
+        inv.PaymentMeans = New PaymentMeansType()
+        inv.PaymentMeans.PaymentFieldAdd(New PaymentType With {.PaidAmount = 121})
+        inv.ContractReferencesFieldAdd(New ContractReferenceType With {.ID = "SML-1", .IssueDate = New Date(2025, 1, 1)})
+        Dim soubor = Uloz(inv, "smlouva.isdoc")
+        File.WriteAllText(soubor, File.ReadAllText(soubor).Replace("<IssueDate>2025-01-01</IssueDate>", "<IssueDate>2025-01-01</IssueDate><LastValidDate>2025-12-31</LastValidDate>"))
+
+        Dim nactena = New Invoice().NactiZeSouboruXML(soubor)
+        nactena.PaymentMeans.PaymentFieldAdd(New PaymentType With {.PaidAmount = 10})
+
+        Assert.Equal(2, nactena.PaymentMeans.GetLengthPaymentField())
+        Assert.Equal(121.0, nactena.PaymentMeans.GetItemPaymentField(0).PaidAmount)
+        Assert.Contains("<LastValidDate>2025-12-31</LastValidDate>", File.ReadAllText(Uloz(nactena, "smlouva-znovu.isdoc")))
+    End Sub
+
+    <Fact>
+    Public Sub Checksum_bytes_belong_to_the_file_asked_for()
+        Dim prvni = Path.Combine(_dir, "abc.txt")
+        Dim druhy = Path.Combine(_dir, "xyz.txt")
+        File.WriteAllText(prvni, "abc")
+        File.WriteAllText(druhy, "xyz")
+        Dim sha2 As New KontrolniSoucetSha2(prvni)
+        sha2.DejPoleBytesServiceProvider(prvni)
+
+        Assert.Equal("Ngi8oeROpsTSaOttsCJgJpiSwLQrhrvx53pvoWw8koI=", Convert.ToBase64String(sha2.DejPoleBytesServiceProvider(druhy)))
+        Assert.Equal("Ngi8oeROpsTSaOttsCJgJpiSwLQrhrvx53pvoWw8koI=", Convert.ToBase64String(sha2.DejPoleBytesManager(druhy)))
+        Assert.Equal(druhy, sha2.PathFileName)
+    End Sub
+
+    <Fact>
+    Public Sub Foreign_UBL_invoice_with_an_untaxed_line_keeps_its_currency_amounts()
+        Dim soubor = Path.Combine(_dir, "ubl-eur.xml")
+        File.WriteAllText(soubor, File.ReadAllText("faktura-ubl.xml").Replace("CZK", "EUR").Replace("<cac:ClassifiedTaxCategory><cbc:Percent>21</cbc:Percent></cac:ClassifiedTaxCategory>", ""))
+
+        Dim nactena = New Invoice().NactiZeSouboruXML(Uloz(New Invoice().NactiZeSouboruXML(soubor), "z-ubl-eur.isdoc"))
+
+        Assert.Equal(950.0, nactena.LegalMonetaryTotal.TaxExclusiveAmountCurr)
+        Assert.Equal(1000.0, nactena.GetItemInvoiceLineType(0).LineExtensionAmountCurr)
+        Assert.Equal(1000.0, nactena.GetItemInvoiceLineType(0).LineExtensionAmountTaxInclusiveCurr)
+    End Sub
+
+    <Fact>
+    Public Sub Cross_industry_seller_contact_allowances_and_tax_total_are_taken_over()
+        Dim soubor = Path.Combine(_dir, "cii-kontakt.xml")
+        File.WriteAllText(soubor, File.ReadAllText("faktura-cii.xml") _
+            .Replace("<ram:ID>87654321</ram:ID>", "<ram:ID>87654321</ram:ID><ram:TradingBusinessName>Prodejna Praha</ram:TradingBusinessName>") _
+            .Replace("<ram:PostalTradeAddress>", "<ram:DefinedTradeContact><ram:EmailURIUniversalCommunication><ram:URIID>info@prodejce.cz</ram:URIID></ram:EmailURIUniversalCommunication></ram:DefinedTradeContact><ram:PostalTradeAddress>") _
+            .Replace("<ram:SpecifiedTradePaymentTerms>",
+                     "<ram:SpecifiedTradeAllowanceCharge><ram:ChargeIndicator><udt:Indicator>false</udt:Indicator></ram:ChargeIndicator><ram:CalculationPercent>21</ram:CalculationPercent><ram:ActualAmount>100.00</ram:ActualAmount></ram:SpecifiedTradeAllowanceCharge>" &
+                     "<ram:SpecifiedTradeAllowanceCharge><ram:ChargeIndicator><udt:Indicator>true</udt:Indicator></ram:ChargeIndicator><ram:ActualAmount>10.00</ram:ActualAmount></ram:SpecifiedTradeAllowanceCharge>" &
+                     "<ram:SpecifiedTradePaymentTerms>"))
+
+        Dim inv = New Invoice().NactiZeSouboruXML(soubor)
+
+        Assert.Equal("Prodejna Praha Prodejce a.s.", inv.AccountingSupplierParty.Party.PartyName.Name)
+        Assert.Equal("info@prodejce.cz", inv.AccountingSupplierParty.Party.Contact.ElectronicMail)
+        Assert.Equal(84.0, inv.TaxTotal.TaxAmount)
+        Assert.Equal(-121.0, inv.GetItemInvoiceLineType(1).LineExtensionAmountTaxInclusive)
+        Assert.Equal(10.0, inv.GetItemInvoiceLineType(2).LineExtensionAmountTaxInclusive)
+    End Sub
+
 End Class
