@@ -86,7 +86,7 @@ Public Class FrmDluznikDetail
         Dim dialog As FrmStavSubjektuISIR
         Me.Cursor = Cursors.WaitCursor
         dialog = New FrmStavSubjektuISIR(Me._dluznik)
-        dialog.ShowDialog(CType(Me, IWin32Window))
+        dialog.ShowDialog(Me)
         dialog.Dispose()
         Me.Cursor = Cursors.WaitCursor
         Me.Refresh()
