@@ -468,7 +468,7 @@ Public Class ExtensionsType
         ' Only True is ever returned. Any failure leaves by the rethrow below.
         AnyFieldAdd = False
 
-        If Me.anyField Is Nothing Then Me.countAnyField = 0 Else Me.countAnyField = Me.anyField.Length
+        Me.countAnyField = Me.GetLengthAnyField()
         Me.countAnyField += 1
         Try
             ' ReDim Preserve keeps existing elements. On the first add, when the array is

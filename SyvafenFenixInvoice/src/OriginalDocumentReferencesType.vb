@@ -43,7 +43,7 @@ Public Class OriginalDocumentReferencesType
         Dim lResult As Boolean = False
         ' Recounting from the array keeps the count right after the property setter has replaced
         ' the array.
-        If originalDocumentReferenceField IsNot Nothing Then countOriginalDocumentReferenceField = originalDocumentReferenceField.Length Else countOriginalDocumentReferenceField = 0
+        countOriginalDocumentReferenceField = GetLengthItemsField()
         countOriginalDocumentReferenceField += 1
         Try
             ReDim Preserve originalDocumentReferenceField(countOriginalDocumentReferenceField - 1)

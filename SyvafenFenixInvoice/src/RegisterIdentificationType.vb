@@ -60,7 +60,7 @@ Public Class RegisterIdentificationType
         Dim returnValue As Boolean = False
         ' The count rises before the resize. At count 3 the array becomes indexes 0..2 and the
         ' value lands at index 2.
-        If Me.itemsField IsNot Nothing Then Me.countItemsField = Me.itemsField.Length Else Me.countItemsField = 0
+        Me.countItemsField = Me.GetLengthItemsField()
         Me.countItemsField += 1
         Try
             ReDim Preserve Me.itemsField(Me.countItemsField - 1)
@@ -74,7 +74,7 @@ Public Class RegisterIdentificationType
 
     Public Function ItemsElementNameFieldAdd(ByVal aItemsElementNameField As ItemsChoiceType) As Boolean
         Dim returnValue As Boolean = False
-        If Me.itemsElementNameField IsNot Nothing Then Me.countItemsElementNameField = Me.itemsElementNameField.Length Else Me.countItemsElementNameField = 0
+        Me.countItemsElementNameField = Me.GetLengthItemsElementNameField()
         Me.countItemsElementNameField += 1
         Try
             ReDim Preserve Me.itemsElementNameField(Me.countItemsElementNameField - 1)

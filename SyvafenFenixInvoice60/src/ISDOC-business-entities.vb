@@ -506,7 +506,7 @@ Partial Public Class ItemType
         StoreBatchesFieldAdd = False
         ' When the array exists, the count is re-read from it first, so an array assigned through
         ' StoreBatches is extended rather than overwritten.
-        If storeBatchesField IsNot Nothing Then countStoreBatchesField = storeBatchesField.Length Else countStoreBatchesField = 0
+        countStoreBatchesField = GetLengthStoreBatchesField()
         countStoreBatchesField += 1
         Try
             ' ReDim Preserve copies every existing entry into a new array on each call, so adding

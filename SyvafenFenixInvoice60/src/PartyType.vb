@@ -109,7 +109,7 @@ Imports System.Xml.Serialization
     Public Function PartyTaxSchemeFieldAdd(ByVal aPartyTaxSchemeField As PartyTaxSchemeType) As Boolean
         Dim vysledek As Boolean = False
 
-        If Me.partyTaxSchemeField IsNot Nothing Then countPartyTaxSchemeField = Me.partyTaxSchemeField.Length Else countPartyTaxSchemeField = 0
+        countPartyTaxSchemeField = Me.GetLengthPartyTaxSchemeField()
         countPartyTaxSchemeField += 1
         Try
             ReDim Preserve Me.partyTaxSchemeField(countPartyTaxSchemeField - 1)

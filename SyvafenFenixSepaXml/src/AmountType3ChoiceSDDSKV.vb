@@ -57,7 +57,7 @@ Partial Public Class AmountType3Choice
         vOk = False
         ' The count is taken from the current array, so items assigned through Item are kept. For
         ' example, with 2 items the count becomes 3 and the new item goes to index 2.
-        If Me.itemField IsNot Nothing Then itemFieldCount = Me.itemField.Length Else itemFieldCount = 0
+        itemFieldCount = Me.GetLengthItemsField()
         itemFieldCount += 1
         Try 
             ' ReDim Preserve copies the items into a new array. An array obtained earlier from
