@@ -93,9 +93,7 @@ Public Class KontrolniSoucetSha1
 			_SHA1Manager.ComputeHash(File.ReadAllBytes(aPathFileName))
 			_SoucetSha1 = Convert.ToBase64String(_SHA1Manager.Hash)
 			' Follows the file whose sum was just computed.
-			If _PathFileName <> aPathFileName Then
-				_PathFileName = aPathFileName
-			End If
+			_PathFileName = aPathFileName
 		Catch exs As IO.FileNotFoundException
 			_SoucetSha1 = "FileNotFoundException"
 		Catch ex As Exception

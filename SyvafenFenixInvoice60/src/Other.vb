@@ -290,9 +290,7 @@ Imports System.Security.Cryptography
                 ' one byte short, so the text ends with one "=".
                 Me._SoucetSha2 = Convert.ToBase64String(Me._SHA2Manager.Hash)
                 ' PathFileName follows the file whose checksum was just computed.
-                If Me._PathFileName <> aPathFileName Then
-                    Me._PathFileName = aPathFileName
-                End If
+                Me._PathFileName = aPathFileName
             Catch ex As System.IO.FileNotFoundException
                 ' This text replaces any earlier checksum, so callers must check SoucetSha2 and
                 ' the return value for it before using them as a checksum.
@@ -491,9 +489,7 @@ Imports System.Security.Cryptography
                 ' ending with one "=".
                 Me._SoucetSha1 = Convert.ToBase64String(Me._SHA1Manager.Hash)
                 ' Follows the file whose checksum was just computed.
-                If Me._PathFileName <> aPathFileName Then
-                    Me._PathFileName = aPathFileName
-                End If
+                Me._PathFileName = aPathFileName
             Catch ex As System.IO.FileNotFoundException
                 ' Replaces any earlier checksum, so check for this text before treating SoucetSha1
                 ' as a checksum.
