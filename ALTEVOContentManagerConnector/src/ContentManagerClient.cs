@@ -186,21 +186,22 @@ public partial class ContentManagerClient : FileUploadApiClientBase<ContentManag
         // call makes no network or token request. The token is also attached to the request for
         // later stages.
         ct.ThrowIfCancellationRequested();
-        var resource = $"{ApiVersionPrefix}/Folders";
+        var resource = $"{ApiVersionPrefix}/Folders/Search";
         // The full URI is logged at Information level on every call; query arguments added
         // afterwards are not part of it.
         Logger.LogInformation($"Retrieving folders from {CombineUri(resource)}");
-        // Search sends the filter as a POST body to the same path that CreateFolderAsync posts a
-        // FolderModelCreate to. Only the body type differs, so keep the two payloads distinct.
+        // Search sends the filter as query arguments with GET on the Folders/Search path, like the
+        // other searches, so it never reaches the path that CreateFolderAsync posts to.
         // Authentication and headers are awaited first; the tenant, paging and filter extensions
         // are then applied to the authenticated request.
         var request = (await AddAuthenticationAndHeaders(
-                Client.SendAsync(HttpMethod.Post, resource, searchFilter),
+                Client.GetAsync(resource),
                 ct))
             .WithApplicationCode(applicationCode)
             .WithDataAccessLevel(accessLevel, contentAccess)
             .WithPagingFilter(pagingFilter)
             .WithBaseEntityFilter(baseEntityFilter)
+            .WithArguments(searchFilter)
             .WithCancellationToken(ct)
             .AddDefaultRetryPolicy();
 
@@ -276,7 +277,7 @@ public partial class ContentManagerClient : FileUploadApiClientBase<ContentManag
             ct);
 
     /// <summary>
-    /// Shared listing path. It uses GET on the same path as search, with the paging and entity
+    /// Shared listing path. It uses GET on the Folders path, with the paging and entity
     /// filters carried as request extensions rather than a body.
     /// </summary>
     private async Task<IList<FolderModelSummary>> GetFoldersAsync(

@@ -2,6 +2,7 @@ using System.Text;
 using ALTEVO.ContentManager.Connector;
 using ALTEVO.ContentManager.Connector.Options;
 using ALTEVO.ContentManager.Contracts;
+using ALTEVO.ContentManager.Contracts.Primitives.Filters;
 using ALTEVO.Core.ApiConnector;
 using ALTEVO.Core.ApiConnector.TokenProviders;
 using ALTEVO.Core.Identity.Authorization;
@@ -40,6 +41,15 @@ public class ContentManagerClientTests : IAsyncLifetime
         Assert.Single(await client.GetFoldersAsync(DataAccessLevel.Write, new PagingFilter()));
         Assert.True(await client.DeleteFolderAsync(DataAccessLevel.Write, folder.Id));
         Assert.Null(await client.GetFolderAsync(DataAccessLevel.Write, folder.Id, acceptNotFound: true));
+    }
+
+    [Fact]
+    public async Task Folder_search_finds_the_folder_and_creates_none()
+    {
+        var folder = await client.CreateFolderAsync(DataAccessLevel.Write, new FolderModelCreate { Name = "Smlouvy" });
+        var found = await client.SearchFoldersAsync(DataAccessLevel.Write, new FolderSearchFilter { FolderPath = "Smlouvy" }, new PagingFilter());
+        Assert.Equal(folder.Id, Assert.Single(found).Id);
+        Assert.Single(await client.GetFoldersAsync(DataAccessLevel.Write, new PagingFilter()));
     }
 
     [Fact]
