@@ -28,16 +28,7 @@ namespace ALTEVO.FenixAvaConnector.Client
                             .WithOptions(true)
                             .WithCancellationToken(ct);
 
-            var response = await request.AsResponse();
-
-            // Unlike the organization deletes, this one checks the status itself and throws
-            // ApiException with the body before the shared result step runs.
-            if (!response.IsSuccessStatusCode)
-            {
-                var errorContent = await response.AsString();
-                throw new ApiException(response, errorContent);
-            }
-
+            // The status check and the bool result come from GetDeleteResultAsync.
             return await GetDeleteResultAsync(request, ct);
         }
 

@@ -147,8 +147,7 @@ public partial class FenixAvaConnectorClient
 	}
 
 	/// <summary>
-	/// Deletes all legal form types for fenixIco. An error status throws here before
-	/// GetDeleteResultAsync is reached.
+	/// Deletes all legal form types for fenixIco.
 	/// </summary>
 	public async Task<bool> DeleteLegalFormTypesAsync(decimal fenixIco, CancellationToken ct = default)
 	{
@@ -159,15 +158,6 @@ public partial class FenixAvaConnectorClient
 
 		var request = ((await AddAuthentication(Client.DeleteAsync(resource), ct))
 				.WithOptions(ignoreHttpErrors: true)).WithCancellationToken(ct);
-
-		var response = await request.AsResponse();
-		if (!response.IsSuccessStatusCode)
-		{
-			string content = await response.AsString();
-			throw new ApiException(response, content);
-		}
-		// Gets the request rather than the already-read response. It sees the same request a
-		// second time after the status check.
 		var result = await GetDeleteResultAsync(request, ct);
 
 		return result;

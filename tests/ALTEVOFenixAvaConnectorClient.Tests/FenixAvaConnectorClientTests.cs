@@ -69,6 +69,15 @@ public class FenixAvaConnectorClientTests : IAsyncLifetime
     }
 
     [Fact]
+    public async Task Legal_form_types_of_a_company_are_deleted_by_one_request()
+    {
+        using var http = new HttpClient { BaseAddress = new Uri(server.BaseUrl) };
+        http.DefaultRequestHeaders.Authorization = new("Bearer", "seed");
+        (await http.PostAsync($"api/v1/LegalFormTypes?fenixIco={FenixIco}", new StringContent("{\"code\":\"SRO\"}", null, "application/json"))).EnsureSuccessStatusCode();
+        Assert.True(await client.DeleteLegalFormTypesAsync(FenixIco));
+    }
+
+    [Fact]
     public async Task Dispatch_is_created_for_a_published_document_and_published()
     {
         var document = await client.PublishDocumentDataAsync(11, new FenixDocumentPublishRequestModel { FenixIco = FenixIco });
