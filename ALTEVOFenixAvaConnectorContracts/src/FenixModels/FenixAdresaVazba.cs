@@ -19,13 +19,10 @@ namespace ALTEVO.FenixAvaConnector.Contracts.FenixModels
         [Column("ek_sub", TypeName = "int")]
         public int IdEkoSub { get; set; }
 
-        /// <summary>
-        /// smallint columns mapped to int; the value must fit in short range.
-        /// </summary>
         [Column("adr_typ", TypeName = "smallint")]
-        public int AdresaTyp { get; set; }
+        public short AdresaTyp { get; set; }
 
         [Column("adr_master", TypeName = "smallint")]
-        public int AdresaMaster { get; set; }
+        public short AdresaMaster { get; set; }
     }
 }
