@@ -80,6 +80,12 @@ public class MorpheusTests(HostFixture fixture)
     }
 
     [Fact]
+    public void A_lookup_entity_copies_into_a_lookup_entity()
+    {
+        Assert.Equal(3, new LookupEntity { Order = 3 }.DeepCopy().Order);
+    }
+
+    [Fact]
     public async Task Sequence_numbers_count_per_agenda_and_year_through_their_mask()
     {
         var numbers = await Host.AsOwnerAsync(async sp =>

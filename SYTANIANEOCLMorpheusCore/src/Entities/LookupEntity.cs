@@ -40,6 +40,6 @@ public class LookupEntity : ObservableEntity<string>
 
     public bool IsDefault { get; set; }
 
-    public EmbeddedLookupEntity DeepCopy() => (EmbeddedLookupEntity)MemberwiseClone();
+    public LookupEntity DeepCopy() => (LookupEntity)MemberwiseClone();
 
 }
