@@ -500,7 +500,7 @@ namespace Syvafen.Fenix.RtfGenerator {
             if (rtfText.SelectionLength == 0 && rtfText.SelectionStart > 0) {
                 int iPoz = rtfText.SelectionStart;
                 rtfText.Select(iPoz - 1, 2);
-                if (rtfText.SelectedText == "\n\n\n") {    //vice vkladu do stejneho pole
+                if (rtfText.SelectedText == "\n\n") {    //vice vkladu do stejneho pole
                     rtfText.Select(iPoz, 1);
                     rtfText.SelectedText = "";
                 }
