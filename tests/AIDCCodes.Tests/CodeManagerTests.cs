@@ -206,6 +206,27 @@ public class CodeManagerTests
     }
 
     [Fact]
+    public void GifWithNewLzwBytesKeepsItsImage()
+    {
+        var data = new MemoryStream();
+        using (var bitmap = new Bitmap(4, 4))
+        {
+            using (var graphics = Graphics.FromImage(bitmap))
+                graphics.Clear(Color.Red);
+            bitmap.Save(data, System.Drawing.Imaging.ImageFormat.Gif);
+        }
+        data.Position = 0;
+        var gif = Velmetia.ELROLIA.AIDCCodes.GifCoder.Gif.Create(data);
+        var pixels = gif.FrameList[0].PixelArray;
+        pixels.LzwBytes = pixels.LzwBytes.ToArray();
+
+        // The same bytes, set anew, must give the same file.
+        var saved = new MemoryStream();
+        gif.Write(saved);
+        Assert.Equal(data.ToArray(), saved.ToArray());
+    }
+
+    [Fact]
     public void CanEncodeKnowsTheEncodersAndTheImageFormats()
     {
         Assert.True(CodeManager.CanEncode("QrCode"));

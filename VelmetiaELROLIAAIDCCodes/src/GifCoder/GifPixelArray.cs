@@ -49,8 +49,8 @@ namespace Velmetia.ELROLIA.AIDCCodes.GifCoder
             // Lazy load relies on OriginalPointer; BufferLocalScope throws if the item was never
             // fixed to the buffer.
             get { if (this._LzwBytes == null) this._ReadLzwBytes(); return this._LzwBytes; }
-            // Setting bytes clears OriginalLength, making LzwLength -1, and Write then writes
-            // nothing for this item.
+            // Setting bytes clears OriginalLength, making LzwLength -1, and Write then encodes
+            // the new bytes instead of copying the original ones.
             set { this._LzwBytes = value; this.OriginalLength = null; }
         }
         private byte[] _LzwBytes;
@@ -91,13 +91,25 @@ namespace Velmetia.ELROLIA.AIDCCodes.GifCoder
         /// <param name="stream"></param>
         internal override void Write(Stream stream)
         {   // Zpětný zápis do streamu: "pomocí bufferu":
-            // Write reproduces only the original bytes; the scope moves the pointer there and
+            // Unedited bytes are copied from the buffer; the scope moves the pointer there and
             // restores it afterwards.
             using (this.BufferLocalScope())
             {
                 int length = this.LzwLength;
                 if (length >= 0)
                     this.Buffer.ToStream(stream, length);
+                else
+                {   // Editované LzwBytes se zapíšou ručně, v blocích nejvýše 255 bytů, ukončeno 0
+                    var lzwBytes = this.LzwBytes;
+                    this.ToStream(stream, this.LzwInitialSize, 1);
+                    for (int i = 0; i < lzwBytes.Length; i += 0xFF)
+                    {
+                        int blockLength = (lzwBytes.Length - i < 0xFF ? lzwBytes.Length - i : 0xFF);
+                        this.ToStream(stream, blockLength, 1);
+                        stream.Write(lzwBytes, i, blockLength);
+                    }
+                    this.ToStream(stream, 0x00, 1);
+                }
             }
         }
         /// <summary>
