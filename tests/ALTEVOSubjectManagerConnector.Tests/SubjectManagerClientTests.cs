@@ -121,6 +121,13 @@ public class SubjectManagerClientTests : IAsyncLifetime
     }
 
     [Fact]
+    public async Task Relationship_data_is_created_and_read_under_an_id_with_a_slash()
+    {
+        var data = await client.OrganizationRelationships.CreateOrganizationRelationshipDataAsync<OrganizationRelationshipSupplierDataModelCreate, OrganizationRelationshipSupplierDataModel>(DataAccessLevel.Default, "rel/1", new OrganizationRelationshipSupplierDataModelCreate { ApplicationCode = "FENIX" });
+        Assert.NotNull(await client.OrganizationRelationships.GetOrganizationRelationshipDataAsync<OrganizationRelationshipSupplierDataModel>(DataAccessLevel.Default, "rel/1", data.Id, true));
+    }
+
+    [Fact]
     public async Task Organization_relationship_is_created_read_and_deleted()
     {
         var rel = await client.OrganizationRelationships.CreateOrganizationRelationshipAsync(DataAccessLevel.Default, new OrganizationRelationshipModelCreate { ParentOrganizationId = "org-1", ChildOrganizationId = "org-2", RelationTypeCode = "Supplier", ValidFrom = DateTime.Today });
