@@ -73,9 +73,10 @@ Public Class WsIsirCuzkComm
                 End If
 
                 ws = isirWsCuzkService.getIsirWsCuzkData(.Ic, .RodneCislo, .DruhVec, .BcVec, .BcVecSpecified, .Rocnik, .RocnikSpecified, .NazevOsoby, .Jmeno, .DatumNarozeni, .DatumNarozeniSpecified, .MaxPocetVysledku, .MaxPocetVysledkuSpecified, .FiltrAktualniRizeni, .FiltrAktualniRizeniSpecified, .VyhledatPresnouShoduJmen, .VyhledatPresnouShoduJmenSpecified, .VyhledatBezDiakritiky, .VyhledatBezDiakritikySpecified, .MaxRelevanceVysledku, .MaxRelevanceVysledkuSpecified, status)
+                If status IsNot Nothing AndAlso status.kodChybySpecified AndAlso (status.kodChyby = kodChybyType.SQL1 OrElse status.kodChyby = kodChybyType.SERVER1) Then Throw New Exception($"{status.kodChyby}: {status.textChyby}")
             End With
         End Using
-        ' Every completed call waits WsIsirSleep ms before returning.
+        ' Every completed call without a database or server fault in the status waits WsIsirSleep ms before returning.
         Thread.Sleep(Nastaveni.Globalni.WsIsirSleep)
         Return ws
     End Function

@@ -342,6 +342,34 @@ Public Class IreTests
     End Sub
 
     <Fact>
+    Public Sub CheckServiceErrorInTheStatusIsRaisedNotTakenForNoRecord()
+        Using l As New Net.HttpListener ' a register that answers every call with an SQL fault in its status
+            l.Prefixes.Add("http://127.0.0.1:8743/")
+            l.Start()
+            Dim t As New Thread(Sub()
+                                    Dim odpoved = Text.Encoding.UTF8.GetBytes("<soap:Envelope xmlns:soap=""http://schemas.xmlsoap.org/soap/envelope/""><soap:Body><t:getIsirWsCuzkDataResponse xmlns:t=""http://isirws.cca.cz/types/""><stav><kodChyby>SQL1</kodChyby><textChyby>Chyba databáze</textChyby></stav></t:getIsirWsCuzkDataResponse></soap:Body></soap:Envelope>")
+                                    Try
+                                        Do
+                                            Dim ctx = l.GetContext()
+                                            ctx.Response.ContentType = "text/xml; charset=utf-8"
+                                            ctx.Response.OutputStream.Write(odpoved, 0, odpoved.Length)
+                                            ctx.Response.Close()
+                                        Loop
+                                    Catch ex As Exception ' the listener closed
+                                    End Try
+                                End Sub) With {.IsBackground = True}
+            t.Start()
+            Run("UPDATE uc_param_ico SET hodnota_par = 'http://127.0.0.1:8743/' WHERE id_par = 4200")
+            Nastaveni.Globalni.ResetCache()
+            Try
+                Assert.Contains("SQL1", Assert.Throws(Of Exception)(Function() WsIsirCuzkComm.Instance.GetIsirWsCuzkData("25596641", "")).Message)
+            Finally
+                NastavParametry()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EventLogFormListsTheLoggedEvents()
         UdalostList.ZapisUdalost("Zkouška evidence událostí IRE", Udalost.ETypUdalosti.Konfigurace, 0, True)
         Using frm As New Syvafen.Fenix.IRE.frmUdalostiSeznam()
