@@ -165,6 +165,7 @@ Public Class TradeAllowanceChargeType
     Public Property CalculationPercent As PercentType
     <XmlElement("ActualAmount")> Public Property ActualAmount As AmountType()
     Public Property Reason As TextType
+    <XmlElement("CategoryTradeTax")> Public Property CategoryTradeTax As TradeTaxType()
 End Class
 
 <XmlType(Namespace:=Ns.Ram)>

@@ -1091,9 +1091,9 @@ Public Class EFaktura
 
                             End If
 
-                            If Not aInvoiceObj.SupplyChainTradeTransaction.ApplicableHeaderTradeSettlement.SpecifiedTradeAllowanceCharge(i).CalculationPercent Is Nothing Then
-                                ' CalculationPercent is used as the rate for this line's tax.
-                                d_sazba_dph = aInvoiceObj.SupplyChainTradeTransaction.ApplicableHeaderTradeSettlement.SpecifiedTradeAllowanceCharge(i).CalculationPercent.Value
+                            If Not aInvoiceObj.SupplyChainTradeTransaction.ApplicableHeaderTradeSettlement.SpecifiedTradeAllowanceCharge(i).CategoryTradeTax Is Nothing AndAlso Not aInvoiceObj.SupplyChainTradeTransaction.ApplicableHeaderTradeSettlement.SpecifiedTradeAllowanceCharge(i).CategoryTradeTax(0).RateApplicablePercent Is Nothing Then
+                                ' The allowance's own tax category gives the rate for this line's tax.
+                                d_sazba_dph = aInvoiceObj.SupplyChainTradeTransaction.ApplicableHeaderTradeSettlement.SpecifiedTradeAllowanceCharge(i).CategoryTradeTax(0).RateApplicablePercent.Value
 
 
                                 If .ClassifiedTaxCategory Is Nothing Then .ClassifiedTaxCategory = New ClassifiedTaxCategoryType
@@ -1115,10 +1115,10 @@ Public Class EFaktura
                             'jeden z obou minus u srazky
                             d_slevaDPH = 0D
                             If _
-                            Not aInvoiceObj.SupplyChainTradeTransaction.ApplicableHeaderTradeSettlement.SpecifiedTradeAllowanceCharge(i).CalculationPercent Is Nothing And _
+                            Not aInvoiceObj.SupplyChainTradeTransaction.ApplicableHeaderTradeSettlement.SpecifiedTradeAllowanceCharge(i).CategoryTradeTax Is Nothing AndAlso Not aInvoiceObj.SupplyChainTradeTransaction.ApplicableHeaderTradeSettlement.SpecifiedTradeAllowanceCharge(i).CategoryTradeTax(0).RateApplicablePercent Is Nothing And _
                                d_sazba_dph <> 0 And d_slevaNaplsDPH <> 0 _
                             Then
-                                ' Tax is computed only when a percent is given and both the rate
+                                ' Tax is computed only when the tax category gives a rate and both the rate
                                 ' and the amount are non-zero. For example, an allowance of 50.00
                                 ' at 21 gives -50.00 and tax -10.50.
                                 d_slevaDPH = d_slevaNaplsDPH * d_sazba_dph / 100

@@ -257,7 +257,7 @@ Public Class Invoice60Tests
             .Replace("<ram:ID>87654321</ram:ID>", "<ram:ID>87654321</ram:ID><ram:TradingBusinessName>Prodejna Praha</ram:TradingBusinessName>") _
             .Replace("<ram:PostalTradeAddress>", "<ram:DefinedTradeContact><ram:EmailURIUniversalCommunication><ram:URIID>info@prodejce.cz</ram:URIID></ram:EmailURIUniversalCommunication></ram:DefinedTradeContact><ram:PostalTradeAddress>") _
             .Replace("<ram:SpecifiedTradePaymentTerms>",
-                     "<ram:SpecifiedTradeAllowanceCharge><ram:ChargeIndicator><udt:Indicator>false</udt:Indicator></ram:ChargeIndicator><ram:CalculationPercent>21</ram:CalculationPercent><ram:ActualAmount>100.00</ram:ActualAmount></ram:SpecifiedTradeAllowanceCharge>" &
+                     "<ram:SpecifiedTradeAllowanceCharge><ram:ChargeIndicator><udt:Indicator>false</udt:Indicator></ram:ChargeIndicator><ram:CalculationPercent>10</ram:CalculationPercent><ram:ActualAmount>100.00</ram:ActualAmount><ram:CategoryTradeTax><ram:RateApplicablePercent>21</ram:RateApplicablePercent></ram:CategoryTradeTax></ram:SpecifiedTradeAllowanceCharge>" &
                      "<ram:SpecifiedTradeAllowanceCharge><ram:ChargeIndicator><udt:Indicator>true</udt:Indicator></ram:ChargeIndicator><ram:ActualAmount>10.00</ram:ActualAmount></ram:SpecifiedTradeAllowanceCharge>" &
                      "<ram:SpecifiedTradePaymentTerms>"))
 
