@@ -161,11 +161,12 @@ Friend Class CreatorEnvelope
                 .Interval = (x * 1000) '!! .Interval je v milisec, tak *1000
                 .Enabled = True
                 ' This runs on the UI thread, so the timer's Tick only fires inside DoEvents. The
-                ' wait is checked once a second.
+                ' wait ends once the PDF is saved and is checked once a second.
                 While ReadyState = False And .Enabled = True
                     System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
                     System.Windows.Forms.Application.DoEvents()
-                    System.Threading.Thread.Sleep(1000)
+                    ReadyState = System.IO.File.Exists(FullTempFileName)
+                    If ReadyState = False Then System.Threading.Thread.Sleep(1000)
                 End While
                 .Enabled = False
             End With

@@ -112,6 +112,15 @@ Public Class ConverterTests
     End Sub
 
     <Fact>
+    Public Sub KonvertujByPdfCreatorReturnsOnceThePdfIsSavedWithoutWaitingForTheTimeout()
+        conv.NastavTimeoutProKonverzi(5)
+        Dim hodiny = Stopwatch.StartNew()
+        Dim pdf = conv.KonvertujByPdfCreator(Soubor("dopis.txt", "text"), True)
+        Assert.True(File.Exists(pdf))
+        Assert.InRange(hodiny.Elapsed.TotalSeconds, 0, 4)
+    End Sub
+
+    <Fact>
     Public Sub PodepsatPdfStopsAtTheSigningLibraryLicence()
         Dim pdf = conv.KonvertujByPdfCreator(Soubor("dopis.txt", "text"), True)
         Dim ex = Assert.ThrowsAny(Of Exception)(Function() New Signer().PodepsatPDF(pdf, True))
