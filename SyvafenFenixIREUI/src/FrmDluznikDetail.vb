@@ -83,6 +83,7 @@ Public Class FrmDluznikDetail
     ''' the check stored.
     ''' </summary>
     Private Sub btnOveritISIR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOveritISIR.Click
+        If (_dluznik Is Nothing) Then Exit Sub
         Dim dialog As FrmStavSubjektuISIR
         Me.Cursor = Cursors.WaitCursor
         dialog = New FrmStavSubjektuISIR(Me._dluznik)
@@ -104,6 +105,7 @@ Public Class FrmDluznikDetail
     End Sub
 
     Private Sub txtStavIsir_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtStavIsir.DoubleClick
+        If (_dluznik Is Nothing) Then Exit Sub
         Dim dialogStav As New FrmStavKonkursuDetail(_dluznik.StavIsir)
         dialogStav.ShowDialog()
         dialogStav.Dispose()

@@ -123,6 +123,7 @@ Public Class FrmEkSubDetail
     End Sub
 
     Private Sub btnOveritCrpDph_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOveritCrpDph.Click
+        If _ekSub Is Nothing Then Exit Sub
         ' Activated resets this cursor when the child dialog closes. Unlike the ISIR check,
         ' nothing on this form is reloaded afterwards.
         Me.Cursor = Cursors.WaitCursor
@@ -131,6 +132,7 @@ Public Class FrmEkSubDetail
     End Sub
 
     Private Sub btnOveritISIR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOveritISIR.Click
+        If _ekSub Is Nothing Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
         Dim isirFrm = New FrmStavSubjektuISIR(_ekSub)
         isirFrm.ShowDialog(Me)
@@ -162,6 +164,7 @@ Public Class FrmEkSubDetail
     End Sub
 
     Private Sub txtStavIsir_DoubleClick(sender As Object, e As EventArgs) Handles txtStavIsir.DoubleClick
+        If _ekSub Is Nothing Then Exit Sub
         Dim frm As New IRE.UI.FrmStavKonkursuDetail(_ekSub.StavKonkursu)
         frm.ShowDialog()
         ' On a modal form, any DialogResult other than None closes it. Resetting it keeps this

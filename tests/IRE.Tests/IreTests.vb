@@ -452,4 +452,17 @@ Public Class IreTests
         Call New Dluznik(4202).OveritVIsir()
         Assert.Equal(0, CInt(Scalar("SELECT insolvencni_rejstrik_stav FROM poh_dluznik_ire WHERE id_dluznik = 4202")))
     End Sub
+
+    <Fact>
+    Public Sub DetailsWithoutASubjectIgnoreTheChecksAndTheStatusDoubleClick()
+        Dim vazby = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Using ek As New FrmEkSubDetail(Nothing), dl As New FrmDluznikDetail(Nothing)
+            ek.Show()
+            dl.Show()
+            Assert.All(New Action() {Sub() ek.btnOveritISIR.PerformClick(), Sub() ek.btnOveritCrpDph.PerformClick(), Sub() dl.btnOveritISIR.PerformClick(),
+                                     Sub() ek.GetType().GetMethod("txtStavIsir_DoubleClick", vazby).Invoke(ek, {Nothing, EventArgs.Empty}),
+                                     Sub() dl.GetType().GetMethod("txtStavIsir_DoubleClick", vazby).Invoke(dl, {Nothing, EventArgs.Empty})},
+                       Sub(akce) SDialogem(akce, Sub(okno) Return))
+        End Using
+    End Sub
 End Class
