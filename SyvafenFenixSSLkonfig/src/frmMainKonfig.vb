@@ -225,12 +225,12 @@ Public Class frmMainKonfig
 
             Dim zds() As ZpusobDoruceni = Nothing
             Try
-                ' An exception here, including zds left Nothing, is rethrown wrapped, and the
-                ' Logout below is then not reached.
+                ' An exception here, including zds left Nothing, is shown as a failed logon is, and
+                ' the Logout below still runs.
                 lResult = lEzop.SezZpusobDoruceni(lSession, zds)
                 MsgBox(zds.Length)
             Catch ex As Exception
-                Throw New Exception("Chyba", ex)
+                MsgBox("Nastala chyba: " & ex.Message, vbExclamation, "Chyba spojení")
             End Try
         Else
             MsgBox("Nastala chyba: " & lResult.ID & ", " & lResult.Popis, vbExclamation, "Chyba spojení")

@@ -132,6 +132,42 @@ Public Class SSLkonfigTests
     End Sub
 
     <Fact>
+    Public Sub Ezop_test_shows_a_failed_delivery_list_and_still_signs_off()
+        Dim operace As New List(Of String)
+        Using l As New HttpListener ' signs on, then answers the ways of delivery with a fault
+            l.Prefixes.Add("http://127.0.0.1:8299/")
+            l.Start()
+            Dim t As New System.Threading.Thread(
+                Sub()
+                    Try
+                        Do
+                            Dim ctx = l.GetContext()
+                            Dim op = ctx.Request.Headers("SOAPAction").Trim(""""c).Replace("http://tempuri.org/", "")
+                            operace.Add(op)
+                            Dim telo = If(op = "Logon", "<LogonResponse xmlns=""http://tempuri.org/""><LogonResult>s1</LogonResult><popis /></LogonResponse>",
+                                       If(op = "Logout", "<LogoutResponse xmlns=""http://tempuri.org/"" />", "<s:Fault><faultcode>s:Server</faultcode><faultstring>Číselník není k dispozici</faultstring></s:Fault>"))
+                            Dim odpoved = System.Text.Encoding.UTF8.GetBytes("<s:Envelope xmlns:s=""http://schemas.xmlsoap.org/soap/envelope/""><s:Body>" & telo & "</s:Body></s:Envelope>")
+                            ctx.Response.StatusCode = If(op = "SezZpusobDoruceni", 500, 200)
+                            ctx.Response.ContentType = "text/xml; charset=utf-8"
+                            ctx.Response.OutputStream.Write(odpoved, 0, odpoved.Length)
+                            ctx.Response.Close()
+                        Loop
+                    Catch ex As Exception ' the listener closed
+                    End Try
+                End Sub) With {.IsBackground = True}
+            t.Start()
+            Dim frm = Formular()
+            Typ(frm, "Ezop")
+            Text(frm, "txtWsUrlEzop") = "http://127.0.0.1:8299/" : Text(frm, "txtWsLoginEzop") = "financni1" : Text(frm, "txtWsPwdEzop") = "tajne"
+            Text(frm, "txtWsAgendaEzop") = "Fenix1" : Text(frm, "txtWsUtvarEzop") = "FIN"
+            Klik(frm, "btnPouzit")
+            Assert.Equal({"Spojení je oK", "Nastala chyba: Číselník není k dispozici"}, Klik(frm, "btnTestWsEzop"))
+            Assert.Equal({"Logon", "SezZpusobDoruceni", "Logout"}, operace)
+            frm.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EObec_test_connects_as_the_fenix_user()
         UzivatelSslList.AktualizujUzivatele(9162, SslConnector.ETypSSL.eObec, "10", "jnovak", ConStr, "", "")
         Dim frm = Formular()
