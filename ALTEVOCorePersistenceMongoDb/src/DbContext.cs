@@ -451,29 +451,32 @@ namespace ALTEVO.Core.Persistence.MongoDb
         }
 
         /// <summary>
-        /// Returns true only when this call created the collection. The existence check uses
-        /// GetCollectionNames(true), which looks only at collections matching the context prefix,
-        /// so a name outside that prefix is always sent to the server.
+        /// Returns true only when this call created the collection. The existence check looks for
+        /// the given name among all collections of the database, so names with an application
+        /// prefix are found too.
         /// </summary>
         public async Task<bool> CreateCollectionByNameAsync(string collectionName, CancellationToken ct = default)
         {
             // Check for already created collections
 
-            if (AlreadyCreatedCollection.Contains(collectionName))
+            lock (AlreadyCreatedCollection)
             {
-                return false;
+                if (AlreadyCreatedCollection.Contains(collectionName))
+                {
+                    return false;
+                }
             }
 
             // Check if collection really doesn't exists in database
 
-            if (this.GetCollectionNames(true).Any(r => r == collectionName))
+            if (Database.ListCollectionNames().ToEnumerable().Any(r => r == collectionName))
             {
-                AlreadyCreatedCollection.Add(collectionName);
+                lock (AlreadyCreatedCollection) AlreadyCreatedCollection.Add(collectionName);
                 return false;
             }
 
             await Database.CreateCollectionAsync(collectionName, null, ct);
-            AlreadyCreatedCollection.Add(collectionName);
+            lock (AlreadyCreatedCollection) AlreadyCreatedCollection.Add(collectionName);
             return true;
         }
 

@@ -209,6 +209,22 @@ public class ApplicationIsolationTests : IClassFixture<MongoHost>
         Assert.Equal(new[] { "Billing.Setting", "notes" }, db.GetCollectionNames(true).OrderBy(n => n));
         Assert.Equal(new[] { "Billing" }, db.GetCollectionNamePrefixesOfApplications());
     }
+
+    [Fact]
+    public async Task An_existing_isolated_collection_under_a_collection_prefix_is_not_created_again_after_a_restart()
+    {
+        var sp = _mongo.Services("hosted-prefix", "Core").BuildServiceProvider();
+        async Task<bool> CreateInNewProcess()
+        {
+            using var scope = sp.CreateScope();
+            scope.ServiceProvider.GetRequiredService<MongoDbApplicationInfoHolder>().SetInfo(new HostedApp("BILLING", "Billing"));
+            var db = scope.ServiceProvider.GetRequiredService<IDbContext>();
+            return await db.CreateCollectionByNameAsync(db.GetCollectionName<Setting>());
+        }
+
+        Assert.True(await CreateInNewProcess());
+        Assert.False(await CreateInNewProcess());
+    }
 }
 
 [Table("shapes"), MongoDB.Bson.Serialization.Attributes.BsonDiscriminator(RootClass = true), MongoDB.Bson.Serialization.Attributes.BsonKnownTypes(typeof(Circle), typeof(Square))]
