@@ -17,13 +17,14 @@ public record Ping(string Text);
 public class WhoAmIConsumer : AuthorizeConsumerBase<Ping>
 {
     public static TaskCompletionSource<(string User, bool Authenticated, string Culture, string Code)> Seen = new();
+    public static ClaimsPrincipal SeenUser;
 
     private readonly IIdentityUserAccessor _accessor;
     public WhoAmIConsumer(IIdentityUserAccessor accessor) : base(accessor) => _accessor = accessor;
 
     public override Task Consume(ConsumeContext<Ping> context)
     {
-        try { Seen.TrySetResult((User?.FindFirst(KnownClaimTypes.UserId)?.Value, IsAuthenticated, CultureInfo.CurrentCulture.Name, _accessor.MessageSecurityCode)); }
+        try { SeenUser = User; Seen.TrySetResult((User?.FindFirst(KnownClaimTypes.UserId)?.Value, IsAuthenticated, CultureInfo.CurrentCulture.Name, _accessor.MessageSecurityCode)); }
         catch (Exception e) { Seen.TrySetException(e); }
         return Task.CompletedTask;
     }
@@ -94,5 +95,18 @@ public class MessagingTests
         var seen = await RoundTrip(host => host.GetRequiredService<IBus>().Publish(new Ping("hi"), c => c.Headers.Set("X-UserClaim-" + KnownClaimTypes.UserId, "mallory")));
         Assert.Null(seen.User);
         Assert.False(seen.Authenticated);
+    }
+
+    [Fact]
+    public async Task Every_value_of_a_claim_type_travels_with_a_message()
+    {
+        var bob = new ClaimsPrincipal(new ClaimsIdentity(new[]
+        {
+            new Claim(KnownClaimTypes.UserId, "bob"), new Claim("role", "reader"), new Claim("role", "writer"),
+            new Claim("department", "sales"), new Claim("department", "support")
+        }, "Bearer"));
+        await RoundTrip(host => host.GetRequiredService<IBus>().Publish(new Ping("hi"), c => c.Headers.SetIdentity(bob)));
+        Assert.Equal(new[] { "reader", "writer" }, WhoAmIConsumer.SeenUser.FindAll("role").Select(c => c.Value).OrderBy(v => v));
+        Assert.Equal(new[] { "sales", "support" }, WhoAmIConsumer.SeenUser.FindAll("department").Select(c => c.Value).OrderBy(v => v));
     }
 }

@@ -94,9 +94,11 @@ namespace ALTEVO.Core.Messaging.Filters
             var anotherClaimsTypes = user.Claims.Select(r => r.Type)
                                                 .Where(r => !ClaimTypesIgnored.Contains(r, StringComparer.OrdinalIgnoreCase));
 
-            anotherClaimsTypes = anotherClaimsTypes.Where(r => !KnownClaimTypes.Contains(r, StringComparer.OrdinalIgnoreCase));
+            // A known type's header holds one value, so a known type with further values also goes
+            // to the extended list; the consumer drops the repeat of the header's first value.
+            anotherClaimsTypes = anotherClaimsTypes.Where(r => !KnownClaimTypes.Contains(r, StringComparer.OrdinalIgnoreCase) || user.FindAll(r).Skip(1).Any());
 
-            var extraClaimTypes = anotherClaimsTypes.ToArray();
+            var extraClaimTypes = anotherClaimsTypes.Distinct(StringComparer.OrdinalIgnoreCase).ToArray();
             AddExtendedClaim(headers, user, extraClaimTypes);
         }
 
@@ -106,10 +108,12 @@ namespace ALTEVO.Core.Messaging.Filters
 
             foreach (var claimType in claimTypes)
             {
-                var claim = user.FindFirst(claimType);
-                var claimValue = claim?.Value;
-                if (claim is not null && claim.Value is not null)
-                    claims.Add(new (claimType, claimValue));
+                foreach (var claim in user.FindAll(claimType))
+                {
+                    var claimValue = claim?.Value;
+                    if (claim is not null && claim.Value is not null)
+                        claims.Add(new (claimType, claimValue));
+                }
             }
 
             var jsonSerializerConfigaration = new JsonSerializationConfiguration();
