@@ -45,9 +45,8 @@ namespace ALTEVO.FenixAvaConnector.Client
                 throw new ApiException(response, error);
             }
 
-            // The same request object that produced the checked response is passed on, together
-            // with acceptNotFound, to build the typed result.
-            return await GetSingleResultAsync<DocumentModel>(apiRequest, acceptNotFound, ct);
+            // The checked response builds the typed result; the request is not sent again.
+            return await response.As<DocumentModel>();
         }
 
         public async Task<string> GetEssDocumentAsync(int idEssDocument, CancellationToken ct = default)
@@ -122,7 +121,7 @@ namespace ALTEVO.FenixAvaConnector.Client
                 throw new ApiException(response, error);
             }
 
-            return await GetSingleResultAsync<ExternalFileModel>(apiRequest, acceptNotFound, ct);
+            return await response.As<ExternalFileModel>();
         }
 
         public async Task<FileModel> GetInternalFileAsync(string externalId, decimal fenixIco, bool acceptNotFound = false, CancellationToken ct = default)
@@ -150,7 +149,7 @@ namespace ALTEVO.FenixAvaConnector.Client
                 throw new ApiException(response, error);
             }
 
-            return await GetSingleResultAsync<FileModel>(apiRequest, acceptNotFound, ct);
+            return await response.As<FileModel>();
         }
     }
 }

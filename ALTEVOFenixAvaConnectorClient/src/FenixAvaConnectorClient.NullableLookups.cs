@@ -71,8 +71,8 @@ public partial class FenixAvaConnectorClient : SecuredApiClientBase<FenixAvaConn
         }
 
         // A 404 with acceptNotFound has already returned null and any other non-success status has
-        // already thrown, so GetSingleResultAsync only sees success responses here.
-        return await GetSingleResultAsync<LegalFormTypeModel>(requestMessage, acceptNotFound, ct);
+        // already thrown, so the response already read is a success and is not sent again.
+        return await responseMessage.As<LegalFormTypeModel>();
     }
 
     public async Task<OrganizationModel?> GetOrganizationByAvaGlobalIdAsync(Guid recordId,
@@ -143,6 +143,6 @@ public partial class FenixAvaConnectorClient : SecuredApiClientBase<FenixAvaConn
             throw new ApiException(responseMessage, responseBody);
         }
 
-        return await GetSingleResultAsync<FileModel>(requestMessage, acceptNotFound, ct);
+        return await responseMessage.As<FileModel>();
     }
 }

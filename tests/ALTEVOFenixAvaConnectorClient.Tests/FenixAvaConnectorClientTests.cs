@@ -55,6 +55,12 @@ public class FenixAvaConnectorClientTests : IAsyncLifetime
     }
 
     [Fact]
+    public async Task Unknown_document_is_null_when_not_found_is_accepted()
+    {
+        Assert.Null(await client.GetDocumentByIdAsync(Guid.NewGuid(), null, FenixIco, acceptNotFound: true));
+    }
+
+    [Fact]
     public async Task Published_file_is_read_by_its_external_id_and_an_unknown_one_is_null()
     {
         var published = await client.PublishEssFileDataAsync(5, new FenixSouborPublishRequestModel { FenixIco = FenixIco });
