@@ -115,6 +115,12 @@ public class SubjectManagerClientTests : IAsyncLifetime
         var suppliers = new OrganizationRelationshipSupplierFilter { ModifiedFrom = from };
         await client.OrganizationRelationships.GetSupplierRelationshipsAsync(new PagingFilter(), null, suppliers);
         Assert.Equal(from, suppliers.ModifiedFrom);
+        var federations = new OrganizationRelationshipFederationFilter { ModifiedFrom = from };
+        await client.OrganizationRelationships.GetFederationRelationshipsAsync(new PagingFilter(), null, federations);
+        Assert.Equal(from, federations.ModifiedFrom);
+        var partners = new OrganizationRelationshipSolutionPartnerFilter { ModifiedFrom = from };
+        await client.OrganizationRelationships.GetSolutionPartnerRelationshipsAsync(new PagingFilter(), null, partners);
+        Assert.Equal(from, partners.ModifiedFrom);
         var rates = new CurrencyExchangeRateFilter { UpToLatestDate = from };
         await client.CurrencyExchangeRates.GetCurrencyExchangeRatesAsync(DataAccessLevel.Default, new PagingFilter(), rates);
         Assert.Equal(from, rates.UpToLatestDate);
