@@ -77,12 +77,16 @@ Public Class SSLkonfigTests
         Application.DoEvents()
     End Sub
 
+    Private Sub VyplnEzop(frm As Form, url As String)
+        Typ(frm, "Ezop")
+        Text(frm, "txtWsUrlEzop") = url : Text(frm, "txtWsLoginEzop") = "financni1" : Text(frm, "txtWsPwdEzop") = "tajne"
+        Text(frm, "txtWsAgendaEzop") = "Fenix1" : Text(frm, "txtWsUtvarEzop") = "FIN"
+    End Sub
+
     <Fact>
     Public Sub Saved_settings_come_back_with_the_passwords_decrypted()
         Dim frm = Formular()
-        Typ(frm, "Ezop")
-        Text(frm, "txtWsUrlEzop") = "http://127.0.0.1:8298/" : Text(frm, "txtWsLoginEzop") = "financni1" : Text(frm, "txtWsPwdEzop") = "tajne"
-        Text(frm, "txtWsAgendaEzop") = "Fenix1" : Text(frm, "txtWsUtvarEzop") = "FIN"
+        VyplnEzop(frm, "http://127.0.0.1:8298/")
         Klik(frm, "btnOK")
         Assert.NotEqual("tajne", Registr.CtiReg("EzopPwd"))
         Dim znovu = Formular()
@@ -119,9 +123,7 @@ Public Class SSLkonfigTests
     <Fact>
     Public Sub Ezop_test_signs_on_reads_the_ways_of_delivery_and_signs_off()
         Dim frm = Formular()
-        Typ(frm, "Ezop")
-        Text(frm, "txtWsUrlEzop") = "http://127.0.0.1:8298/" : Text(frm, "txtWsLoginEzop") = "financni1" : Text(frm, "txtWsPwdEzop") = "tajne"
-        Text(frm, "txtWsAgendaEzop") = "Fenix1" : Text(frm, "txtWsUtvarEzop") = "FIN"
+        VyplnEzop(frm, "http://127.0.0.1:8298/")
         Klik(frm, "btnPouzit")
         Assert.Equal({"Spojení je oK", "3"}, Klik(frm, "btnTestWsEzop"))
         Assert.Equal(0, F.Ezop.OpenSessions)
@@ -157,9 +159,7 @@ Public Class SSLkonfigTests
                 End Sub) With {.IsBackground = True}
             t.Start()
             Dim frm = Formular()
-            Typ(frm, "Ezop")
-            Text(frm, "txtWsUrlEzop") = "http://127.0.0.1:8299/" : Text(frm, "txtWsLoginEzop") = "financni1" : Text(frm, "txtWsPwdEzop") = "tajne"
-            Text(frm, "txtWsAgendaEzop") = "Fenix1" : Text(frm, "txtWsUtvarEzop") = "FIN"
+            VyplnEzop(frm, "http://127.0.0.1:8299/")
             Klik(frm, "btnPouzit")
             Assert.Equal({"Spojení je oK", "Nastala chyba: Číselník není k dispozici"}, Klik(frm, "btnTestWsEzop"))
             Assert.Equal({"Logon", "SezZpusobDoruceni", "Logout"}, operace)
