@@ -141,7 +141,7 @@ namespace ALTEVO.FenixAvaConnector.Client
         {
             ct.ThrowIfCancellationRequested();
 
-            var path = $"{ApiVersionPrefix}/LegalFormType/Publish";
+            var path = $"{ApiVersionPrefix}/LegalFormTypes/Publish";
             Logger.LogInformation($"Creating document at {CombineUri(path)}");
 
             var request = (await AddAuthentication(Client.PostAsync(path), ct))
