@@ -38,7 +38,7 @@ public class IdentityManagerExtensionsTests : IAsyncLifetime
 
     public async Task DisposeAsync() => await server.DisposeAsync();
 
-    private ServiceProvider Services(string strictMode)
+    private ServiceProvider Services(string strictMode, bool withApplicationName = true)
     {
         var config = new ConfigurationBuilder().AddInMemoryCollection(new Dictionary<string, string>
         {
@@ -48,8 +48,10 @@ public class IdentityManagerExtensionsTests : IAsyncLifetime
         }).Build();
         var services = new ServiceCollection().AddLogging();
         services.AddScoped<IConnectorTokenProvider, FixedToken>();
-        services.AddIdentityManager(config)
-            .SetApplicationName(new LocalizedValue<string>(("en-US", "Fenix")))
+        var builder = services.AddIdentityManager(config);
+        if (withApplicationName)
+            builder.SetApplicationName(new LocalizedValue<string>(("en-US", "Fenix")));
+        builder
             .SetBuiltInRoles(typeof(CreateDatabaseUnit).Assembly, "roles.json")
             .SetBuiltInRoleAuthorizations(typeof(CreateDatabaseUnit).Assembly, "role-authorizations.json")
             .SetTenantCreationParticipant(typeof(CreateDatabaseUnit).Assembly);
@@ -93,5 +95,13 @@ public class IdentityManagerExtensionsTests : IAsyncLifetime
         using var provider = Services(strictMode);
         var report = await provider.GetRequiredService<HealthCheckService>().CheckHealthAsync(r => r.Name == "IDM.AuthorizationService");
         Assert.Equal(expected, report.Entries["IDM.AuthorizationService"].Status);
+    }
+
+    [Fact]
+    public async Task Authorization_health_is_unhealthy_while_the_application_name_is_not_set()
+    {
+        using var provider = Services("Exception", withApplicationName: false);
+        var report = await provider.GetRequiredService<HealthCheckService>().CheckHealthAsync(r => r.Name == "IDM.AuthorizationService");
+        Assert.Equal(HealthStatus.Unhealthy, report.Entries["IDM.AuthorizationService"].Status);
     }
 }

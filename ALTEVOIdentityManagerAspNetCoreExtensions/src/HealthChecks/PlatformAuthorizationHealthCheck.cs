@@ -39,7 +39,8 @@ public class PlatformAuthorizationHealthCheck(IServiceProvider serviceProvider) 
             // skips these field checks and goes straight to the strict-mode check.
             if (serviceBuilder is IdentityManagerServiceBuilder pserviceBuilder)
             {
-                if (pserviceBuilder.ApplicationName == null)
+                // The builder starts with an empty localized value, so a name without values is not set.
+                if (pserviceBuilder.ApplicationName == null || pserviceBuilder.ApplicationName.Values.Count == 0)
                 {
                     return Task.FromResult(HealthCheckResult.Unhealthy($"{nameof(IIdentityManagerServiceBuilder)}.{nameof(pserviceBuilder.ApplicationName)} is not set. Authorization metadata not set."));
                 }
